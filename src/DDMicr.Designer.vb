@@ -1,0 +1,29 @@
+Partial Class DDMicr
+    Inherits DDText
+
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+#Region " Component Designer generated code "
+
+    'Required by the Component Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Component Designer
+    'It can be modified using the Component Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
+        Me.Name = "DDMicr"
+        Me.ToolTip1.SetToolTip(Me, "MICR component")
+
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,38 @@
+Public Class frmDDBarcode_Maxicode
+    Dim mBarcodeForm As MidaDex.Windows.Forms.Maxicode.PropertyPage.frmBarcodeProperties
+    Sub New()
+        MyBase.New()
+        On Error GoTo catchError
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+        'Add any initialization after the InitializeComponent() call
+        mBarcodeForm = Nothing
+        Exit Sub
+catchError:
+        Debugger.errorOut("frmDDBarcode_Maxicode:New", False, True, 0, Nothing)
+
+    End Sub
+    'This performs additional initialization when a property page has a parent property page (single tabbed dialog box)
+    Public Overrides Sub ReInitializePropertyPageValues(ByVal ParentPagesToo As Boolean)
+        If ParentPagesToo Then MyBase.ReInitializePropertyPageValues(ParentPagesToo)
+        ' mBarcodeForm must be assigned first. Nothing here checks for Nothing or catches errors.
+        mBarcodeForm.ReInitializePropertyPageValues(myDDSubComponent.Units)
+        TabControl1.SelectedTab = tpValue
+    End Sub
+    Protected Overrides Sub applyAll()
+        On Error GoTo catchError
+        Dim MAXI As DDBarcode_Maxicode = myDDSubComponent
+        ' Only color and Maxicode options are pushed; no size properties are applied here. An
+        ' error skips MyBase.applyAll.
+        If Not mBarcodeForm Is Nothing Then
+            mBarcodeForm.apply_ColorProperites()
+            mBarcodeForm.apply_MX_Properties()
+        End If
+        MyBase.applyAll()
+        Exit Sub
+catchError:
+        Debugger.errorOut("frmDDBarcode_Maxicode:applyAll", False, True, 0, Nothing)
+
+    End Sub
+End Class

@@ -493,8 +493,8 @@ errorHandler:
 			backgroundGraphics.FillRectangle(New SolidBrush(Me.labelColor), 0, 0, Me.Width, Me.Height)
 		End If
 
-		x = UnitConverter.PointsToUnits(mDesignSpace.ScrollX_Offset_pts, supportedUnits.inch) * backgroundGraphics.DpiX
-		y = UnitConverter.PointsToUnits(mDesignSpace.ScrollY_Offset_pts, supportedUnits.inch) * backgroundGraphics.DpiY
+		x = RulerConverter.PointsToUnits(mDesignSpace.ScrollX_Offset_pts, supportedUnits.inch) * backgroundGraphics.DpiX
+		y = RulerConverter.PointsToUnits(mDesignSpace.ScrollY_Offset_pts, supportedUnits.inch) * backgroundGraphics.DpiY
 
 		'Add any required grid lines
 		If Me.showGridLines Then

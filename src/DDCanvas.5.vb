@@ -485,7 +485,7 @@ errorHandler:
 
         ' The press point is cleared for every button, before the left-button check.
         mouseDownOnCanvasAtPoint = New PointF
-        If Not e.Button = Windows.Forms.MouseButtons.Left Then : Exit Sub : End If
+        If Not e.Button = System.Windows.Forms.MouseButtons.Left Then : Exit Sub : End If
 
         Dim g As Graphics = Me.getCanvasGraphicsGDI
         ' e.X / DpiX is the position in inches. Dividing by Zoom removes the zoom factor, so 192

@@ -274,8 +274,8 @@ errorHandler:
                 ' A pending location in points is turned into inches and then into pixels at the
                 ' sub-component zoom. One handle width is taken off so the top-left handle sits
                 ' just outside the component. One inch at 96 DPI and zoom 2 gives 192 − 8 = 184.
-                myX = UnitConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.x, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom - tlDD.Width
-                myY = UnitConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.y, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom - tlDD.Height
+                myX = RulerConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.x, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom - tlDD.Width
+                myY = RulerConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.y, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom - tlDD.Height
             End If
             If Me.DdSubComponent1.sizeToUpdateOnNextDrawing Is Nothing Then
                 myX += xOffset
@@ -339,8 +339,8 @@ errorHandler:
                 ' bXw and bYw are the distances from the top-left handle to the opposite handles:
                 ' the pending size in pixels, plus one handle, less one pixel. One inch at 96 DPI,
                 ' zoom 1 and 8-pixel handles give 103, with the middle handles at 51.
-                bXw = CInt(UnitConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.width, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom) + tlDD.Width - 1
-                bYw = CInt(UnitConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.height, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom) + tlDD.Height - 1
+                bXw = CInt(RulerConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.width, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom) + tlDD.Width - 1
+                bYw = CInt(RulerConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.height, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom) + tlDD.Height - 1
                 ' The border pen is one pixel narrower than a handle and is inset by half a
                 ' handle, so it runs through the handle centres.
                 If withBorders Then g.DrawRectangle(New Pen(Color.LightGray, tlDD.Width - 1), New Rectangle(myX + tlDD.Width \ 2, myY + tlDD.Height \ 2, bXw, bYw))
@@ -386,8 +386,8 @@ errorHandler:
                 myX = Me.Left
                 myY = Me.Top
             Else
-                myX = UnitConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.x, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom - tlDD.Width
-                myY = UnitConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.y, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom - tlDD.Height
+                myX = RulerConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.x, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom - tlDD.Width
+                myY = RulerConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.y, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom - tlDD.Height
             End If
             myX += xOffset
             myY += yOffset
@@ -446,8 +446,8 @@ errorHandler:
                 End If
 
             Else
-                bXw = CInt(UnitConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.width, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom) + tlDD.Width - 1
-                bYw = CInt(UnitConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.height, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom) + tlDD.Height - 1
+                bXw = CInt(RulerConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.width, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom) + tlDD.Width - 1
+                bYw = CInt(RulerConverter.PointsToUnits(Me.DdSubComponent1.sizeToUpdateOnNextDrawing.height, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom) + tlDD.Height - 1
                 If withBorders Then g.DrawRectangle(New Pen(Color.LightGray, tlDD.Width - 1), New Rectangle(myX + tlDD.Width \ 2, myY + tlDD.Height \ 2, bXw, bYw))
                 If Not isLine Then
                     tlDD.EraseNow(g, myX, myY, getCanvas().mBackGroundBMP)
@@ -1855,7 +1855,7 @@ errorHandler:
 
         ' The right button only picks the menu: the clicked component's own menu when it is
         ' selected, otherwise the canvas menu. No grab starts.
-        If e.Button = Windows.Forms.MouseButtons.Right Then
+        If e.Button = System.Windows.Forms.MouseButtons.Right Then
             If grabbedComponent Is Nothing Then
                 getCanvas.ContextMenu = getCanvas.cmCanvas
             Else
@@ -1987,7 +1987,7 @@ errorHandler:
     Sub drop(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
 
         On Error GoTo errorHandler
-        If Not e.Button = Windows.Forms.MouseButtons.Left Then
+        If Not e.Button = System.Windows.Forms.MouseButtons.Left Then
             Exit Sub
         End If
         If skipGrapAndDrop_DoubleClicked Then
@@ -2070,7 +2070,7 @@ errorHandler:
     Sub drag(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         'The canvas drags the Component
         On Error GoTo errorHandler
-        If Not e.Button = Windows.Forms.MouseButtons.Left Then
+        If Not e.Button = System.Windows.Forms.MouseButtons.Left Then
             Exit Sub
         End If
         Dim usePrimaryPlusStretch As Boolean = True

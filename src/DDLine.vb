@@ -324,15 +324,15 @@ ErrorHandler:
                     sizeToSetLeft = Me.Left
                     sizeToSetTop = Me.Top
                 Else
-                    sizeToSetLeft = CInt(UnitConverter.PointsToUnits(Me.locationToUpdateOnNextDrawing.x, supportedUnits.inch) * g.DpiX * Me.Zoom - parentComponent.tlDD.Width)
-                    sizeToSetTop = CInt(UnitConverter.PointsToUnits(Me.locationToUpdateOnNextDrawing.y, supportedUnits.inch) * g.DpiY * Me.Zoom - parentComponent.tlDD.Height)
+                    sizeToSetLeft = CInt(RulerConverter.PointsToUnits(Me.locationToUpdateOnNextDrawing.x, supportedUnits.inch) * g.DpiX * Me.Zoom - parentComponent.tlDD.Width)
+                    sizeToSetTop = CInt(RulerConverter.PointsToUnits(Me.locationToUpdateOnNextDrawing.y, supportedUnits.inch) * g.DpiY * Me.Zoom - parentComponent.tlDD.Height)
                 End If
                 If Me.sizeToUpdateOnNextDrawing Is Nothing Then
-                    newWidth = CInt(UnitConverter.PointsToUnits(Me.componentWidth, supportedUnits.inch) * g.DpiX * Me.Zoom) + parentComponent.tlDD.Width
-                    newHeight = CInt(UnitConverter.PointsToUnits(Me.componentHeight, supportedUnits.inch) * g.DpiY * Me.Zoom) + parentComponent.tlDD.Height
+                    newWidth = CInt(RulerConverter.PointsToUnits(Me.componentWidth, supportedUnits.inch) * g.DpiX * Me.Zoom) + parentComponent.tlDD.Width
+                    newHeight = CInt(RulerConverter.PointsToUnits(Me.componentHeight, supportedUnits.inch) * g.DpiY * Me.Zoom) + parentComponent.tlDD.Height
                 Else
-                    newWidth = CInt(UnitConverter.PointsToUnits(Me.sizeToUpdateOnNextDrawing.width, supportedUnits.inch) * g.DpiX * Me.Zoom) + parentComponent.tlDD.Width
-                    newHeight = CInt(UnitConverter.PointsToUnits(Me.sizeToUpdateOnNextDrawing.height, supportedUnits.inch) * g.DpiY * Me.Zoom) + parentComponent.tlDD.Height
+                    newWidth = CInt(RulerConverter.PointsToUnits(Me.sizeToUpdateOnNextDrawing.width, supportedUnits.inch) * g.DpiX * Me.Zoom) + parentComponent.tlDD.Width
+                    newHeight = CInt(RulerConverter.PointsToUnits(Me.sizeToUpdateOnNextDrawing.height, supportedUnits.inch) * g.DpiY * Me.Zoom) + parentComponent.tlDD.Height
                 End If
 
                 Dim topLeftPoint As New Point(sizeToSetLeft, sizeToSetTop)

@@ -355,8 +355,8 @@ L0:
         Dim tmpG As Graphics = Me.CreateGraphics
         ' The ruler button's size in pixels divided by DPI gives inches, which places the canvas
         ' origin just past the ruler corner. Example: 24 px at 96 dpi is 0.25 inch.
-        DDCanvas1.componentLeft = UnitConverter.UnitsToPoints(butRulerUnits.Width / tmpG.DpiX, supportedUnits.inch)
-        DDCanvas1.componentTop = UnitConverter.UnitsToPoints(butRulerUnits.Height / tmpG.DpiY, supportedUnits.inch)
+        DDCanvas1.componentLeft = RulerConverter.UnitsToPoints(butRulerUnits.Width / tmpG.DpiX, supportedUnits.inch)
+        DDCanvas1.componentTop = RulerConverter.UnitsToPoints(butRulerUnits.Height / tmpG.DpiY, supportedUnits.inch)
         tmpG.Dispose()
         ' This is the same size as defaultWidth and defaultHeight.
         DDCanvas1.componentSize = New exactSize(384, 384)
@@ -548,7 +548,7 @@ L0:
 
         sav.FileName = stockDir.FullName & "LabelImage1.emf"
 
-        If sav.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
+        If sav.ShowDialog() <> System.Windows.Forms.DialogResult.Cancel Then
             If sav.FileName <> "" Then
 
                 gr = Me.CreateGraphics

@@ -66,7 +66,7 @@ Public Class LinkedData
                 errorForm = New frmErrorDisplay("", errorString, titleString, "", "", False, False)
             End If
 
-            If errorForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            If errorForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 ' The download page opens only for administrators on a supported system. Non-admin
                 ' dialogs are built with both flags False.
                 If isAdmin And newerThanXPSP2 Then
@@ -108,7 +108,7 @@ Public Class LinkedData
             Else
                 errorForm = New frmErrorDisplay("", errorString, titleString, "", "", False, False)
             End If
-            If errorForm.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            If errorForm.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 If isAdmin Then
                     Dim url As String = "http://www.labelvendor.example/labelsoftware/DependencyInstalls/mdac.aspx"
                     Browser.Open(url, "to access MDAC Redirector to Microsoft's Download page.")

@@ -696,7 +696,7 @@ errorTrap:
             SaveFileDialog1.InitialDirectory = folder.FullName
             SaveFileDialog1.Filter = "MidaDex Stock Template(*.ids)|*.ids"
             SaveFileDialog1.FileName = folder.FullName & LabelName & ".ids"
-            If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
+            If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 chosenFile = New IO.FileInfo(SaveFileDialog1.FileName)
                 ' Only the base name chosen by the user is kept. The file is always placed in the
                 ' custom folder with the .ids extension, whatever folder was picked.
@@ -743,7 +743,7 @@ errorTrap:
             End If
         End If
 
-        If newdialog.ShowDialog() = Windows.Forms.DialogResult.OK Then
+        If newdialog.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
             If Not newdialog.selectedStockDefinition Is Nothing Then
 
                 Dim newDoc As New Xml.XmlDocument

@@ -425,7 +425,7 @@ errHandler:
         ' The picker opens on the pending colour, not the canvas colour. Cancel keeps the earlier
         ' choice.
         ColorDialog1.Color = tmpColor
-        If Not ColorDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+        If Not ColorDialog1.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then
             tmpColor = ColorDialog1.Color
         End If
         Exit Sub

@@ -72,7 +72,7 @@ ErrorHandler:
         hidePreviewWindowIfTextIsTooBig()
     End Sub
 
-    Public ReadOnly Property get_TextTabPage() As Windows.Forms.TabPage
+    Public ReadOnly Property get_TextTabPage() As System.Windows.Forms.TabPage
 
         Get
             Return Me.tpFont_Color

@@ -164,7 +164,7 @@ Public Class frmErrorDisplay
 
     End Sub
     Private Sub butOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butOK.Click, butOK2.Click
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 
@@ -175,7 +175,7 @@ Public Class frmErrorDisplay
         If bDisplaySendAsCancelOption = False Then
             SendErrorReport = True
         Else
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         End If
         Me.Close()
 

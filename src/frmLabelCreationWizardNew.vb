@@ -156,7 +156,7 @@ errorhandler:
         ' PopulateRecentDocuments is the only link between a link and its file.
         nameOfRecentDocumentToOpen = ToolTip1.GetToolTip(CType(sender, Control))
         ' The caller sees OK only after nameOfRecentDocumentToOpen is set.
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 End Class

@@ -8,7 +8,7 @@ On Error GoTo errorhandler
         ' sizing and the rounded region below use them as given.
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
         InitializeComponent()
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Exit Sub
 errorhandler:
         errorOut("frmLabelCreationWizardTemplate:New", False, True, 0, Nothing)
@@ -156,10 +156,10 @@ errorhandler:
         End Get
         Set(ByVal Value As Boolean)
             If Not Value Then
-                Me.FormBorderStyle = Windows.Forms.FormBorderStyle.FixedDialog
+                Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
 
             Else
-                Me.FormBorderStyle = Windows.Forms.FormBorderStyle.None
+                Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
             End If
 
             ' When the form is hidden, Load applies the sizing instead.
@@ -205,7 +205,7 @@ On Error GoTo errorhandler
         Me.Cursor = Cursors.WaitCursor
 
         If validateData() Then
-            Me.DialogResult = Windows.Forms.DialogResult.OK
+            Me.DialogResult = System.Windows.Forms.DialogResult.OK
             ' Lets the caller tell a completed step from Cancel or Escape, which set it to False.
             GoNext = True
             Me.Close()
@@ -219,7 +219,7 @@ errorhandler:
     Private Sub butFinish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 On Error GoTo errorhandler
         If validateData() Then
-            Me.DialogResult = Windows.Forms.DialogResult.Abort
+            Me.DialogResult = System.Windows.Forms.DialogResult.Abort
             GoNext = False
             Me.Close()
 
@@ -232,7 +232,7 @@ errorhandler:
 
     Private Sub butCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCancel.Click
 On Error GoTo errorhandler
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         GoNext = False
         Me.Close()
         Exit Sub
@@ -245,7 +245,7 @@ errorhandler:
 On Error GoTo errorhandler
         ' KeyPreview is on, so Escape and F1 reach the form even when a child control has focus.
         If e.KeyValue = Keys.Escape Then
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             GoNext = False
             Me.Close()
     ElseIf e.KeyCode = Keys.F1 Then

@@ -128,7 +128,7 @@ choose_create_open_label:
             result = labelCreationWizard.ShowDialog
 
             ' Cancelling the wizard leaves the document window neither opened nor shown.
-            If result = Windows.Forms.DialogResult.Cancel Then
+            If result = System.Windows.Forms.DialogResult.Cancel Then
                 GoTo endFunction
             ElseIf labelCreationWizard.rbOpenExistingLabel.Checked = True Then
 

@@ -128,12 +128,12 @@ L0:
     End Sub
 
     Private Sub butCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCancel.Click
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
 
     Private Sub butOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butOK.Click
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         mPrintDocument.Dispose()
         ps.saveKnownPrinters()
         ps = Nothing
@@ -144,7 +144,7 @@ L0:
         On Error GoTo L0
         ' Escape closes the dialog like Cancel, without saving.
         If e.KeyValue = Keys.Escape Then
-            Me.DialogResult = Windows.Forms.DialogResult.Cancel
+            Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
             Me.Close()
             Exit Sub
         ElseIf e.KeyCode = Keys.F1 Then

@@ -6,13 +6,13 @@ Public Class frmRenderingOptions
     ''' </summary>
     Public SelectedRenderingMethod As RenderingTypes
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Me.DialogResult = Windows.Forms.DialogResult.OK
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         ' The setting is saved only here, so Cancel leaves the stored method unchanged.
         MidaDexApp.RenderingMethod_RegistryEvaluation = SelectedRenderingMethod
         Me.Close()
     End Sub
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        Me.DialogResult = Windows.Forms.DialogResult.Cancel
+        Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
     Private Sub updateTextBoxDescription()

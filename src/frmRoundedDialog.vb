@@ -9,7 +9,7 @@ Public Class frmRoundedDialog
 
     ' Escape replaces this with Cancel; the close button and a plain Close() leave this value as
     ' set here.
-    Me.DialogResult = Windows.Forms.DialogResult.OK
+    Me.DialogResult = System.Windows.Forms.DialogResult.OK
 
     Exit Sub
 eh:
@@ -165,12 +165,12 @@ eh:
   Protected Overrides Sub OnKeyUp(ByVal e As System.Windows.Forms.KeyEventArgs)
     On Error GoTo eh
     ' -- check if the key = esc and set the Messageboxresults as Cancel
-    If e.KeyValue = Windows.Forms.Keys.Escape Then
+    If e.KeyValue = System.Windows.Forms.Keys.Escape Then
       ' KeyPreview is on, so Escape reaches the form even while a child control has focus.
       Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
       Me.Close()
       ' -- check if the key is F1 and then open the Help-file
-    ElseIf e.KeyCode = Windows.Forms.Keys.F1 Then
+    ElseIf e.KeyCode = System.Windows.Forms.Keys.F1 Then
       HelpFile.Open()
     End If
     Exit Sub
@@ -209,7 +209,7 @@ eh:
     canStretchBottom = False
     ' Screen coordinates are used because client coordinates would shift as the form itself moves
     ' under the cursor.
-    grabPosition = Windows.Forms.Cursor.Position
+    grabPosition = System.Windows.Forms.Cursor.Position
     originalFrmLocation = Me.Location
     If _isStrechable = True Then
       ' The 7 px bottom-right corner square is tested first so it wins over the 4 px bottom and
@@ -217,18 +217,18 @@ eh:
       If e.Location.Y > Me.Height - 7 And e.Location.X > Me.Width - 7 Then
         canStretchRight = True
         canStretchBottom = True
-        Me.Cursor = Windows.Forms.Cursors.SizeNWSE
+        Me.Cursor = System.Windows.Forms.Cursors.SizeNWSE
       ElseIf e.Location.Y > Me.Height - 4 Then
         canStretchBottom = True
-        Me.Cursor = Windows.Forms.Cursors.SizeNS
+        Me.Cursor = System.Windows.Forms.Cursors.SizeNS
       ElseIf e.Location.X > Me.Width - 4 Then
         canStretchRight = True
-        Me.Cursor = Windows.Forms.Cursors.SizeWE
+        Me.Cursor = System.Windows.Forms.Cursors.SizeWE
       Else
-        Me.Cursor = Windows.Forms.Cursors.Hand
+        Me.Cursor = System.Windows.Forms.Cursors.Hand
       End If
     Else
-      Me.Cursor = Windows.Forms.Cursors.Hand
+      Me.Cursor = System.Windows.Forms.Cursors.Hand
     End If
   End Sub
 
@@ -236,7 +236,7 @@ eh:
     dragging = False
     canStretchRight = False
     canStretchBottom = False
-    Me.Cursor = Windows.Forms.Cursors.Default
+    Me.Cursor = System.Windows.Forms.Cursors.Default
   End Sub
 
   Private Sub frmRoundedDialog_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove, pbIcon.MouseMove, lblName.MouseMove
@@ -246,31 +246,31 @@ eh:
       If canStretchBottom = True And canStretchRight = True Then
         ' For example, a cursor 5 px right and 2 px down of grabPosition grows the form by 5 x 2
         ' before grabPosition catches up.
-        Me.Size = New Size(Me.Width + Windows.Forms.Cursor.Position.X - grabPosition.X, Me.Height + Windows.Forms.Cursor.Position.Y - grabPosition.Y)
-        grabPosition.X = Windows.Forms.Cursor.Position.X 'use to remember where on form the mouse grabbed (pe: left up corner)
-        grabPosition.Y = Windows.Forms.Cursor.Position.Y
+        Me.Size = New Size(Me.Width + System.Windows.Forms.Cursor.Position.X - grabPosition.X, Me.Height + System.Windows.Forms.Cursor.Position.Y - grabPosition.Y)
+        grabPosition.X = System.Windows.Forms.Cursor.Position.X 'use to remember where on form the mouse grabbed (pe: left up corner)
+        grabPosition.Y = System.Windows.Forms.Cursor.Position.Y
       ElseIf canStretchBottom = True Then
-        Me.Size = New Size(Me.Width, Me.Height + Windows.Forms.Cursor.Position.Y - grabPosition.Y)
-        grabPosition.Y = Windows.Forms.Cursor.Position.Y
+        Me.Size = New Size(Me.Width, Me.Height + System.Windows.Forms.Cursor.Position.Y - grabPosition.Y)
+        grabPosition.Y = System.Windows.Forms.Cursor.Position.Y
       ElseIf canStretchRight = True Then
-        Me.Size = New Size(Me.Width + Windows.Forms.Cursor.Position.X - grabPosition.X, Me.Height)
-        grabPosition.X = Windows.Forms.Cursor.Position.X
+        Me.Size = New Size(Me.Width + System.Windows.Forms.Cursor.Position.X - grabPosition.X, Me.Height)
+        grabPosition.X = System.Windows.Forms.Cursor.Position.X
       Else
         'if can't stretch, it can be moved 
-        Me.Location = New Point(originalFrmLocation.X + Windows.Forms.Cursor.Position.X - grabPosition.X, originalFrmLocation.Y + Windows.Forms.Cursor.Position.Y - grabPosition.Y)
+        Me.Location = New Point(originalFrmLocation.X + System.Windows.Forms.Cursor.Position.X - grabPosition.X, originalFrmLocation.Y + System.Windows.Forms.Cursor.Position.Y - grabPosition.Y)
       End If
     Else
       ' Hover cursors are only changed when stretching is enabled, so a fixed dialog keeps its
       ' normal cursor.
       If _isStrechable = True Then
         If e.Location.Y > Me.Height - 7 And e.Location.X > Me.Width - 7 Then
-          Me.Cursor = Windows.Forms.Cursors.SizeNWSE
+          Me.Cursor = System.Windows.Forms.Cursors.SizeNWSE
         ElseIf e.Location.Y > Me.Height - 4 Then
-          Me.Cursor = Windows.Forms.Cursors.SizeNS
+          Me.Cursor = System.Windows.Forms.Cursors.SizeNS
         ElseIf e.Location.X > Me.Width - 4 Then
-          Me.Cursor = Windows.Forms.Cursors.SizeWE
+          Me.Cursor = System.Windows.Forms.Cursors.SizeWE
         Else
-          Me.Cursor = Windows.Forms.Cursors.Default
+          Me.Cursor = System.Windows.Forms.Cursors.Default
         End If
       End If
     End If

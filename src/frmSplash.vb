@@ -66,4 +66,11 @@ pageError:
             g.Dispose()
         End If
     End Sub
+
+    ''' <summary>Clips the window to the ellipse that Paint outlines.</summary>
+    Private Sub MAKE_Rounded()
+        grphPath = New System.Drawing.Drawing2D.GraphicsPath()
+        grphPath.AddEllipse(New Rectangle(0, 0, Me.Width, Me.Height))
+        Me.Region = New Region(grphPath)
+    End Sub
 End Class

@@ -83,7 +83,7 @@ Public Class precisionNumber
     End Function
 
     'Add the number pn to the current number (without having to convert it to a float)
-    Public Function op_Add(ByVal pn As precisionNumber) As precisionNumber
+    Public Shared Operator +(ByVal augend As precisionNumber, ByVal pn As precisionNumber) As precisionNumber
         'Get the integer and fraction values of the numbers to add
         Dim PW1 As String, PW2 As String, F1 As String, F2 As String, WHN1 As String, WNH2 As String, tmp As String, tmp2 As String, paddedNumber As String
         Dim FracPlaces As Integer
@@ -101,11 +101,11 @@ Public Class precisionNumber
         'The number with fewer fraction digits gets trailing zeros so that both have the same number of fraction digits.
         'The whole numbers are then added and the decimal separator is put back.
         'Convert number 1 to numbers that can be added
-        WHN1 = Me.int
+        WHN1 = augend.int
         ' WNH2 carries this number's sign and tmp carries pn's sign. WHN1/F1 and PW1/PW2 end up as
         ' unsigned whole and fraction digits.
-        F1 = Me.fraction
-        If Not Me.isPositive Then
+        F1 = augend.fraction
+        If Not augend.isPositive Then
             WNH2 = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign
             ' The fraction part never carries the sign after normalisation, but the guard keeps
             ' the strip harmless.
@@ -131,7 +131,7 @@ Public Class precisionNumber
 
         Dim i, z As Integer
         'Add zeros to the number that has fewer fraction digits so that both numbers have the same number of fraction digits
-        i = Len(pn.fraction) - Len(Me.fraction)
+        i = Len(pn.fraction) - Len(augend.fraction)
         ' F2 takes the operand with more fraction digits unchanged. paddedNumber takes the other
         ' one, to be padded with zeros.
         If i >= 0 Then
@@ -151,7 +151,7 @@ Public Class precisionNumber
 
         ' Example: -1.25 + 3.5 joins as "-125" and "35"+"0"="350". The digit sum gives "225", and
         ' the separator put back two places from the right gives "2.25".
-        tmp2 = Me.sumWholeNumbers(paddedNumber, F2)
+        tmp2 = augend.sumWholeNumbers(paddedNumber, F2)
 
         'Put the decimal separator back in front of the fraction digits
         tmp2 = Left(tmp2, Len(tmp2) - FracPlaces) & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Right(tmp2, FracPlaces)
@@ -159,7 +159,7 @@ Public Class precisionNumber
         'Return the sum of the numbers as a string (So we dont lose any precision)
         Return New precisionNumber(tmp2)
 
-    End Function
+    End Operator
     ''' <summary>
     ''' Adds two signed whole-number strings digit by digit. Equal signs add magnitudes; differing
     ''' signs subtract the smaller magnitude from the larger. Leading zeros such as "001" are left

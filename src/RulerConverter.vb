@@ -1,13 +1,13 @@
 Option Explicit On
 Option Strict On
 
-Public Class UnitConverter
+Public Module RulerConverter
     ''' <summary>
     ''' 72 points per inch divided by 2.54 cm per inch.
     ''' </summary>
     Public Const CMtoPoints_ConversionFactor As Single = 28.346457
 
-    Public Shared ReadOnly Property UnitsName(ByVal units As supportedUnits) As String
+    Public ReadOnly Property UnitsName(ByVal units As supportedUnits) As String
         Get
             Select Case units
                 Case supportedUnits.inch
@@ -23,7 +23,7 @@ Public Class UnitConverter
         End Get
     End Property
 
-    Public Shared Function PointsToUnits(ByVal value As Single, ByVal units As supportedUnits) As Single
+    Public Function PointsToUnits(ByVal value As Single, ByVal units As supportedUnits) As Single
         On Error GoTo ErrorHandler
         Select Case units
             Case supportedUnits.inch
@@ -44,7 +44,7 @@ ErrorHandler:
         ' Errors are reported through errorOut, and the function returns 0.
         errorOut("RulerConverter:PointsToUnits", False, True, 0, Nothing)
     End Function
-    Public Shared Function UnitsToPoints(ByVal value As Single, ByVal units As supportedUnits) As Single
+    Public Function UnitsToPoints(ByVal value As Single, ByVal units As supportedUnits) As Single
         On Error GoTo ErrorHandler
         Select Case units
             Case supportedUnits.inch
@@ -60,4 +60,28 @@ ErrorHandler:
 ErrorHandler:
         errorOut("RulerConverter:UnitsToPoints", False, True, 0, Nothing)
     End Function
-End Class
+    Public Function PointsToUnitsDbl(ByVal value As Double, ByVal units As supportedUnits) As Double
+        Select Case units
+            Case supportedUnits.inch
+                Return value / 72
+            Case supportedUnits.cm
+                Return value / CMtoPoints_ConversionFactor
+            Case supportedUnits.display
+                Return value * 75 / 72
+            Case Else
+                MsgBox("Units Error - unsupported units type")
+        End Select
+    End Function
+    Public Function UnitsToPointsDbl(ByVal value As Double, ByVal units As supportedUnits) As Double
+        Select Case units
+            Case supportedUnits.inch
+                Return value * 72
+            Case supportedUnits.cm
+                Return value * CMtoPoints_ConversionFactor
+            Case supportedUnits.display
+                Return value * 72 / 75
+            Case Else
+                MsgBox("Units Error - unsupported units type")
+        End Select
+    End Function
+End Module

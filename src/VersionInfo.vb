@@ -1,0 +1,3 @@
+Public Class VersionInfo
+    Public Shared ReadOnly name As String = "MidaDex"
+End Class

@@ -191,7 +191,7 @@ errorCondition:
         ' given.
         tmpString = Trim(tmpString)
         ' Only a warning; the designer still starts without printing services.
-        If Not isSpoolerRuning() Then
+        If Not WMIFunctions.isSpoolerRuning() Then
             MsgBox("Either the 'Window Management Instrumentation' service or the 'Print Spooler' service is not running." & vbNewLine & "Please start these services to enable printing capabilities.", vbCritical)
         End If
 

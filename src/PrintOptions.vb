@@ -370,7 +370,7 @@ keepGoing:
             setPrinterPageSize = False
         Else 'This paper will not fit in the current printer - should we use the specified paper - report error? 
             Select Case frmBut1But2But3Box.YesNoAlwaysBox("Warning: " & p.PrinterName & " can not fit the specified paper type - " & labelPaperSize.PaperName & "." & vbCr & _
-                                    "The max paper width the printer can support is " & CStr(tempPrinterSpecs.PrintableAreaWidth \ 10 / 100) & " in." & vbCr & _
+                                    "The max paper width the printer can support is " & CStr((tempPrinterSpecs.PrintableAreaWidth \ 10) / 100) & " in." & vbCr & _
                                     "Would you like to continue anyway?", "")
                 Case frmBut1But2But3Box.But1But2But3Results.None, frmBut1But2But3Box.But1But2But3Results.But2
                     setPrinterPageSize = False

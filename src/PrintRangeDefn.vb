@@ -84,8 +84,8 @@ Public Class PrintRangeDefn
 
             Dim objectIndex As Integer
             For objectIndex = 1 To getCanvas.ExternalDataSet.AllLinkedData.Count
-                If (getCanvas.Item(objectIndex).linkedDataTable IsNot Nothing) AndAlso getCanvas.Item(objectIndex).linkedDataTable.Rows.Count > currentMaxSize Then
-                    currentMaxSize = getCanvas.Item(objectIndex).linkedDataTable.Rows.Count
+                If (getCanvas(objectIndex).linkedDataTable IsNot Nothing) AndAlso getCanvas(objectIndex).linkedDataTable.Rows.Count > currentMaxSize Then
+                    currentMaxSize = getCanvas(objectIndex).linkedDataTable.Rows.Count
                 End If
             Next
 

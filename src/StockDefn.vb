@@ -368,7 +368,7 @@ errorTrap:
     Dim mPrintOptions As PrintOptions
 
 
-    Public ReadOnly Property NodeName() As String
+    Public ReadOnly Property NodeName() As String Implements Iblueprint.NodeName
         Get
             Return mNodeName
         End Get

@@ -214,9 +214,9 @@ errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:populateLabelStoc
         If cmboLabelProducts.SelectedIndex = -1 And cmboLabelProducts.Items.Count > 1 Then cmboLabelProducts.SelectedIndex = 1
         ' No label is selected yet at this point, so the info group box starts hidden.
         showPreviewDetails()
-        alignLabelLeftWithControl(lblLabelNumber, lstLabelNames)
+        MidaDexApp.alignLabelLeftWithControl(lblLabelNumber, lstLabelNames)
         lblManufacturer.Left = lblLabelNumber.Left
-        alignControlRightOfLabel(cmboLabelProducts, lblLabelNumber)
+        MidaDexApp.alignControlRightOfLabel(cmboLabelProducts, lblLabelNumber)
         ' Stretches the combo so its right edge lines up with the group box. For example, with box
         ' left 240 and width 229, the right edge is 469. A combo left of 154 then gives a width of
         ' 315.

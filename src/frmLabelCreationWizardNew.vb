@@ -123,13 +123,13 @@ errorhandler:
     Public nameOfRecentDocumentToOpen As String
 
     Private Sub frmLabelCreationWizardNew_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        alignLabelRightOfControl(lblCreateNewLabel, rbCreateNewLabel)
-        alignLabelRightOfControl(lblOpenAnExistingLabel, rbOpenExistingLabel)
-        alignControlLeftWithLabel(LinkLabel1, lblOpenAnExistingLabel)
-        alignControlLeftWithLabel(LinkLabel2, lblOpenAnExistingLabel)
-        alignControlLeftWithLabel(LinkLabel3, lblOpenAnExistingLabel)
-        alignControlLeftWithLabel(LinkLabel4, lblOpenAnExistingLabel)
-        alignControlLeftWithLabel(LinkLabel5, lblOpenAnExistingLabel)
+        MidaDexApp.alignLabelRightOfControl(lblCreateNewLabel, rbCreateNewLabel)
+        MidaDexApp.alignLabelRightOfControl(lblOpenAnExistingLabel, rbOpenExistingLabel)
+        MidaDexApp.alignControlLeftWithLabel(LinkLabel1, lblOpenAnExistingLabel)
+        MidaDexApp.alignControlLeftWithLabel(LinkLabel2, lblOpenAnExistingLabel)
+        MidaDexApp.alignControlLeftWithLabel(LinkLabel3, lblOpenAnExistingLabel)
+        MidaDexApp.alignControlLeftWithLabel(LinkLabel4, lblOpenAnExistingLabel)
+        MidaDexApp.alignControlLeftWithLabel(LinkLabel5, lblOpenAnExistingLabel)
 
         Me.Visible() = True
     End Sub

@@ -57,7 +57,7 @@ Catch_Exception:
 
             Me.bAllDesignChangesSaved = True
             Me.DesignSpace1.DDCanvas1.LabelFields.resetChangedFlag()
-            makeRecentDocument(Me.DesignSpace1.Filename)
+            RecentFiles.makeRecentDocument(Me.DesignSpace1.Filename)
             Return True
         End If
         Return False
@@ -69,7 +69,7 @@ Catch_Exception:
             Me.Text = Me.DesignSpace1.shortFileName
             Me.bAllDesignChangesSaved = True
             Me.DesignSpace1.DDCanvas1.LabelFields.resetChangedFlag()
-            makeRecentDocument(Me.DesignSpace1.Filename)
+            RecentFiles.makeRecentDocument(Me.DesignSpace1.Filename)
             Return True
         End If
         Return False
@@ -82,7 +82,7 @@ Catch_Exception:
         If Me.DesignSpace1.Filename <> "" Then
             Me.Text = Me.DesignSpace1.shortFileName
             Me.Cursor = Cursors.Default
-            makeRecentDocument(Me.DesignSpace1.Filename)
+            RecentFiles.makeRecentDocument(Me.DesignSpace1.Filename)
             Return True
         Else
             Me.Cursor = Cursors.Default
@@ -112,7 +112,7 @@ Catch_Exception:
             Me.Text = Me.DesignSpace1.shortFileName
             Me.Cursor = Cursors.Default
             locationWhenErrorOccurred = "5"
-            makeRecentDocument(Me.DesignSpace1.Filename)
+            RecentFiles.makeRecentDocument(Me.DesignSpace1.Filename)
             Return True
         Else
             Me.Cursor = Cursors.Default
@@ -126,7 +126,7 @@ Catch_Exception:
 
     Private Sub frmMidaDexDocument_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo Catch_Exception
-        alignControlRightOfLabel(nudCurrentLabelNumber, lblLabelNumber)
+        MidaDexApp.alignControlRightOfLabel(nudCurrentLabelNumber, lblLabelNumber)
         ' Needs an MDI parent; without one this line fails, errorOut runs and the window number is
         ' not taken.
         Me.Icon = Me.MdiParent.Icon

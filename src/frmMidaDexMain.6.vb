@@ -715,7 +715,7 @@ ErrHand:
                     ' indexing is one-based here. Edit appears as soon as one embedded item is
                     ' found.
                     For l = 1 To .ExternalDataSet.AllLinkedData.Count
-                        If .ExternalDataSet.Item(l).ExternalDataType = LinkedData.ExternalDataTypes.Embedded Then
+                        If .ExternalDataSet(l).ExternalDataType = LinkedData.ExternalDataTypes.Embedded Then
                             miToolsDataSetsEditDataSet.Visible = True
                             ribButDataSetsEdit.Visible = True
                             Exit For
@@ -734,7 +734,7 @@ ErrHand:
                 ElseIf .ExternalDataSet.AllLinkedData.Count = 0 Then
                     miToolsDataSetsManageDataSets.Visible = False
                     ribButDataSetsManage.Visible = False
-                ElseIf .ExternalDataSet.Item(1).linkedDataTable Is Nothing Then
+                ElseIf .ExternalDataSet(1).linkedDataTable Is Nothing Then
                     miToolsDataSetsManageDataSets.Visible = False
                     ribButDataSetsManage.Visible = False
                     miToolsDataSetsEditDataSet.Visible = False

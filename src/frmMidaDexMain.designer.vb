@@ -3,6 +3,10 @@ Partial Public Class frmMidaDexMain
 
 #Region " Required Designer variables. "
 
+    Private components As System.ComponentModel.IContainer
+    Private Const WM_SETREDRAW As Integer = &HB
+    Private Declare Auto Function SendMessage Lib "user32.dll" (ByVal hWnd As IntPtr, ByVal msg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
+
     Friend WithEvents ribButWindowTileVertically As System.Windows.Forms.RibbonButton
     Friend WithEvents ribPannelWindowOpenDocs As System.Windows.Forms.RibbonPanel
     Friend WithEvents ribWindowcmboDocuments As System.Windows.Forms.RibbonComboBox

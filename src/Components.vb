@@ -178,7 +178,7 @@ errorCondition:
                 Else
                     usage(DebugUsage())
                 End If
-            ElseIf Left(CmdArgs(i), 1) = "/" Then
+            ElseIf Left(CmdArgs(i), 1) = "/" And Not IO.File.Exists(CmdArgs(i)) Then
                 usage(CmdArgs(i) & " - unknown")
             Else
                 ' Joins every non-switch argument with single spaces, so an unquoted path such as

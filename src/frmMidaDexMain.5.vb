@@ -154,7 +154,7 @@ ErrorMsg:
         Debugger.errorOut("frmMidaDexMain:miFileSave_Click", False, True, 0, Nothing)
     End Sub
 
-    Private Sub miFileSaveAs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miFileSaveAs.Click, ribOrbMenuItemSaveAs.Click
+    Private Sub miFileSaveAs_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles miFileSaveAs.Click, ribOrbMenuItemSaveAs.Click, ribButQuickAccessSaveAs.Click
         On Error GoTo ErrorMsg
         If Me.ActiveMdiChild Is Nothing Then Exit Sub
         If TypeOf Me.ActiveMdiChild Is frmMidaDexDocument Then

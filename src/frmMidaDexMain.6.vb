@@ -632,7 +632,7 @@ ErrHand:
 #End Region
 
 #Region "Show Grid Lines"
-    Private Sub miViewShowGridLines_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miViewShowGridLines.Click, ribCbShowGridLines.Click, ribCbShowGridLines.CheckBoxCheckChanged
+    Private Sub miViewShowGridLines_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miViewShowGridLines.Click, ribCbShowGridLines.Click
         On Error GoTo ErrHand
         If Me.ActiveMdiChild Is Nothing Then Exit Sub
         If TypeOf Me.ActiveMdiChild Is frmMidaDexDocument Then

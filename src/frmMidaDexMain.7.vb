@@ -390,7 +390,7 @@ errorhandler:
         Debugger.errorOut("frmMidaDexMain:updateDB_RefreshIcon")
     End Sub
 
-    Private Sub toolbarDBRefesh()
+    Private Sub toolbarDBRefesh() Handles ribButDataSetsSync.Click
         On Error GoTo errorhandler
         If ActiveMdiChild Is Nothing Then Exit Sub
         If Not TypeOf ActiveMdiChild Is frmMidaDexDocument Then Exit Sub

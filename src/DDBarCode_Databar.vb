@@ -8,6 +8,13 @@ Imports System.ComponentModel
 Public Class DDBarCode_Databar
     Dim mBarcodeTextMargins As Single 'All text settings use text margins...this does not
     Private propertyWindow_DDSubComponent As frmDDBarCode_Databar
+    ''' <summary>
+    ''' Indexes into the 1-based linked values: the data to encode and the composite data.
+    ''' </summary>
+    Public Enum LinkedDataValuesReferences
+        DataSource = 1
+        CompositeData = 2
+    End Enum
 
     ReadOnly Property Barcode() As Databar
         Get

@@ -281,7 +281,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
         Try
 
             'Do not draw if there is no string data to encode
-            If bluePrint(1) = "NULL" Then Exit Sub
+            If Value(1) = "NULL" Then Exit Sub
 
             Dim oldPageUnit As GraphicsUnit = g.PageUnit
             ' In pixel units the offsets are already device pixels and are used as they are.
@@ -362,7 +362,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
 
             'draw the QR code symbol (which is the independent EMF)
             lineOfCode = "If Me.Value = ""NULL"" Or skipImage = False Then"
-            If Not (Me.bluePrint(1) = "NULL") And Not (smallEMF) Then
+            If Not (Me.Value(1) = "NULL") And Not (smallEMF) Then
                 'draw the symbol
                 lineOfCode = "metaGraphics.DrawImage(Barcode1.IndependentEMF , 0, 0, componentWidth, componentHeight)"
                 g.DrawImage(Barcode1.IndependentEMF, 0, 0, Me.componentWidth, Me.componentHeight)
@@ -397,8 +397,8 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
         Dim myRotation As MidaDex.Windows.Forms.QRCodeBarcode.RotationAngles
         Try
             ' DataToEncode is synchronised first so that the checks below see the current data.
-            If Barcode1.DataToEncode <> Me.bluePrint(1) Then
-                Barcode1.DataToEncode() = Me.bluePrint(1)
+            If Barcode1.DataToEncode <> Me.Value(1) Then
+                Barcode1.DataToEncode() = Me.Value(1)
             End If
 
             'making sure that the emf was created when the Barcode1.DataToEncode changed
@@ -409,7 +409,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
                 'there was an error trying to build the QR code, so skip it
             End If
 
-            If Me.bluePrint(1) = "NULL" Then
+            If Me.Value(1) = "NULL" Then
                 stopPaint = True
                 ' Already blank, so the existing metafile is kept as valid.
                 If doNotDrawMe = True Then
@@ -426,7 +426,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
                     doNotDrawMe = False
                     Barcode1.RotationAngle() = Barcode1.RotationAngle
                     'The Barcode1.DataToEncode is different now
-                    Barcode1.DataToEncode() = Me.bluePrint(1)
+                    Barcode1.DataToEncode() = Me.Value(1)
                     metaFileValid = False
                     'Update the Picture before drawing anything on the label
                     updateMetaFile()
@@ -457,9 +457,9 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
             ' Painting is held off while the symbol, the size and the metafile are rebuilt.
             stopPaint = True
 
-            If mMetaFile Is Nothing Or metaFileValid = False Or (Barcode1.DataToEncode <> Me.bluePrint(1)) Then
-                If Barcode1.DataToEncode <> Me.bluePrint(1) Then
-                    Barcode1.DataToEncode() = Me.bluePrint(1)
+            If mMetaFile Is Nothing Or metaFileValid = False Or (Barcode1.DataToEncode <> Me.Value(1)) Then
+                If Barcode1.DataToEncode <> Me.Value(1) Then
+                    Barcode1.DataToEncode() = Me.Value(1)
                 End If
 
                 ' This maps the label's rotation onto the barcode control's own rotation

@@ -389,10 +389,10 @@ Public Class DDBarcode_Linear
     ''' </summary>
     Public Sub pullAllValuesFromSourceControl()
         With Barcode1
-            BarHeight = UnitsToPoints(.BarHeightCM, supportedUnits.cm)
-            BarcodeTopMargin = UnitsToPoints(.TopMarginCM, supportedUnits.cm)
-            BarcodeLeftMargin = UnitsToPoints(.LeftMarginCM, supportedUnits.cm)
-            BarXDimension = UnitsToPoints(.XDimensionCM, supportedUnits.cm)
+            BarHeight = RulerConverter.UnitsToPoints(.BarHeightCM, supportedUnits.cm)
+            BarcodeTopMargin = RulerConverter.UnitsToPoints(.TopMarginCM, supportedUnits.cm)
+            BarcodeLeftMargin = RulerConverter.UnitsToPoints(.LeftMarginCM, supportedUnits.cm)
+            BarXDimension = RulerConverter.UnitsToPoints(.XDimensionCM, supportedUnits.cm)
             BarRatioNarrowtoWide = .NarrowToWideRatio
             Barcode1.Resolution = .Resolution
 
@@ -408,7 +408,7 @@ Public Class DDBarcode_Linear
             BarcodeFontName = .Font.Name
             BarcodeFontSize = .Font.Size
             BarcodeTextLocation = .ShowTextLocation
-            BarcodeTextMargins = UnitsToPoints(.TextMarginCM, supportedUnits.cm)
+            BarcodeTextMargins = RulerConverter.UnitsToPoints(.TextMarginCM, supportedUnits.cm)
             BarcodeTextVisible = .ShowText
         End With
     End Sub
@@ -693,14 +693,14 @@ errorout:
                 g.PageUnit = GraphicsUnit.Pixel
                 ' Points are converted to inches, then to device pixels. Example: 72 pt at 300 DPI
                 ' is 1 in, which is 300 px.
-                xOffset = PointsToUnits(xOffset, supportedUnits.inch) * g.DpiX
-                yOffset = PointsToUnits(yOffset, supportedUnits.inch) * g.DpiY
+                xOffset = RulerConverter.PointsToUnits(xOffset, supportedUnits.inch) * g.DpiX
+                yOffset = RulerConverter.PointsToUnits(yOffset, supportedUnits.inch) * g.DpiY
             ElseIf g.PageUnit = GraphicsUnit.Display Then
                 g.PageUnit = GraphicsUnit.Pixel
                 ' Display units are converted to points first, then follow the same inch-to-pixel
                 ' path.
-                xOffset = PointsToUnits(UnitsToPoints(xOffset, supportedUnits.display), supportedUnits.inch) * g.DpiX
-                yOffset = PointsToUnits(UnitsToPoints(yOffset, supportedUnits.display), supportedUnits.inch) * g.DpiY
+                xOffset = RulerConverter.PointsToUnits(RulerConverter.UnitsToPoints(xOffset, supportedUnits.display), supportedUnits.inch) * g.DpiX
+                yOffset = RulerConverter.PointsToUnits(RulerConverter.UnitsToPoints(yOffset, supportedUnits.display), supportedUnits.inch) * g.DpiY
             Else
                 ' Other page units show a message and draw nothing.
                 MsgBox("Error: drawSelf does not support grapics with pageUnits of type: " & g.PageUnit)
@@ -870,8 +870,8 @@ errorout:
                 Dim newGraphics As Graphics = Me.CreateGraphics()
                 ' Picture size in printer pixels divided by the printer DPI gives inches, then
                 ' points. Example: 600 px at 300 DPI is 2 in, which is 144 pt.
-                Dim newWidth As Single = UnitsToPoints(Barcode1.Picture.Width / Barcode1.ResolutionCustomDPI, supportedUnits.inch)
-                Dim newHeight As Single = UnitsToPoints(Barcode1.Picture.Height / Barcode1.ResolutionCustomDPI, supportedUnits.inch)
+                Dim newWidth As Single = RulerConverter.UnitsToPoints(Barcode1.Picture.Width / Barcode1.ResolutionCustomDPI, supportedUnits.inch)
+                Dim newHeight As Single = RulerConverter.UnitsToPoints(Barcode1.Picture.Height / Barcode1.ResolutionCustomDPI, supportedUnits.inch)
                 newGraphics.Dispose()
 
                 ' The component is sized exactly to the rendered picture so the metafile draws it

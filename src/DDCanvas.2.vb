@@ -310,15 +310,15 @@ Partial Public Class DDCanvas
         ddNode.Attributes.Append(attr)
         ' Child calls receive ddNode, so parentNode is untouched until the final append; a failure
         ' part-way leaves it unchanged.
-        ddNode.AppendChild(MyBase.get_bluePrint(ddNode))
+        ddNode.AppendChild(MyBase.bluePrint(ddNode))
 
         If includingSubComponents Then
-            labelFieldsNode = Me.LabelFields.get_bluePrint(ddNode, True, "")
+            labelFieldsNode = Me.LabelFields.bluePrint(ddNode, True, "")
 
             ' Components are written in layeredDDComponents order.
             For Each cDDC As DDComponent In layeredDDComponents
 
-                ddSubComponentNode = cDDC.DdSubComponent1.get_bluePrint(ddNode, includingSubComponents, saveLocation)
+                ddSubComponentNode = cDDC.DdSubComponent1.bluePrint(ddNode, includingSubComponents, saveLocation)
 
             Next
 
@@ -330,6 +330,43 @@ Partial Public Class DDCanvas
 
 L0:         Debugger.errorOut("DDCanvas:bluePrint", False, True, 0, Nothing)
     End Function
+
+    ''' <summary>
+    ''' Reads back what get_bluePrint writes. A pasted Canvas holds only items, so the label's own
+    ''' attributes are applied only when present. Items are added without clearing the selection,
+    ''' so all those just added stay selected.
+    ''' </summary>
+    Public Overrides WriteOnly Property bluePrint() As System.Xml.XmlNode
+        Set(ByVal Value As System.Xml.XmlNode)
+            On Error GoTo L0
+            If UCase(Value.Name) = UCase(mNodeName) Then
+                Dim i As Integer
+                For i = 0 To Value.Attributes.Count - 1
+                    Select Case UCase(Value.Attributes(i).Name)
+                        Case UCase("LabelColor")
+                            labelColor = Color.FromArgb(CInt(Value.Attributes(i).Value))
+                        Case UCase("ShowGridLines")
+                            showGridLines = CBool(Value.Attributes(i).Value)
+                        Case Else
+                            MsgBox("Error: " & mNodeName & "-unknown attribute:" & Value.Attributes(i).Name)
+                    End Select
+                Next
+                For i = 0 To Value.ChildNodes.Count - 1
+                    If Value.ChildNodes(i).Name = MyBase.NodeName Then
+                        MyBase.bluePrint = Value.ChildNodes(i)
+                    ElseIf UCase(Value.ChildNodes(i).Name) = UCase(LabelFields.NodeName) Then
+                        LabelFields.blueprint = Value.ChildNodes(i)
+                    Else
+                        addItem(Value.ChildNodes(i), False)
+                    End If
+                Next
+            Else
+                MsgBox(mNodeName & " was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
+            End If
+            Exit Property
+L0:         Debugger.errorOut("DDCanvas:bluePrint", False, True, 0, Nothing)
+        End Set
+    End Property
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         ' Handles are not drawn while zooming; otherwise only the selected components get handles.

@@ -115,7 +115,7 @@ errorHandler:
 		On Error GoTo errorHandler
 		skipSelectedItems = False
 		For Each currentSelectedDDComponent In selectedDDComponents()
-			currentSubComp = currentSelectedDDComponent.stretchMode
+			skipSelectedItems = skipSelectedItems Or currentSelectedDDComponent.stretchMode
 		Next currentSelectedDDComponent
 
 		' The previous metafile is disposed before the new one is built. The ByRef argument then

@@ -80,14 +80,14 @@ Partial Public Class DDCanvas
                         Case actionTypes.canvasAddDDComponent
                             ' addItem pushed its own entry here too; pop it at once so the group
                             ' entry stays the newest.
-                            addItem(holderundoredoitem2.changeDefinition, True).componentID = holderundoredoitem2.componentID()
+                            addItem(holderundoredoitem2.changeDefinition, True).componentID = holderundoredoitem2.componentID
                             undoList.Remove(undoList.Count)
                             holderundoredoitem1.actionType = actionTypes.canvasAddDDComponent
                             holderundoredoitem1.changeDefinition = Item(holderundoredoitem1.componentID).DdSubComponent1.fullBluePrint(False)
                         Case actionTypes.canvasRemoveDDComponent
                             holderundoredoitem1.actionType = actionTypes.canvasRemoveDDComponent
                             holderundoredoitem1.actionType = holderundoredoitem2.actionType
-                            holderundoredoitem1.componentID = holderundoredoitem2.componentID()
+                            holderundoredoitem1.componentID = holderundoredoitem2.componentID
                             holderundoredoitem1.changeDefinition = Item(holderundoredoitem1.componentID).DdSubComponent1.fullBluePrint(False)
                             Item(holderundoredoitem2.componentID).deleteMe()
                         Case Else '(actionTypes.canvasChangeDDComponentState
@@ -226,7 +226,7 @@ ErrorHandler:
 
                     Select Case holderundoredoitem2.actionType
                         Case actionTypes.canvasRemoveDDComponent
-                            addItem(holderundoredoitem2.changeDefinition, True).componentID = holderundoredoitem2.componentID()
+                            addItem(holderundoredoitem2.changeDefinition, True).componentID = holderundoredoitem2.componentID
                             ' Pop the entry addItem just pushed, leaving undoList as it was before
                             ' this group.
                             undoList.Remove(undoList.Count)
@@ -235,7 +235,7 @@ ErrorHandler:
                         Case actionTypes.canvasAddDDComponent
                             holderundoredoitem1.actionType = actionTypes.canvasAddDDComponent
                             holderundoredoitem1.actionType = holderundoredoitem2.actionType
-                            holderundoredoitem1.componentID = holderundoredoitem2.componentID()
+                            holderundoredoitem1.componentID = holderundoredoitem2.componentID
                             holderundoredoitem1.changeDefinition = Item(holderundoredoitem1.componentID).DdSubComponent1.fullBluePrint(False)
                             Item(holderundoredoitem2.componentID).deleteMe()
                         Case Else '(actionTypes.canvasChangeDDComponentState

@@ -212,15 +212,15 @@ errorHandler:
             mImage.bluePrint = mblueprint
         Else
             ' A file is requested only when there is no blueprint and no image set yet.
-            If mImage(DDImage.propNames.PropImage) = "" Then
-                mImage(DDImage.propNames.PropImage) = frmDDImage.getImagePath(mImage)
+            If mImage.img(DDImage.propNames.PropImage) = "" Then
+                mImage.img(DDImage.propNames.PropImage) = frmDDImage.getImagePath(mImage)
             End If
             mImage.scaleOriginalDimensions()
         End If
 
         ' An empty image with a standard value type is removed, and Nothing is returned before any
         ' state is recorded.
-        If mImage(DDImage.propNames.PropImage) = "" And mImage.LinkedDataValues(DDImage.propNames.PropImage).valueType = linkedValueTypes.standard Then
+        If mImage.img(DDImage.propNames.PropImage) = "" And mImage.LinkedDataValues(DDImage.propNames.PropImage).valueType = linkedValueTypes.standard Then
             mImage.deleteMe()
             mImage.Dispose()
             mImage = Nothing
@@ -665,7 +665,7 @@ errorHandler:
                             ' Committing adds the scroll offsets back to the pending location.
                             ' Clearing the pending values afterwards stops the next drawing from
                             ' applying them again.
-                            mDDComponent.DdSubComponent1(False) = New DDSubComponent.LocationAndSize(New exactPoint(.locationToUpdateOnNextDrawing.x + Me.DesignSpaceParent.ScrollX_Offset_pts, .locationToUpdateOnNextDrawing.y + Me.DesignSpaceParent.ScrollY_Offset_pts), New exactSize(.sizeToUpdateOnNextDrawing.width, .sizeToUpdateOnNextDrawing.height))
+                            mDDComponent.DdSubComponent1.componentLocationAndSize(False) = New DDSubComponent.LocationAndSize(New exactPoint(.locationToUpdateOnNextDrawing.x + Me.DesignSpaceParent.ScrollX_Offset_pts, .locationToUpdateOnNextDrawing.y + Me.DesignSpaceParent.ScrollY_Offset_pts), New exactSize(.sizeToUpdateOnNextDrawing.width, .sizeToUpdateOnNextDrawing.height))
 
                             .locationToUpdateOnNextDrawing = Nothing
                             .sizeToUpdateOnNextDrawing = Nothing

@@ -78,7 +78,7 @@ Public Class DDImage
     Sub New()
         On Error GoTo errorH
         InitializeComponent()
-        Me(1) = ""
+        img(1) = ""
         Exit Sub
 errorH:
         errorOut("DDImage:New", False, True, 0, Nothing)
@@ -90,14 +90,14 @@ errorH:
     Sub New(ByVal mblueprint As XmlNode)
         On Error GoTo errorH
         InitializeComponent()
-        Me(1) = ""
+        img(1) = ""
         If mblueprint IsNot Nothing Then
             bluePrint = mblueprint
         End If
-        If Me(1) = "" Then
-            Me(1) = frmDDImage.getImagePath(Me)
+        If img(1) = "" Then
+            img(1) = frmDDImage.getImagePath(Me)
         End If
-        If Me(1) <> "" Then
+        If img(1) <> "" Then
             scaleOriginalDimensions()
         Else
             If Me.ParentDDComponent IsNot Nothing Then
@@ -124,13 +124,13 @@ errorH:
             tNode = bpDoc.CreateNode(XmlNodeType.Element, mNodeName, "")
             Dim tAtt As XmlAttribute
             tAtt = bpDoc.CreateAttribute("ImagePath")
-            tAtt.Value = Me(1)
+            tAtt.Value = img(1)
             tNode.Attributes.Append(tAtt)
 
             tAtt = bpDoc.CreateAttribute("Embedded")
             ' "And" evaluates both sides, so LinkedDataValues(1) is read even when there is no
             ' image.
-            If Me(False) IsNot Nothing And Me.LinkedDataValues(1).valueType = linkedValueTypes.standard Then
+            If img(False) IsNot Nothing And Me.LinkedDataValues(1).valueType = linkedValueTypes.standard Then
                 tAtt.Value = CStr(True)
             Else
                 tAtt.Value = CStr(False)
@@ -139,24 +139,24 @@ errorH:
 
             bpDoc = Nothing
 
-            If Me(False) IsNot Nothing Then
+            If img(False) IsNot Nothing Then
                 Dim ms As New MemoryStream
                 ' The save format comes from the last three characters of the path, not from
                 ' the image itself. For example "photo.JPEG" gives "peg" and saves as Jpeg,
                 ' and emf and wmf files are stored as Png.
-                Select Case LCase$(Microsoft.VisualBasic.Right(Me(1), 3))
+                Select Case LCase$(Microsoft.VisualBasic.Right(img(1), 3))
                     Case "jpg", "peg"
-                        Me(False).Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
+                        img(False).Save(ms, System.Drawing.Imaging.ImageFormat.Jpeg)
                     Case "gif"
-                        Me(False).Save(ms, System.Drawing.Imaging.ImageFormat.Gif)
+                        img(False).Save(ms, System.Drawing.Imaging.ImageFormat.Gif)
                     Case "ico", "con"
-                        Me(False).Save(ms, System.Drawing.Imaging.ImageFormat.Icon)
+                        img(False).Save(ms, System.Drawing.Imaging.ImageFormat.Icon)
                     Case "png", "emf", "wmf", "xif"
-                        Me(False).Save(ms, System.Drawing.Imaging.ImageFormat.Png)
+                        img(False).Save(ms, System.Drawing.Imaging.ImageFormat.Png)
                     Case "tif", "iff"
-                        Me(False).Save(ms, System.Drawing.Imaging.ImageFormat.Tiff)
+                        img(False).Save(ms, System.Drawing.Imaging.ImageFormat.Tiff)
                     Case Else
-                        Me(False).Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
+                        img(False).Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
                 End Select
                 tNode.InnerXml = Convert.ToBase64String(ms.GetBuffer)
             End If
@@ -170,10 +170,68 @@ errorH:
             errorOut("DDImage:bluePrint", False, True, 0, Nothing)
         End Get
     End Property
+    ''' <summary>
+    ''' Reads back what the getter writes. The embedded copy is used when the file at ImagePath
+    ''' cannot be read, and the image is then taken up without rescaling, as the saved size comes
+    ''' with the SubComponent.
+    ''' </summary>
+    Public Overrides WriteOnly Property bluePrint() As XmlNode
+        Set(ByVal Value As XmlNode)
+            On Error GoTo errorH
+            If UCase(Value.Name) = UCase(mNodeName) Then
+                Dim i As Integer
+                Dim imagePath As String = ""
+                Dim embedded As Boolean = False
+                For i = 0 To Value.Attributes.Count - 1
+                    Select Case UCase(Value.Attributes(i).Name)
+                        Case UCase("ImagePath")
+                            imagePath = Value.Attributes(i).Value
+                        Case UCase("Embedded")
+                            embedded = CBool(Value.Attributes(i).Value)
+                        Case Else
+                            MsgBox("Error: " & mNodeName & "-unknown attribute:" & Value.Attributes(i).Name)
+                    End Select
+                Next
+                For i = 0 To Value.ChildNodes.Count - 1
+                    If Value.ChildNodes(i).NodeType = XmlNodeType.Text Then
+                        If embedded And Not checkPictureOK(imagePath) Then
+                            mimg = Image.FromStream(New MemoryStream(Convert.FromBase64String(Value.ChildNodes(i).Value)))
+                            originalHeight = mimg.GetBounds(GraphicsUnit.Point).Height
+                            originalWidth = mimg.GetBounds(GraphicsUnit.Point).Width
+                        End If
+                    ElseIf Value.ChildNodes(i).Name = MyBase.NodeName Then
+                        MyBase.bluePrint = Value.ChildNodes(i)
+                    Else
+                        MsgBox(mNodeName & " was unable to parse " & Value.ChildNodes(i).OuterXml & " FOR " & Value.ChildNodes(i).Name & " NODE")
+                    End If
+                Next
+                Dim loadedImage As Image = Me.img(True)
+            Else
+                MsgBox(mNodeName & " was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
+            End If
+            Exit Property
+errorH:
+            errorOut("DDImage:bluePrint", False, True, 0, Nothing)
+        End Set
+    End Property
     Private originalHeight As Single
     Private originalWidth As Single
     Private mpictureLocation As String
     Private mimg As Image
+    Public Enum propNames
+        PropImage = 1
+    End Enum
+    ''' <summary>
+    ''' The image path, which is the linked value at this index.
+    ''' </summary>
+    Public Overloads Property img(ByVal index As Integer) As String
+        Get
+            Return Me.Value(index)
+        End Get
+        Set(ByVal Value As String)
+            Me.Value(index) = Value
+        End Set
+    End Property
     ''' <summary>
     ''' Reloads from disk only when the path in Me.img(1) differs from the last one seen. A
     ''' missing or empty path records that path, so it is not retried until the path changes.
@@ -242,7 +300,7 @@ errorH:
                 B_ComponentWidthInPixels = RulerConverter.PointsToUnits(Me.componentHeight, supportedUnits.inch) * g.DpiX
             End If
 
-            tBitmap = New Bitmap(B_ComponentWidthInPixels * Me.Zoom, B_ComponentHeightInPixels * Me.Zoom)
+            tBitmap = New Bitmap(CInt(B_ComponentWidthInPixels * Me.Zoom), CInt(B_ComponentHeightInPixels * Me.Zoom))
             Me.drawSelfZoomed(Graphics.FromImage(tBitmap), 0, 0)
             mBMP = tBitmap
         End If

@@ -55,6 +55,44 @@ ErrorHandler:
             Debugger.errorOut("DDLine:bluePrint", False, True, 0, Nothing)
         End Get
     End Property
+    ''' <summary>
+    ''' Reads back what the getter writes. The line angle is applied after the SubComponent child
+    ''' has placed and sized the line, because setting it puts the end handles on that box.
+    ''' </summary>
+    Public Overrides WriteOnly Property bluePrint() As System.Xml.XmlNode
+        Set(ByVal Value As System.Xml.XmlNode)
+            On Error GoTo ErrorHandler
+            If UCase(Value.Name) = UCase(mNodeName) Then
+                Dim i As Integer
+                Dim newLineAngle As Single = Me.mlineAngle
+                For i = 0 To Value.Attributes.Count - 1
+                    Select Case UCase(Value.Attributes(i).Name)
+                        Case UCase("LineColor")
+                            Me.lineColor = Color.FromArgb(CInt(Value.Attributes(i).Value))
+                        Case UCase("lineThickness")
+                            Me.lineThickness = Convert.ToSingle(Value.Attributes(i).Value, CI_US)
+                        Case UCase("LineAngle")
+                            newLineAngle = Convert.ToSingle(Value.Attributes(i).Value, CI_US)
+                        Case Else
+                            MsgBox("Error: " & mNodeName & "-unknown attribute:" & Value.Attributes(i).Name)
+                    End Select
+                Next
+                For i = 0 To Value.ChildNodes.Count - 1
+                    If Value.ChildNodes(i).Name = MyBase.NodeName Then
+                        MyBase.bluePrint = Value.ChildNodes(i)
+                    Else
+                        MsgBox(mNodeName & " was unable to parse " & Value.ChildNodes(i).OuterXml & " FOR " & Value.ChildNodes(i).Name & " NODE")
+                    End If
+                Next
+                Me.lineAngle = newLineAngle
+            Else
+                MsgBox(mNodeName & " was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
+            End If
+            Exit Property
+ErrorHandler:
+            Debugger.errorOut("DDLine:bluePrint", False, True, 0, Nothing)
+        End Set
+    End Property
 
     Public Overrides Sub drawSelf(ByVal g As Graphics, ByVal xOffset As Single, ByVal yOffset As Single, ByVal printing As Boolean)
         On Error GoTo ErrorHandler

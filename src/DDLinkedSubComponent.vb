@@ -406,6 +406,78 @@ errorHandler:
         End Get
     End Property
 
+    ''' <summary>
+    ''' Reads back what the getter writes: an attribute with the suffix "_n" belongs to value n,
+    ''' and a value past the current count is added first. The SubComponent child goes to the base.
+    ''' </summary>
+    Public Overrides WriteOnly Property bluePrint() As XmlNode
+        Set(ByVal Value As XmlNode)
+            On Error GoTo errorHandler
+            If UCase(Value.Name) = UCase(mNodeName) Then
+                Dim i As Integer
+                Dim n As Integer
+                Dim attributeName As String
+                For i = 0 To Value.Attributes.Count - 1
+                    attributeName = UCase(Value.Attributes(i).Name)
+                    n = 1
+                    If InStr(attributeName, "_") > 0 Then
+                        n = CInt(Mid(attributeName, InStrRev(attributeName, "_") + 1))
+                        attributeName = Strings.Left(attributeName, InStrRev(attributeName, "_") - 1)
+                    End If
+                    Do While n > mLinkedDataValue.Count
+                        mLinkedDataValue.Add(New LinkedDataValue(Me))
+                    Loop
+                    With LinkedDataValues(n)
+                        Select Case attributeName
+                            Case UCase("ValueType")
+                                .valueType = CType(CInt(Value.Attributes(i).Value), linkedValueTypes)
+                            Case UCase("AppendPrefix")
+                                .mAppendPrefix = Value.Attributes(i).Value
+                            Case UCase("AppendSuffix")
+                                .mAppendSuffix = Value.Attributes(i).Value
+                            Case UCase("StandardValue")
+                                .mStandardValue = Value.Attributes(i).Value
+                            Case UCase("FormulaValue")
+                                .mFormulaValue = Value.Attributes(i).Value
+                            Case UCase("FormulaValueStart")
+                                .mFormulaValueStart.Value = Value.Attributes(i).Value
+                            Case UCase("FormulaValueStep")
+                                .mFormulaValueStep.Value = Value.Attributes(i).Value
+                            Case UCase("LinkedValueColumn")
+                                .mLinkedValueColumn = CInt(Value.Attributes(i).Value)
+                            Case UCase("LinkedValueStart")
+                                .mLinkedValueStart = CInt(Value.Attributes(i).Value)
+                            Case UCase("LinkedValueLength")
+                                .mLinkedValueLength = CInt(Value.Attributes(i).Value)
+                            Case UCase("LinkedValueFullCell")
+                                .mLinkedValueFullCell = CBool(Value.Attributes(i).Value)
+                            Case UCase("TableKey")
+                                .tableKey = Value.Attributes(i).Value
+                            Case Else
+                                MsgBox("Error: " & mNodeName & "-unknown attribute:" & Value.Attributes(i).Name)
+                        End Select
+                    End With
+                Next
+                metaFileValid = False
+
+                For i = 0 To Value.ChildNodes.Count - 1
+                    If Value.ChildNodes(i).Name = MyBase.NodeName Then
+                        MyBase.bluePrint = Value.ChildNodes(i)
+                    Else
+                        MsgBox(mNodeName & " was unable to parse " & Value.ChildNodes(i).OuterXml & " FOR " & Value.ChildNodes(i).Name & " NODE")
+                    End If
+                Next
+            Else
+                MsgBox(mNodeName & " was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
+            End If
+ExitHere:
+            Exit Property
+errorHandler:
+            Debugger.errorOut("DDLinkedSubComponent:bluePrint", False, True, 0, Nothing)
+            GoTo ExitHere
+        End Set
+    End Property
+
 #End Region
 
 End Class

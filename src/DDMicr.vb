@@ -21,7 +21,7 @@ Public Class DDMicr
         ' The first matching installed family becomes mFont at 12 points. If none matches, mFont
         ' keeps the value it had.
         For Each fntfam In microFonts.Families
-            If UCase(Left(fntfam.GetName(0), 15)) = "MIDADEXMIC" Or UCase(Left(fntfam.GetName(0), 16)) = "MIDADEXSMIC" Then
+            If UCase(Strings.Left(fntfam.GetName(0), 15)) = "MIDADEXMIC" Or UCase(Strings.Left(fntfam.GetName(0), 16)) = "MIDADEXSMIC" Then
                 mFont = New Font(fntfam.GetName(0), 12)
                 defaultFontExists = True
                 Exit For
@@ -389,7 +389,7 @@ errorhandler:
             Dim fntfam As FontFamily
             Dim microFonts As New Drawing.Text.InstalledFontCollection
             For Each fntfam In microFonts.Families
-                If UCase(Left(fntfam.GetName(0), 15)) = "MIDADEXMIC" Or UCase(Left(fntfam.GetName(0), 16)) = "MIDADEXSMIC" Then
+                If UCase(Strings.Left(fntfam.GetName(0), 15)) = "MIDADEXMIC" Or UCase(Strings.Left(fntfam.GetName(0), 16)) = "MIDADEXSMIC" Then
                     Return True
                 End If
             Next

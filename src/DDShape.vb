@@ -156,6 +156,44 @@ genericErrHandler:
         End Get
     End Property
 
+    ''' <summary>
+    ''' Reads back what the getter writes; the SubComponent child goes to the base.
+    ''' </summary>
+    Public Overrides WriteOnly Property bluePrint() As XmlNode
+        Set(ByVal Value As XmlNode)
+            On Error GoTo genericErrHandler
+            If UCase(Value.Name) = UCase(mNodeName) Then
+                Dim i As Integer
+                For i = 0 To Value.Attributes.Count - 1
+                    Select Case UCase(Value.Attributes(i).Name)
+                        Case UCase("ShapeType")
+                            shapeType = CType(CInt(Value.Attributes(i).Value), DDShapes)
+                        Case UCase("ShapeColor")
+                            shapeColor = Color.FromArgb(CInt(Value.Attributes(i).Value))
+                        Case UCase("BorderColor")
+                            borderColor = Color.FromArgb(CInt(Value.Attributes(i).Value))
+                        Case UCase("BorderWidth")
+                            borderWidth = Convert.ToSingle(Value.Attributes(i).Value, CI_US)
+                        Case Else
+                            MsgBox("Error: " & mNodeName & "-unknown attribute:" & Value.Attributes(i).Name)
+                    End Select
+                Next
+                For i = 0 To Value.ChildNodes.Count - 1
+                    If Value.ChildNodes(i).Name = MyBase.NodeName Then
+                        MyBase.bluePrint = Value.ChildNodes(i)
+                    Else
+                        MsgBox(mNodeName & " was unable to parse " & Value.ChildNodes(i).OuterXml & " FOR " & Value.ChildNodes(i).Name & " NODE")
+                    End If
+                Next
+            Else
+                MsgBox(mNodeName & " was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
+            End If
+            Exit Property
+genericErrHandler:
+            errorOut("DDShape:bluePrint", False, True, 0, Nothing)
+        End Set
+    End Property
+
     Public Overrides Sub drawSelf(ByVal g As System.Drawing.Graphics, ByVal xOffset As Single, ByVal yOffset As Single, ByVal printing As Boolean)
         On Error GoTo genericErrHandler
         Dim Height As Single

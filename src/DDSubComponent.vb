@@ -52,6 +52,26 @@ Partial Public Class DDSubComponent
             Me.mParentDDComponent = Value
         End Set
     End Property
+    ''' <summary>
+    ''' Called by the DDComponent that hosts this item, before it places the item: the item takes
+    ''' the host's canvas's owner, so getCanvas works from here on, and the canvas's next
+    ''' component number as its componentID. It starts at the default spot, which is how
+    ''' DesignSpace knows a new item, at the size its designer gave it (pixels at the screen
+    ''' resolution); a blueprint applied afterwards replaces both.
+    ''' </summary>
+    Public Sub setparentDDComponent(ByVal c As DDComponent)
+        On Error GoTo errorOut
+        Me.ParentDDComponent = c
+        Me.OwnerLabelComponent = c.getCanvas.OwnerLabelComponent
+        Me.getCanvas.mComponentCount += 1
+        Me.mComponentID = Me.getCanvas.mComponentCount
+        Dim g As Graphics = Me.CreateGraphics
+        Me.componentLocationAndSize(False) = New LocationAndSize(New exactPoint(defaultLocation, defaultLocation), New exactSize(RulerConverter.UnitsToPoints(Me.Width / g.DpiX, supportedUnits.inch), RulerConverter.UnitsToPoints(Me.Height / g.DpiY, supportedUnits.inch)))
+        g.Dispose()
+        Exit Sub
+errorOut:
+        Debugger.errorOut("DDSubComponent:setparentDDComponent", False, True, 0, Nothing)
+    End Sub
     Private exactLeft As Single
     Private exactTop As Single
     Private exactWidth As Single
@@ -165,7 +185,7 @@ Partial Public Class DDSubComponent
             Me.s = mS
         End Sub
     End Class
-    Default Public Property componentLocationAndSize(Optional ByVal force As Boolean = False) As LocationAndSize
+    Public Property componentLocationAndSize(Optional ByVal force As Boolean = False) As LocationAndSize
         Get
             Return New LocationAndSize(New exactPoint(Me.componentLeft, Me.componentTop), New exactSize(Me.componentWidth, Me.componentHeight))
         End Get
@@ -786,6 +806,53 @@ Optional ByVal saveLocation As String = "") As System.Xml.XmlNode Implements Ibl
 errorOut:
         Debugger.errorOut("DDSubComponent:bluePrint", False, True, 0, Nothing)
         End Get
+    End Property
+    ''' <summary>
+    ''' Reads back what the getter writes. Attributes missing from the node keep their current
+    ''' values, and componentID is read only when the file carries it. The angle is stored without
+    ''' turning the component, as the saved width and height are already the turned ones.
+    ''' </summary>
+    Public Overridable WriteOnly Property bluePrint() As System.Xml.XmlNode Implements Iblueprint.bluePrint
+        Set(ByVal Value As System.Xml.XmlNode)
+            On Error GoTo errorOut
+            If UCase(Value.Name) = UCase(mNodeName) Then
+                Dim i As Integer
+                Dim newLeft As Single = exactLeft
+                Dim newTop As Single = exactTop
+                Dim newWidth As Single = exactWidth
+                Dim newHeight As Single = exactHeight
+                Dim newAngle As RotationAngles = Me.Angle
+                For i = 0 To Value.Attributes.Count - 1
+                    Select Case UCase(Value.Attributes(i).Name)
+                        Case UCase("left")
+                            newLeft = Convert.ToSingle(Value.Attributes(i).Value, Me.CI_US)
+                        Case UCase("top")
+                            newTop = Convert.ToSingle(Value.Attributes(i).Value, Me.CI_US)
+                        Case UCase("width")
+                            newWidth = Convert.ToSingle(Value.Attributes(i).Value, Me.CI_US)
+                        Case UCase("height")
+                            newHeight = Convert.ToSingle(Value.Attributes(i).Value, Me.CI_US)
+                        Case UCase("angle")
+                            newAngle = CType(CInt(Value.Attributes(i).Value), RotationAngles)
+                        Case UCase("anchor_h")
+                            Me.anchoring_h = CType(CInt(Value.Attributes(i).Value), AnchorStyles)
+                        Case UCase("anchor_v")
+                            Me.anchoring_v = CType(CInt(Value.Attributes(i).Value), AnchorStyles)
+                        Case UCase("componentID")
+                            Me.componentID = CInt(Value.Attributes(i).Value)
+                        Case Else
+                            MsgBox("Error: " & mNodeName & "-unknown attribute:" & Value.Attributes(i).Name)
+                    End Select
+                Next
+                Me.componentLocationAndSize(False) = New LocationAndSize(New exactPoint(newLeft, newTop), New exactSize(newWidth, newHeight))
+                Me.Angle(True) = newAngle
+            Else
+                MsgBox(mNodeName & " was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
+            End If
+            Exit Property
+errorOut:
+            Debugger.errorOut("DDSubComponent:bluePrint", False, True, 0, Nothing)
+        End Set
     End Property
     Public Function fullBluePrint(Optional ByVal includingSubComponents As Boolean = False) As System.Xml.XmlNode
         On Error GoTo errorOut

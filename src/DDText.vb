@@ -18,10 +18,10 @@ Partial Public Class DDText
     ''' </summary>
     Public Overridable Property ValueToDraw() As String
         Get
-            Return Me(1)
+            Return Value(1)
         End Get
         Set(ByVal Value As String)
-            Me(1) = Value
+            Me.Value(1) = Value
         End Set
     End Property
 
@@ -170,7 +170,7 @@ errorH: Call Debugger.errorOut("DDText:New", False, True, 0, Nothing)
         End Get
     End Property
 
-    Default Public Overrides ReadOnly Property bluePrint(ByVal parentNode As XmlNode, Optional ByVal includingSubComponents As Boolean = True, Optional ByVal saveLocation As String = "") As XmlNode
+    Public Overrides ReadOnly Property bluePrint(ByVal parentNode As XmlNode, Optional ByVal includingSubComponents As Boolean = True, Optional ByVal saveLocation As String = "") As XmlNode
         Get
             On Error GoTo errorH
             Dim attribute As XmlAttribute
@@ -223,6 +223,57 @@ errorH: Call Debugger.errorOut("DDText:New", False, True, 0, Nothing)
 ' Reached only on error; the property then returns Nothing.
 errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
         End Get
+    End Property
+
+    ''' <summary>
+    ''' Reads back what the getter writes; the font is rebuilt from its three attributes once all
+    ''' are read. Attributes it does not know are left to a derived class, which reads its own
+    ''' first. The LinkedSubComponent child goes to the base.
+    ''' </summary>
+    Public Overrides WriteOnly Property bluePrint() As XmlNode
+        Set(ByVal Value As XmlNode)
+            On Error GoTo errorH
+            If Value.HasChildNodes Then
+                If UCase(Value.Name) = UCase(NodeName) Then
+                    Dim i As Integer
+                    Dim fName As String = mFont.Name
+                    Dim fStyle As FontStyle = mFont.Style
+                    Dim fSize As Single = mFont.Size
+                    For i = 0 To Value.Attributes.Count - 1
+                        Select Case UCase(Value.Attributes(i).Name)
+                            Case UCase("FontColor")
+                                FontColor = Color.FromArgb(CInt(Value.Attributes(i).Value))
+                            Case UCase("FontName")
+                                fName = Value.Attributes(i).Value
+                            Case UCase("FontStyle")
+                                fStyle = CType(CInt(Value.Attributes(i).Value), FontStyle)
+                            Case UCase("FontSize")
+                                fSize = Convert.ToSingle(Value.Attributes(i).Value, CI_US)
+                            Case UCase("Justification")
+                                Justification = CType(CInt(Value.Attributes(i).Value), TextJustificationTypes)
+                            Case UCase("AutoWordWrap")
+                                AutoWordWrap = CBool(Value.Attributes(i).Value)
+                            Case UCase("AutoSizeHorizontally")
+                                AutoSizeHorizontally = CBool(Value.Attributes(i).Value)
+                        End Select
+                    Next
+                    mFont = New Font(fName, fSize, fStyle)
+                    metaFileValid = False
+
+                    For i = 0 To Value.ChildNodes.Count - 1
+                        If Value.ChildNodes(i).Name = MyBase.NodeName Then
+                            MyBase.bluePrint = Value.ChildNodes(i)
+                        Else
+                            MsgBox(NodeName & " was unable to parse " & Value.ChildNodes(i).OuterXml & " FOR " & Value.ChildNodes(i).Name & " NODE")
+                        End If
+                    Next
+                Else
+                    MsgBox(NodeName & " was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
+                End If
+            End If
+            Exit Property
+errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
+        End Set
     End Property
 
     Private lastValueDrawInMetaFile As String
@@ -616,7 +667,7 @@ errorH: Call Debugger.errorOut("DDText:drawSelf", False, True, 0, Nothing)
         mMetaFile = tempmetafile
         ' Recorded so validateSettingsEvenIfInvisible can tell when the text changed since this
         ' drawing.
-        lastValueDrawInMetaFile = Me(1)
+        lastValueDrawInMetaFile = Value(1)
         metaFileValid = True
         Return tempmetafile
 ' On error the result is Nothing.

@@ -213,7 +213,7 @@ L0:
         LabelOpeningState = False
     End Sub
 
-    Public ReadOnly Property NodeName() As String
+    Public ReadOnly Property NodeName() As String Implements Iblueprint.NodeName
         Get
             Return mNodeName
         End Get
@@ -235,7 +235,7 @@ L0:
 
     End Sub
 
-    Private WriteOnly Property bluePrint() As System.Xml.XmlNode Implements Iblueprint.bluePrint
+    Public WriteOnly Property bluePrint() As System.Xml.XmlNode Implements Iblueprint.bluePrint
         Set(ByVal Value As System.Xml.XmlNode)
             Dim recommendToReload As Boolean = False
             Dim tmpNode As System.Xml.XmlNode
@@ -282,7 +282,7 @@ L0:
                         If Not file1Exists Then
 
                             tmpString = LabelComponent1.ExternalDataSet.GetKey(1)
-                            tmpLinkedData = LabelComponent1.ExternalDataSet.Item(tmpString)
+                            tmpLinkedData = LabelComponent1.ExternalDataSet(tmpString)
                             LabelComponent1.ExternalDataSet.AllLinkedData.Add(tmpLinkedData, "1")
                         End If
                     End If
@@ -319,7 +319,7 @@ L0:
             For i = 1 To LabelComponent1.ExternalDataSet.AllLinkedData.Count
                 ' Linked data is indexed from 1, and each child writes itself under layoutNode;
                 ' the returned nodes are not used.
-                externalDataNode = LabelComponent1.ExternalDataSet.Item(i).bluePrint(layoutNode, True, saveLocation)
+                externalDataNode = LabelComponent1.ExternalDataSet(i).bluePrint(layoutNode, True, saveLocation)
             Next
             externalDataNode = LabelComponent1.PrintingLayout.bluePrint(layoutNode, True, "")
             CanvasNode = Me.DDCanvas1.bluePrint(layoutNode, includingSubComponents, saveLocation)

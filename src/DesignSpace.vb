@@ -60,7 +60,7 @@ errorOut:
                 Next i
             End If
         Next tempDDComponent
-        Dim tempTable As LinkedData = Me.ExternalDataSet.item(tableIndex)
+        Dim tempTable As LinkedData = Me.ExternalDataSet(tableIndex)
         ' A table missing from the set, or present with no loaded data table, is handled the same
         ' way: every value linked to it is unlinked in partTwo.
         If tempTable Is Nothing Then GoTo partTwo

@@ -28,7 +28,7 @@ Public Class frmBut1But2But3Box
         t.mFont = New Font("Arial", 8)
         t.AutoSizeHorizontally = False
         t.AutoWordWrap = True
-        t(1) = message
+        t.Value(1) = message
         ' Paint draws newMessage, which is only ever passed here, so this must come before
         ' ShowDialog.
         t.getSizeAndValue(g, ts, newMessage, 2)

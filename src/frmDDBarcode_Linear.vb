@@ -13,6 +13,18 @@ catchError:
         Debugger.errorOut("frmDDBarcode_Linear:New", False, True, 0, Nothing)
 
     End Sub
+
+    Sub New(ByVal item As DDBarcode_Linear)
+        Me.New()
+        myDDSubComponent = item
+        mBarcodeForm = New MidaDex.Windows.Forms.LinearBarCode.PropertyPage.frmBarcodeProperties(item.Barcode)
+        ' The property form's pages are shown in this dialog.
+        For Each tc As TabControl In mBarcodeForm.Controls.OfType(Of TabControl)().ToArray()
+            Do While tc.TabPages.Count > 0
+                TabControl1.TabPages.Add(tc.TabPages(0))
+            Loop
+        Next
+    End Sub
     'This performs additional initialization when a property page has a parent property page (single tabbed dialog box)
 
     Public Overrides Sub ReInitializePropertyPageValues(ByVal ParentPagesToo As Boolean)

@@ -1,3 +1,4 @@
+Imports MidaDex.MidaDexApp
 ''' <summary>
 ''' Property dialog for one DDCanvas. Size, colour, field names and field values are edited on the
 ''' form and reach the canvas only when Apply or OK runs.

@@ -28,6 +28,11 @@ L0:
         Debugger.traceOut("OUT-frmDDText:New")
     End Sub
 
+    Public Sub New(ByVal m As DDMicr)
+        Me.New()
+        myDDSubComponent = m
+    End Sub
+
     ''' <summary>
     ''' Loads the dialog controls from the element. Parent pages are reloaded only when
     ''' ParentPagesToo is set.
@@ -211,7 +216,7 @@ L0:
 
             ' Only installed families that pass this name test are listed. Finding one sets
             ' loadE13.
-            If UCase(Left(tmpFontName.GetName(0), 15)) = "MIDADEXMIC" Or UCase(Left(tmpFontName.GetName(0), 16)) = "MIDADEXSMIC" Then
+            If UCase(Strings.Left(tmpFontName.GetName(0), 15)) = "MIDADEXMIC" Or UCase(Strings.Left(tmpFontName.GetName(0), 16)) = "MIDADEXSMIC" Then
                 cmboFontNames.Items.Add(tmpFontName.GetName(0))
                 ' Count - 1 is the index of the entry just added.
                 If tmpFontName.GetName(0) = selectFontName Then selectedItem = cmboFontNames.Items.Count - 1
@@ -416,7 +421,7 @@ L0:
 
         ' When the entry at index 1 is longer than 20 characters, the base tab's preview is
         ' hidden.
-        If Len(CType(myDDSubComponent, DDText)(1)) > 20 Then PictureBox1.Visible = False
+        If Len(CType(myDDSubComponent, DDText).Value(1)) > 20 Then PictureBox1.Visible = False
 
         Exit Sub
 L0:

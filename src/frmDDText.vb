@@ -15,6 +15,11 @@ ErrorHandler:
         errorOut("frmDDText:New", False, True, 0, Nothing)
     End Sub
 
+    Public Sub New(ByVal t As DDText)
+        Me.New()
+        myDDSubComponent = t
+    End Sub
+
 
     Public Overrides Sub ReInitializePropertyPageValues(ByVal ParentPagesToo As Boolean)
         If ParentPagesToo Then MyBase.ReInitializePropertyPageValues(ParentPagesToo)
@@ -370,7 +375,7 @@ ErrorHandler:
         Dim t As DDText = CType(myDDSubComponent, DDText)
         ' Text longer than 20 characters hides the preview picture; this method never makes it
         ' visible again.
-        If (Len(t(1)) > 20) Then
+        If (Len(t.Value(1)) > 20) Then
             Me.PictureBox1.Visible = False
         End If
         Exit Sub

@@ -16,10 +16,10 @@ Public Class StockDefn
         Get
             Dim i As Integer
             Dim path = ""
-            ' Scans back to the last backslash of the executable path and keeps it. If there is
+            ' Scans back to the last directory separator of the executable path and keeps it. If there is
             ' none, only the bare file name is returned.
             For i = Len(Application.ExecutablePath) To 1 Step -1
-                If Mid(Application.ExecutablePath, i, 1) = "\" Then
+                If Mid(Application.ExecutablePath, i, 1) = IO.Path.DirectorySeparatorChar Then
                     path = Microsoft.VisualBasic.Left(Application.ExecutablePath, i)
                     Exit For
                 End If
@@ -32,8 +32,8 @@ Public Class StockDefn
         Get
             Dim sCompanyName As String = "MidaDex"
 
-            ' The trailing backslash lets callers append a file name straight after the folder.
-            Return System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments) & "\" & sCompanyName & " Labels\Stock Templates\"
+            ' The trailing separator lets callers append a file name straight after the folder.
+            Return IO.Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.MyDocuments), sCompanyName & " Labels", "Stock Templates") & IO.Path.DirectorySeparatorChar
         End Get
     End Property
 
@@ -549,8 +549,8 @@ errorTrap:
     Public ReadOnly Property shortFileName() As String
         Get
             If filename = "" Then Return ""
-            ' Last segment after "\", extension included.
-            Dim temp() As String = Split(filename, "\")
+            ' Last segment after the directory separator, extension included.
+            Dim temp() As String = Split(filename, IO.Path.DirectorySeparatorChar)
             Return temp(UBound(temp))
         End Get
     End Property

@@ -12,6 +12,7 @@ Public Class frmLabelCreationWizardLabelStockPicker
         Units = PrinterLayout.LabelComponent1.DDCanvas1.Units
         mPrintOptions = PrinterLayout
         InitializeComponent()
+        Me.wizardMode = wizardmode
         Exit Sub
 errorHandler:
     End Sub

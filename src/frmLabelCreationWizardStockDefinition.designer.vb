@@ -633,7 +633,7 @@ errorHandler:
       Me.ckCustom.Name = "ckCustom"
       Me.ckCustom.Size = New System.Drawing.Size(18, 19)
       Me.ckCustom.TabIndex = 87
-      Me.ckCustom.Visible = False
+      Me.ckCustom.Visible = True
       '
       'lblCustom
       '
@@ -645,7 +645,7 @@ errorHandler:
       Me.lblCustom.Size = New System.Drawing.Size(42, 13)
       Me.lblCustom.TabIndex = 88
       Me.lblCustom.Text = "Custom"
-      Me.lblCustom.Visible = False
+      Me.lblCustom.Visible = True
       '
       'nbPaperWidth
       '

@@ -226,7 +226,7 @@ errorHandler:
    ''' <param name="sender"></param>
    ''' <param name="e"></param>
    ''' <remarks></remarks>
-   Private Sub ckCustom_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+   Private Sub ckCustom_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ckCustom.CheckedChanged
       On Error GoTo errorHandler
       cmboPaperType.Enabled = Not ckCustom.Checked
       nbPaperWidth.Enabled = ckCustom.Checked

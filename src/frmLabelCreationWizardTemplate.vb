@@ -115,7 +115,6 @@ On Error GoTo errorhandler
         Dim path As System.Drawing.Drawing2D.GraphicsPath = getRoundedPathForForm(10, Me.Width, Me.Height, True, True)
         Dim r As Region = New Region(path)
         Me.Region = r
-        r.Dispose()
 
         Exit Sub
 errorhandler:

@@ -5,11 +5,11 @@
 Public Module Debugger
     ''' <summary>Set while an error is shown, so that drawing stops until it is answered.</summary>
     Public Erroring As Boolean = False
-    ''' <summary>0: errors are only traced; 1: every error is shown; 2: trace messages too.</summary>
+    ''' <summary>0: errors are only traced; 1: every error is shown; 2: trace messages and frmDebug too.</summary>
     Public debugThreshHold As Integer = 0
 
     Public Function DebugUsage() As String
-        Return "/D=n sets the debug level: 0 traces errors only, 1 shows every error, 2 also traces each step."
+        Return "/D=n sets the debug level: 0 traces errors only, 1 shows every error, 2 also traces each step and opens the debug window of each label."
     End Function
 
     Public Sub errorOut(ByVal location As String, Optional ByVal showMsg As Boolean = False, Optional ByVal clearError As Boolean = True, Optional ByVal errNumber As Integer = 0, Optional ByVal ex As Exception = Nothing)

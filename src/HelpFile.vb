@@ -7,7 +7,7 @@ Public Class HelpFile
     ''' the location of the main help file to open
     ''' </summary>
     ''' <remarks></remarks>
-    Public Shared HelpFileLocation As String = Application.StartupPath & "\" & "Barcode_Label_Software.chm"
+    Public Shared HelpFileLocation As String = IO.Path.Combine(Application.StartupPath, "Barcode_Label_Software.chm")
     Public Shared createHelpFilesDirectoryName As String = "MidaDex.com Help Files"
 
     ''' <summary>
@@ -15,15 +15,15 @@ Public Class HelpFile
     ''' overwriting older copies.
     ''' </summary>
     Public Shared Sub makeHelpFilesFromBackup()
-        If Not IO.Directory.Exists(Application.StartupPath & "\" & createHelpFilesDirectoryName) Then
-            IO.Directory.CreateDirectory(Application.StartupPath & "\" & createHelpFilesDirectoryName)
+        If Not IO.Directory.Exists(IO.Path.Combine(Application.StartupPath, createHelpFilesDirectoryName)) Then
+            IO.Directory.CreateDirectory(IO.Path.Combine(Application.StartupPath, createHelpFilesDirectoryName))
         End If
 
         ' A missing backup folder throws here, and Open catches that to fall back to the
         ' online manual.
-        Dim allFiles() As String = IO.Directory.GetFileSystemEntries(Application.StartupPath & "\helpfiles_bak")
+        Dim allFiles() As String = IO.Directory.GetFileSystemEntries(IO.Path.Combine(Application.StartupPath, "helpfiles_bak"))
         For Each fil As String In allFiles
-            IO.File.Copy(fil, Application.StartupPath & "\" & createHelpFilesDirectoryName & "\" & IO.Path.GetFileName(fil), True)
+            IO.File.Copy(fil, IO.Path.Combine(Application.StartupPath, createHelpFilesDirectoryName, IO.Path.GetFileName(fil)), True)
         Next fil
     End Sub
 
@@ -37,16 +37,16 @@ Public Class HelpFile
 
         ' The local fallbacks apply only while HelpFileLocation holds its default; any other
         ' path is opened without an existence check.
-        If loc = Application.StartupPath & "\" & "Barcode_Label_Software.chm" Then
-            If IO.File.Exists(Application.StartupPath & "\" & "Barcode_Label_Software.chm") Then
-                loc = Application.StartupPath & "\" & "Barcode_Label_Software.chm"
-            ElseIf IO.File.Exists(Application.StartupPath & "\" & createHelpFilesDirectoryName & "\" & "Barcode_Label_Software.chm") Then
-                loc = Application.StartupPath & "\" & createHelpFilesDirectoryName & "\" & "Barcode_Label_Software.chm"
+        If loc = IO.Path.Combine(Application.StartupPath, "Barcode_Label_Software.chm") Then
+            If IO.File.Exists(IO.Path.Combine(Application.StartupPath, "Barcode_Label_Software.chm")) Then
+                loc = IO.Path.Combine(Application.StartupPath, "Barcode_Label_Software.chm")
+            ElseIf IO.File.Exists(IO.Path.Combine(Application.StartupPath, createHelpFilesDirectoryName, "Barcode_Label_Software.chm")) Then
+                loc = IO.Path.Combine(Application.StartupPath, createHelpFilesDirectoryName, "Barcode_Label_Software.chm")
             Else
                 Try
                     makeHelpFilesFromBackup()
                     ' Any failure while copying ends in the online manual instead.
-                    loc = Application.StartupPath & "\" & createHelpFilesDirectoryName & "\" & "Barcode_Label_Software.chm"
+                    loc = IO.Path.Combine(Application.StartupPath, createHelpFilesDirectoryName, "Barcode_Label_Software.chm")
                 Catch ex As Exception
                     Browser.Open("http://help.labelvendor.example/user-manual.html", "for Online Help")
                     Exit Sub
@@ -71,9 +71,9 @@ Public Class HelpFile
         Catch exProcess As Exception
             'try another way of opening the file
             Try
-                ' Second attempt through Shell; if it also fails, the user gets a message and
-                ' nothing is thrown to the caller.
-                Shell(loc, AppWinStyle.MinimizedFocus)
+                ' Second attempt through the system's browser (Process.Start runs no viewer for a
+                ' document under Mono); nothing is thrown to the caller.
+                Browser.Open(loc, "for Help")
             Catch ex As Exception
                 MsgBox("There was a problem trying to open " & loc & " from the program directory. Either the application was not installed properly or Windows is not configured to open help files." & vbCrLf & ex.Message)
             End Try

@@ -32,9 +32,11 @@ Public Class frmBut1But2But3Box
         ' Paint draws newMessage, which is only ever passed here, so this must come before
         ' ShowDialog.
         t.getSizeAndValue(g, ts, newMessage, 2)
+        ' The message goes below the title bar of frmRoundedDialog, which ends 3 px under the icon.
+        ts.Height += pbIcon.Bottom + 3
         t.Dispose()
-        ' The form only grows. With text 40 high and buttons 25 high, Height becomes 115 and the
-        ' buttons sit at 60.
+        ' The form only grows. With text 40 high (ts 70 with the title bar) and buttons 25 high,
+        ' Height becomes 145 and the buttons sit at 90.
         If Me.Height < ts.Height + 50 + Button1.Height Then
             Me.Height = CInt(ts.Height) + 50 + Button1.Height
             Button1.Top = CInt(ts.Height) + 20
@@ -60,7 +62,7 @@ Public Class frmBut1But2But3Box
         sf = StringFormat.GenericTypographic
         sf.Alignment = StringAlignment.Near
         ' The Arial 8 font matches the measuring font, so the drawn text wraps as measured.
-        e.Graphics.DrawString(Me.newMessage, New Font("Arial", 8), New SolidBrush(Color.Black), 10, 10, sf)
+        e.Graphics.DrawString(Me.newMessage, New Font("Arial", 8), New SolidBrush(Color.Black), 10, pbIcon.Bottom + 13, sf)
     End Sub
 
     Public Shared Function YesNoAlwaysBox(ByVal message As String, Optional ByVal title As String = "") As But1But2But3Results

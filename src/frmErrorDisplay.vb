@@ -139,6 +139,10 @@ Public Class frmErrorDisplay
         ' Bottom-anchored controls (details box, Hide, second Ok and Send) move with the new
         ' height, so the lower button row stays at the bottom edge.
         Me.ClientSize = New Size(Me.ClientSize.Width, txDetails.Top + 100)
+        ' Mono leaves a hidden control where it was and lets the details box, squeezed to nothing
+        ' while collapsed, grow past the lower row: put both back above the bottom edge.
+        butHide.Top = butOK2.Top
+        txDetails.Height = butOK2.Top - txDetails.Top - 8
 
     End Sub
 

@@ -302,7 +302,7 @@ Partial Public Class FormulaControl
                             Dim ampmNode As New formulaNode
                             Dim tempHour As Int32 = Now.Hour + 1
                             If tempHour > 12 Then tempHour = tempHour - 12
-                            ampmNode.value = tempHour.ToString
+                            ampmNode.value = If(Now.Hour < 12, "AM", "PM")
                             ansNodeCol.Add(ampmNode)
                             temp = ""
                             pos = pos + 5
@@ -400,7 +400,7 @@ Partial Public Class FormulaControl
                             'hour()
                             makeColor(colorOffset + pos - 1, 4, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
-                            Dim hour As Int32 = Now.Hour + 1
+                            Dim hour As Int32 = (Now.Hour + 11) Mod 12 + 1
                             If hour > 12 Then hour = hour - 12
                             newNode.value = hour.ToString
                             ansNodeCol.Add(newNode)
@@ -410,7 +410,7 @@ Partial Public Class FormulaControl
                             'hour_2();
                             makeColor(colorOffset + pos - 1, 6, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
-                            Dim hourno As Int32 = Now.Hour + 1
+                            Dim hourno As Int32 = (Now.Hour + 11) Mod 12 + 1
                             If hourno > 12 Then hourno = hourno - 12
                             If hourno.ToString.Length = 1 Then
                                 newNode.value = "0" & hourno.ToString
@@ -424,7 +424,7 @@ Partial Public Class FormulaControl
                             'hour12()
                             makeColor(colorOffset + pos - 1, 6, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
-                            Dim hour As Int32 = Now.Hour + 1
+                            Dim hour As Int32 = (Now.Hour + 11) Mod 12 + 1
                             If hour > 12 Then hour = hour - 12
                             newNode.value = hour.ToString
                             ansNodeCol.Add(newNode)
@@ -434,7 +434,7 @@ Partial Public Class FormulaControl
                             'hour12_2
                             makeColor(colorOffset + pos - 1, 8, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
-                            Dim hourno As Int32 = Now.Hour + 1
+                            Dim hourno As Int32 = (Now.Hour + 11) Mod 12 + 1
                             If hourno > 12 Then hourno = hourno - 12
                             If hourno.ToString.Length = 1 Then
                                 newNode.value = "0" & hourno.ToString
@@ -864,9 +864,7 @@ tableJMP:
                                         Else
                                             i1 = 0
                                         End If
-                                        ' Str puts a leading space before a non-negative
-                                        ' number, so the value is " 6", not "6".
-                                        TableNode.value = Str(i1)
+                                        TableNode.value = CStr(i1)
                                     Else : TableNode.value = ErrorMessageFromErrorType(ErrorTypes.Bad_MOD10_Value, silent, "", Nothing)
                                     End If
                                     temp = ""
@@ -1330,7 +1328,7 @@ tableJMP:
                                 ansNodeCol.Add(noLink)
                                 Exit For
                             End If
-                            Dim tempNdex As String = "1"
+                            Dim tempNdex As Integer = 1
                             Dim ColIndex As String = "colIndex"
                             Dim labelIndex As String
                             Dim x As Int32 = 1

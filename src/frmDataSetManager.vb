@@ -76,7 +76,13 @@ Public Class frmDataSetManager
 
     Private Sub butCreate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butCreate.Click
         On Error GoTo errorHandler
-        mDataSet.addNewInternalDataTable()
+        ' As with the Create command, a last entry with no table (a new label's default entry)
+        ' takes the table; otherwise a new entry is added.
+        If mDataSet.AllLinkedData.Count > 0 AndAlso mDataSet(mDataSet.AllLinkedData.Count).linkedDataTable Is Nothing Then
+            mDataSet(mDataSet.AllLinkedData.Count).makeInternalDataTable()
+        Else
+            mDataSet.addNewInternalDataTable()
+        End If
         ' A new table the editor cancels is taken out of the set again.
         openEditor(mDataSet.AllLinkedData.Count, True)
         Exit Sub

@@ -513,7 +513,9 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
 
             ' Auto-size makes the box as wide as the text: componentWidth takes that width in
             ' points, cWidth the same width in pixels.
-            If AutoSizeHorizontally AndAlso componentWidth <> RulerConverter.UnitsToPoints(tempwidth / g.DpiX, supportedUnits.inch) Then
+            ' A Graphics with no resolution (a metafile's under Mono reports 0 dpi) cannot give the
+            ' width; the size measured in validateSettings then stands.
+            If AutoSizeHorizontally AndAlso g.DpiX > 0 AndAlso componentWidth <> RulerConverter.UnitsToPoints(tempwidth / g.DpiX, supportedUnits.inch) Then
                 'resize
                 componentWidth = RulerConverter.UnitsToPoints(tempwidth / g.DpiX, supportedUnits.inch)
                 cWidth = tempwidth

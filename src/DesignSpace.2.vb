@@ -35,9 +35,9 @@ Public Class DesignSpace
 
     Public ReadOnly Property shortFileName() As String
         Get
-            ' Returns the text after the last backslash. A name with no backslash comes back
-            ' whole.
-            Dim array() As String = Split(Me.mFileName, "\")
+            ' Returns the text after the last path separator. A name with no separator comes
+            ' back whole.
+            Dim array() As String = Split(Me.mFileName, IO.Path.DirectorySeparatorChar)
             Return array(UBound(array))
         End Get
     End Property

@@ -696,6 +696,8 @@ ErrorHandler:
         Me.ToolTip1.SetToolTip(Me.nbWidth, "The width follows the symbol")
         Me.ToolTip1.SetToolTip(Me.nbHeight, "The height follows the symbol")
         Me.TabControl1.Multiline = True
+        ' Mono keeps the tabs on one row; narrower tabs let all seven show.
+        Me.TabControl1.Padding = New System.Drawing.Point(2, 3)
         Me.cmboValueType.Size = New System.Drawing.Size(128, 21)
         Me.tpValue.Controls.Add(Me.cmboEditedValue)
         Me.cmboEditedValue.Items.AddRange(New Object() {"Barcode Data", "Composite Data"})

@@ -212,7 +212,7 @@ ErrorHandler:
         Me.ToolTip1.SetToolTip(Me.nbXtoYRatio, "The height of a row as a multiple of the X dimension")
         'ckTruncated
         Me.ckTruncated.AutoSize = True
-        Me.ckTruncated.Location = New System.Drawing.Point(20, 185)
+        Me.ckTruncated.Location = New System.Drawing.Point(20, 160)
         Me.ckTruncated.Name = "ckTruncated"
         Me.ckTruncated.Text = "Truncated PDF417"
         Me.ToolTip1.SetToolTip(Me.ckTruncated, "Leaves out the right row indicators and stop pattern")

@@ -110,10 +110,10 @@ ErrorHandler:
         '
         Me.tpValue.BackColor = System.Drawing.SystemColors.Control
         Me.tpValue.ForeColor = System.Drawing.Color.Black
-        Me.tpValue.Controls.Add(Me.lblValueType)
         Me.tpValue.Controls.Add(Me.cmboValueType)
-        Me.tpValue.Controls.Add(Me.lblTableName)
+        Me.tpValue.Controls.Add(Me.lblValueType)
         Me.tpValue.Controls.Add(Me.cmboTableName)
+        Me.tpValue.Controls.Add(Me.lblTableName)
         Me.tpValue.Controls.Add(Me.gbStandardValue)
         Me.tpValue.Controls.Add(Me.gbIncrementedValue)
         Me.tpValue.Controls.Add(Me.gbformulaValue)
@@ -177,10 +177,10 @@ ErrorHandler:
         '
         'gbIncrementedValue
         '
-        Me.gbIncrementedValue.Controls.Add(Me.lblStartValue)
         Me.gbIncrementedValue.Controls.Add(Me.nb_fv_StartValue)
-        Me.gbIncrementedValue.Controls.Add(Me.lblStepValue)
+        Me.gbIncrementedValue.Controls.Add(Me.lblStartValue)
         Me.gbIncrementedValue.Controls.Add(Me.nbStepValue)
+        Me.gbIncrementedValue.Controls.Add(Me.lblStepValue)
         Me.gbIncrementedValue.Location = New System.Drawing.Point(18, 60)
         Me.gbIncrementedValue.Name = "gbIncrementedValue"
         Me.gbIncrementedValue.Size = New System.Drawing.Size(352, 199)
@@ -226,6 +226,8 @@ ErrorHandler:
         Me.gbformulaValue.Location = New System.Drawing.Point(18, 60)
         Me.gbformulaValue.Name = "gbformulaValue"
         Me.gbformulaValue.Size = New System.Drawing.Size(352, 199)
+        ' Some pages were laid out with this box collapsed; it keeps room for the formula.
+        Me.gbformulaValue.MinimumSize = New System.Drawing.Size(0, 186)
         Me.gbformulaValue.TabIndex = 4
         Me.gbformulaValue.TabStop = False
         Me.gbformulaValue.Text = "Formula"
@@ -235,6 +237,7 @@ ErrorHandler:
         Me.FormulaControl1.Location = New System.Drawing.Point(10, 20)
         Me.FormulaControl1.Name = "FormulaControl1"
         Me.FormulaControl1.Size = New System.Drawing.Size(332, 120)
+        Me.FormulaControl1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.FormulaControl1.TabIndex = 0
         '
         'lblValue
@@ -243,6 +246,7 @@ ErrorHandler:
         Me.lblValue.Location = New System.Drawing.Point(10, 145)
         Me.lblValue.Name = "lblValue"
         Me.lblValue.Text = "Value at this label"
+        Me.lblValue.Dock = System.Windows.Forms.DockStyle.Bottom
         '
         'txValue
         '
@@ -251,6 +255,7 @@ ErrorHandler:
         Me.txValue.Name = "txValue"
         Me.txValue.ReadOnly = True
         Me.txValue.Size = New System.Drawing.Size(332, 34)
+        Me.txValue.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.txValue.TabStop = False
         '
         'gbLinkedValue

@@ -49,6 +49,7 @@ L0:
         Me.rbAutoSizeHorizontally = New System.Windows.Forms.RadioButton()
         Me.rbShrinkToText = New System.Windows.Forms.RadioButton()
         Me.ColorDialog1 = New System.Windows.Forms.ColorDialog()
+        Me.butFontColor = New System.Windows.Forms.Button()
         Me.tpAnchor.SuspendLayout()
         Me.gbLinkedValue.SuspendLayout()
         Me.gbformulaValue.SuspendLayout()
@@ -376,6 +377,7 @@ L0:
         Me.tpFont_Color.Controls.Add(Me.lblFontName)
         Me.tpFont_Color.Controls.Add(Me.lblFontSize)
         Me.tpFont_Color.Controls.Add(Me.lblExampleText)
+        Me.tpFont_Color.Controls.Add(Me.butFontColor)
         Me.tpFont_Color.ForeColor = System.Drawing.Color.Black
         Me.tpFont_Color.Location = New System.Drawing.Point(4, 22)
         Me.tpFont_Color.Name = "tpFont_Color"
@@ -599,6 +601,16 @@ L0:
         Me.lblFontSize.Text = "MICR Size"
         Me.ToolTip1.SetToolTip(Me.lblFontSize, "The size of the text (in points)")
         '
+        'butFontColor
+        '
+        Me.butFontColor.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.butFontColor.Location = New System.Drawing.Point(245, 140)
+        Me.butFontColor.Name = "butFontColor"
+        Me.butFontColor.Size = New System.Drawing.Size(129, 26)
+        Me.butFontColor.TabIndex = 34
+        Me.butFontColor.Text = "Text Color"
+        Me.ToolTip1.SetToolTip(Me.butFontColor, "Select the text color")
+        '
         'lblExampleText
         '
         Me.lblExampleText.Anchor = System.Windows.Forms.AnchorStyles.Bottom
@@ -709,6 +721,7 @@ L0:
     Private components As System.ComponentModel.IContainer
     Friend WithEvents lblExampleText As System.Windows.Forms.Label
     Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents butFontColor As System.Windows.Forms.Button
     Friend WithEvents lblFontSize As System.Windows.Forms.Label
     Friend WithEvents cmboFontNames As System.Windows.Forms.ComboBox
     Friend WithEvents lblFontName As System.Windows.Forms.Label

@@ -171,7 +171,7 @@ L0:
         Debugger.errorOut("frmDDText:applyAll", False, True, 0, Nothing)
     End Sub
 
-    Private Sub butFontColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub butFontColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butFontColor.Click
         On Error GoTo L0
         Debugger.traceOut("IN-frmDDText:butFontColor_Click")
         ' The dialog opens on the current colour. Cancelling keeps it.

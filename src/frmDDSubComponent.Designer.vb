@@ -103,6 +103,8 @@ ErrorHandler:
         Me.TabControl1.Controls.Add(Me.tpPosition)
         Me.TabControl1.Controls.Add(Me.tpAnchor)
         Me.TabControl1.Location = New System.Drawing.Point(8, 8)
+        ' Pages moved in from the barcode property forms take their text colour from here.
+        Me.TabControl1.ForeColor = System.Drawing.Color.Black
         Me.TabControl1.Name = "TabControl1"
         Me.TabControl1.SelectedIndex = 0
         Me.TabControl1.Size = New System.Drawing.Size(396, 374)
@@ -136,93 +138,93 @@ ErrorHandler:
         'lblLeft
         '
         Me.lblLeft.AutoSize = True
-        Me.lblLeft.Location = New System.Drawing.Point(20, 24)
+        Me.lblLeft.Location = New System.Drawing.Point(53, 76)
         Me.lblLeft.Name = "lblLeft"
         Me.lblLeft.Text = "Left"
         '
         'nbLeft
         '
-        Me.nbLeft.Location = New System.Drawing.Point(100, 20)
+        Me.nbLeft.Location = New System.Drawing.Point(85, 73)
         Me.nbLeft.Name = "nbLeft"
         Me.nbLeft.numberOfDecimalPlaces = 3
-        Me.nbLeft.Size = New System.Drawing.Size(100, 20)
+        Me.nbLeft.Size = New System.Drawing.Size(80, 20)
         Me.nbLeft.TabIndex = 1
         '
         'lblLeftUnits
         '
         Me.lblLeftUnits.AutoSize = True
-        Me.lblLeftUnits.Location = New System.Drawing.Point(206, 24)
+        Me.lblLeftUnits.Location = New System.Drawing.Point(168, 76)
         Me.lblLeftUnits.Name = "lblLeftUnits"
         '
         'lblTop
         '
         Me.lblTop.AutoSize = True
-        Me.lblTop.Location = New System.Drawing.Point(20, 54)
+        Me.lblTop.Location = New System.Drawing.Point(53, 137)
         Me.lblTop.Name = "lblTop"
         Me.lblTop.Text = "Top"
         '
         'nbTop
         '
-        Me.nbTop.Location = New System.Drawing.Point(100, 50)
+        Me.nbTop.Location = New System.Drawing.Point(85, 134)
         Me.nbTop.Name = "nbTop"
         Me.nbTop.numberOfDecimalPlaces = 3
-        Me.nbTop.Size = New System.Drawing.Size(100, 20)
+        Me.nbTop.Size = New System.Drawing.Size(80, 20)
         Me.nbTop.TabIndex = 2
         '
         'lblTopUnits
         '
         Me.lblTopUnits.AutoSize = True
-        Me.lblTopUnits.Location = New System.Drawing.Point(206, 54)
+        Me.lblTopUnits.Location = New System.Drawing.Point(168, 137)
         Me.lblTopUnits.Name = "lblTopUnits"
         '
         'lblWidth
         '
         Me.lblWidth.AutoSize = True
-        Me.lblWidth.Location = New System.Drawing.Point(20, 84)
+        Me.lblWidth.Location = New System.Drawing.Point(213, 76)
         Me.lblWidth.Name = "lblWidth"
         Me.lblWidth.Text = "Width"
         '
         'nbWidth
         '
-        Me.nbWidth.Location = New System.Drawing.Point(100, 80)
+        Me.nbWidth.Location = New System.Drawing.Point(255, 73)
         Me.nbWidth.Name = "nbWidth"
         Me.nbWidth.numberOfDecimalPlaces = 3
         Me.nbWidth.positiveNumbersOnly = True
-        Me.nbWidth.Size = New System.Drawing.Size(100, 20)
+        Me.nbWidth.Size = New System.Drawing.Size(80, 20)
         Me.nbWidth.TabIndex = 3
         '
         'lblWidthUnits
         '
         Me.lblWidthUnits.AutoSize = True
-        Me.lblWidthUnits.Location = New System.Drawing.Point(206, 84)
+        Me.lblWidthUnits.Location = New System.Drawing.Point(338, 76)
         Me.lblWidthUnits.Name = "lblWidthUnits"
         '
         'lblHeight
         '
         Me.lblHeight.AutoSize = True
-        Me.lblHeight.Location = New System.Drawing.Point(20, 114)
+        Me.lblHeight.Location = New System.Drawing.Point(210, 137)
         Me.lblHeight.Name = "lblHeight"
         Me.lblHeight.Text = "Height"
         '
         'nbHeight
         '
-        Me.nbHeight.Location = New System.Drawing.Point(100, 110)
+        Me.nbHeight.Location = New System.Drawing.Point(255, 134)
         Me.nbHeight.Name = "nbHeight"
         Me.nbHeight.numberOfDecimalPlaces = 3
         Me.nbHeight.positiveNumbersOnly = True
-        Me.nbHeight.Size = New System.Drawing.Size(100, 20)
+        Me.nbHeight.Size = New System.Drawing.Size(80, 20)
         Me.nbHeight.TabIndex = 4
         '
         'lblHeightUnits
         '
         Me.lblHeightUnits.AutoSize = True
-        Me.lblHeightUnits.Location = New System.Drawing.Point(206, 114)
+        Me.lblHeightUnits.Location = New System.Drawing.Point(338, 137)
         Me.lblHeightUnits.Name = "lblHeightUnits"
         '
         'lblAngle
         '
         Me.lblAngle.AutoSize = True
-        Me.lblAngle.Location = New System.Drawing.Point(20, 144)
+        Me.lblAngle.Location = New System.Drawing.Point(44, 217)
         Me.lblAngle.Name = "lblAngle"
         Me.lblAngle.Text = "Angle"
         '
@@ -230,16 +232,16 @@ ErrorHandler:
         '
         Me.cmbAngle.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbAngle.Items.AddRange(New Object() {"0", "90", "180", "270"})
-        Me.cmbAngle.Location = New System.Drawing.Point(100, 140)
+        Me.cmbAngle.Location = New System.Drawing.Point(85, 214)
         Me.cmbAngle.Name = "cmbAngle"
-        Me.cmbAngle.Size = New System.Drawing.Size(100, 21)
+        Me.cmbAngle.Size = New System.Drawing.Size(80, 21)
         Me.cmbAngle.TabIndex = 5
         '
         'PictureBox1
         '
         Me.PictureBox1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PictureBox1.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.PictureBox1.Location = New System.Drawing.Point(258, 240)
+        Me.PictureBox1.Location = New System.Drawing.Point(246, 196)
         Me.PictureBox1.Name = "PictureBox1"
         Me.PictureBox1.Size = New System.Drawing.Size(115, 92)
         Me.PictureBox1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom

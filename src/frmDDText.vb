@@ -355,7 +355,7 @@ ErrorHandler:
         errorOut("frmDDText:ckAutoSizeText_CheckedChanged", False, True, 0, Nothing)
     End Sub
 
-    Private Sub rbJustificationLeft_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub rbJustificationLeft_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles rbJustificationLeft.CheckedChanged, rbJustificationCenter.CheckedChanged, rbJustificationRight.CheckedChanged
         If rbJustificationLeft.Checked Then
             rbJustificationCenter.Checked = Not rbJustificationLeft.Checked
             rbJustificationRight.Checked = Not rbJustificationLeft.Checked

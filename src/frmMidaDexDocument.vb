@@ -140,6 +140,12 @@ Catch_Exception:
         Else
             Me.Text = Me.DesignSpace1.shortFileName
         End If
+        ' From debug level 2 (/D=2) each label gets the debug window, closed together with it.
+        If debugThreshHold >= 2 Then
+            Dim dbg As New frmDebug(Me)
+            AttachASpawedForm(dbg)
+            dbg.Show()
+        End If
         Exit Sub
 Catch_Exception:
         Call errorOut("frmMidaDexDocument:frmMidaDexDocument_Load", False, True, 0, Nothing)

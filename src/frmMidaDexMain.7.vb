@@ -306,12 +306,12 @@ errorhandler:
     ''' </summary>
     Private Sub miHelpPrintableUserManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miHelpPrintableUserManual.Click, ribButHelpManual.Click
 
-        If File.Exists(Application.StartupPath & "\LabelSoftwareManual.html") Then 'open local manual
-            Browser.Open(Application.StartupPath & "\LabelSoftwareManual.html", "for the Printable User Manual")
-        ElseIf File.Exists(Application.StartupPath & "\helpfiles_bak\LabelSoftwareManual.html") Then 'open extract local manual then open it.
+        If File.Exists(IO.Path.Combine(Application.StartupPath, "LabelSoftwareManual.html")) Then 'open local manual
+            Browser.Open(IO.Path.Combine(Application.StartupPath, "LabelSoftwareManual.html"), "for the Printable User Manual")
+        ElseIf File.Exists(IO.Path.Combine(Application.StartupPath, "helpfiles_bak", "LabelSoftwareManual.html")) Then 'open extract local manual then open it.
             Try
                 HelpFile.makeHelpFilesFromBackup()
-                Browser.Open(Application.StartupPath & "\" & HelpFile.createHelpFilesDirectoryName & "\LabelSoftwareManual.html", "for the Printable User Manual")
+                Browser.Open(IO.Path.Combine(Application.StartupPath, HelpFile.createHelpFilesDirectoryName, "LabelSoftwareManual.html"), "for the Printable User Manual")
             Catch ex As Exception
                 Browser.Open("http://www.vendor.example/label-software/user-manual.html", "for the Printable User Manual")
             End Try
@@ -606,6 +606,7 @@ errorhandler:
         tbTopToolBar.Dock = DockStyle.Top
         Helper.Ribbon = Nothing
         tbLeftToolBar.Visible = True
+        Me.Controls.Add(Me.StatusBar1)
         Helper.SetMargins(New Padding(0))
         Helper.MarginsChecked = True
         MaximizedBounds = Nothing

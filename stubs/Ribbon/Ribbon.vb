@@ -1,6 +1,7 @@
 ' Stand-in for the third-party WinForms ribbon library (no registry serves it): the ribbon control.
 ' It docks at the top and owner-draws the orb, the quick-access toolbar, the tab row and the panels
-' of the active tab; drop-down lists and the orb menu are ContextMenuStrips built on opening.
+' of the active tab; drop-down lists and the orb menu are ContextMenuStrips built on opening. Panels
+' that do not fit collapse, the widest first, into one button that lists their items.
 Namespace System.Windows.Forms
 
     Public Class Ribbon
@@ -85,7 +86,7 @@ Namespace System.Windows.Forms
                 Return m_orbImage
             End Get
             Set(ByVal value As Image)
-                m_orbImage = value
+                m_orbImage = RibbonItem.NoBlankArt(value)
                 Invalidate()
             End Set
         End Property
@@ -189,11 +190,12 @@ Namespace System.Windows.Forms
             Return b IsNot Nothing AndAlso b.Style <> RibbonButtonStyle.Normal
         End Function
 
-        ''' <summary>Width of a large button: the image above and the text wrapped below it.</summary>
+        ''' <summary>Width of a large button: the image above and one line of text below it, or the text alone wrapped.</summary>
         Private Function LargeTextWidth(ByVal it As RibbonItem) As Integer
-            Dim s As String = If(it.Image Is Nothing AndAlso it.SmallImage Is Nothing, it.DisplayText, it.Text)
+            Dim noImage As Boolean = it.Image Is Nothing AndAlso it.SmallImage Is Nothing
+            Dim s As String = If(noImage, it.DisplayText, it.Text)
             Dim w As Integer = TextSize(s).Width
-            If w > 70 AndAlso s.Contains(" ") Then
+            If noImage AndAlso w > 70 AndAlso s.Contains(" ") Then
                 w = TextRenderer.MeasureText(s, Font, New Size(70, 200), TextFormatFlags.WordBreak).Width
             End If
             Return w
@@ -324,19 +326,58 @@ Namespace System.Windows.Forms
             Dim top As Integer = m_contentTop + 3
             Dim h As Integer = Math.Max(Height - m_tabsMargin.Bottom - 3 - top, m_captionHeight + 12)
             For Each t As RibbonTab In m_tabs
-                x = 4
+                ' Panels that do not fit collapse into one button each, the widest first.
+                Dim shown As New List(Of RibbonPanel)
                 For Each p As RibbonPanel In t.Panels
-                    If Not p.Visible Then
-                        p.m_bounds = Rectangle.Empty
-                        Continue For
-                    End If
-                    Dim right As Integer = LayoutItems(p.Items, x + 4, top + 3, h - m_captionHeight - 6)
-                    Dim w As Integer = Math.Max(right - x + 2, TextSize(p.Text).Width + 12)
-                    p.m_bounds = New Rectangle(x, top, w, h)
-                    x += w + 3
+                    p.Collapsed = False
+                    If p.Visible Then shown.Add(p) Else p.m_bounds = Rectangle.Empty
+                Next
+                If LayoutPanels(shown, top, h) <= Width Then Continue For
+                Dim widest As New List(Of RibbonPanel)(shown)
+                widest.Sort(Function(a, b) b.m_bounds.Width.CompareTo(a.m_bounds.Width))
+                For Each p As RibbonPanel In widest
+                    p.Collapsed = True
+                    If LayoutPanels(shown, top, h) <= Width Then Exit For
                 Next
             Next
         End Sub
+
+        ''' <summary>Places a tab's shown panels from the left; returns the right edge of the last one.</summary>
+        Private Function LayoutPanels(ByVal shown As List(Of RibbonPanel), ByVal top As Integer, ByVal h As Integer) As Integer
+            Dim x As Integer = 4
+            For Each p As RibbonPanel In shown
+                Dim w As Integer
+                If p.Collapsed Then
+                    For Each it As RibbonItem In PanelMenuItems(p)
+                        it.Bounds = Rectangle.Empty
+                        it.ArrowBounds = Rectangle.Empty
+                    Next
+                    w = Math.Max(48, TextSize(p.Text).Width + 12)
+                Else
+                    Dim right As Integer = LayoutItems(p.Items, x + 4, top + 3, h - m_captionHeight - 6)
+                    w = Math.Max(right - x + 2, TextSize(p.Text).Width + 12)
+                End If
+                p.m_bounds = New Rectangle(x, top, w, h)
+                x += w + 3
+            Next
+            Return x
+        End Function
+
+        ''' <summary>What a collapsed panel lists: its items, with the buttons of a button list in place of the list.</summary>
+        Private Shared Iterator Function PanelMenuItems(ByVal p As RibbonPanel) As IEnumerable(Of RibbonItem)
+            For Each it As RibbonItem In p.Items
+                Dim list As RibbonButtonList = TryCast(it, RibbonButtonList)
+                If list Is Nothing Then
+                    Yield it
+                Else
+                    list.Bounds = Rectangle.Empty
+                    list.ArrowBounds = Rectangle.Empty
+                    For Each b As RibbonItem In list.Buttons
+                        Yield b
+                    Next
+                End If
+            Next
+        End Function
 
 #End Region
 
@@ -422,6 +463,15 @@ Namespace System.Windows.Forms
                     g.DrawRectangle(pen, r.X, r.Y, r.Width - 1, r.Height - 1)
                 End Using
                 TextRenderer.DrawText(g, p.Text, Font, cap, TextColorOn(capBack), TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.SingleLine Or TextFormatFlags.EndEllipsis)
+                If p.Collapsed Then
+                    Dim body As New Rectangle(r.X + 2, r.Y + 2, r.Width - 4, cap.Y - r.Y - 4)
+                    Dim hot As Boolean = m_hot IsNot Nothing AndAlso m_hot.Target Is p
+                    DrawHighlight(g, body, hot, hot AndAlso m_pressed IsNot Nothing AndAlso m_pressed.Same(m_hot), False)
+                    Dim fore As Color = If(hot, Color.Black, TextColorOn(ct.Content))
+                    TextRenderer.DrawText(g, p.Text, Font, New Rectangle(body.X, body.Y, body.Width, body.Height - 14), fore, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter Or TextFormatFlags.WordBreak Or TextFormatFlags.EndEllipsis)
+                    DrawArrowGlyph(g, New Rectangle(body.X, body.Bottom - 14, body.Width, 14), fore)
+                    Continue For
+                End If
                 For Each it As RibbonItem In p.Items
                     If Not it.Visible Then Continue For
                     Dim list As RibbonButtonList = TryCast(it, RibbonButtonList)
@@ -643,6 +693,8 @@ Namespace System.Windows.Forms
                 ShowMenu(m_qat.DropDownButtonItems, m_qat.ArrowBounds)
             ElseIf TypeOf target Is RibbonTab Then
                 ActiveTab = DirectCast(target, RibbonTab)
+            ElseIf TypeOf target Is RibbonPanel AndAlso DirectCast(target, RibbonPanel).Collapsed Then
+                ShowMenu(PanelMenuItems(DirectCast(target, RibbonPanel)), DirectCast(target, RibbonPanel).m_bounds)
             ElseIf TypeOf target Is RibbonPanel Then
                 DirectCast(target, RibbonPanel).OnClick()
             ElseIf TypeOf target Is RibbonButtonList Then
@@ -744,6 +796,7 @@ Namespace System.Windows.Forms
             If b IsNot Nothing Then
                 Press(b, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
             Else
+                If TypeOf it Is RibbonCheckBox Then Check(it, Not it.Checked)
                 it.OnClick()
             End If
         End Sub

@@ -123,7 +123,7 @@ Namespace System.Windows.Forms
                 Return m_image
             End Get
             Set(ByVal value As Image)
-                m_image = value
+                m_image = NoBlankArt(value)
                 Changed()
             End Set
         End Property
@@ -133,10 +133,25 @@ Namespace System.Windows.Forms
                 Return m_smallImage
             End Get
             Set(ByVal value As Image)
-                m_smallImage = value
+                m_smallImage = NoBlankArt(value)
                 Changed()
             End Set
         End Property
+
+        ''' <summary>
+        ''' A fully transparent image is a placeholder for missing art: the item is then drawn as one
+        ''' with no image, by its text or tooltip.
+        ''' </summary>
+        Friend Shared Function NoBlankArt(ByVal img As Image) As Image
+            Dim bmp As Bitmap = TryCast(img, Bitmap)
+            If bmp Is Nothing Then Return img
+            For x As Integer = 0 To bmp.Width - 1
+                For y As Integer = 0 To bmp.Height - 1
+                    If bmp.GetPixel(x, y).A <> 0 Then Return img
+                Next
+            Next
+            Return Nothing
+        End Function
 
         Public Property Visible As Boolean
             Get
@@ -349,6 +364,8 @@ Namespace System.Windows.Forms
         Private m_text As String
         Private m_visible As Boolean = True
         Friend m_bounds As Rectangle
+        ''' <summary>Set by the layout when the panel does not fit: it is then one button that lists its items.</summary>
+        Friend Collapsed As Boolean
 
         Public Property Image As Image
         Public Property ButtonMoreVisible As Boolean = True

@@ -1,9 +1,9 @@
 ''' <summary>
 ''' Property dialog of a GS1 DataBar barcode: the value page, the symbology and size on tpBarcode,
 ''' the human readable text on tpText, the 2D composite component on tpComposite, the captions on
-''' tpCaptions, and the position pages. The item has two linked values, the bar data and the
-''' composite data; cmboEditedValue picks the one that the value page shows. Lengths are shown in
-''' the document's units and kept in centimetres by the control. The size follows the symbol.
+''' tpCaptions, and the position pages; frmDDBarcodeControlBase holds the settings every barcode
+''' control has. The item has two linked values, the bar data and the composite data;
+''' cmboEditedValue picks the one that the value page shows.
 ''' </summary>
 Public Class frmDDBarCode_Databar
     ''' <summary>
@@ -24,8 +24,6 @@ Public Class frmDDBarCode_Databar
         fillEnum(cmbShowTextLocation, GetType(MidaDex.Windows.Forms.Databar_Barcode.Databar.HRTextPositions))
         fillEnum(cmbCompositeMode, GetType(MidaDex.Windows.Forms.Databar_Barcode.MicroPDF417.MicroPDF417_CompactionModes))
         fillEnum(cmbCompositeErrorCorrection, GetType(MidaDex.Windows.Forms.Databar_Barcode.PDF417.ErrorCorrectionLevels))
-        fillEnum(cmbCaptionAlignmentAbove, GetType(StringAlignment))
-        fillEnum(cmbCaptionAlignmentBelow, GetType(StringAlignment))
         Exit Sub
 ErrorHandler:
         errorOut("frmDDBarCode_Databar:New", False, True, 0, Nothing)
@@ -58,13 +56,6 @@ ErrorHandler:
         ckDataBarSuggestedHeight.Checked = bc.DataBarSuggestedHeight
         nudExpandedStackedSegments.Value = bc.ExpandedStackedSegments
 
-        nbXDimension.Text = CStr(cmToUnits(bc.XDimensionCM))
-        nbLeftMargin.Text = CStr(cmToUnits(bc.LeftMarginCM))
-        nbTopMargin.Text = CStr(cmToUnits(bc.TopMarginCM))
-        ckApplyTilde.Checked = bc.ApplyTilde
-        butForeColor.BackColor = bc.ForeColor
-        butBackColor.BackColor = bc.BackColor
-
         ckShowText.Checked = bc.ShowText
         cmbShowTextLocation.SelectedItem = bc.ShowTextLocation
         ckIncludeAIinHRText.Checked = bc.IncludeAIinHRText
@@ -83,21 +74,10 @@ ErrorHandler:
         nudCompositeXtoYRatio.Value = bc.XtoYRatio
         ckTruncatePDF417.Checked = bc.TruncatePDF417
 
-        txCaptionAbove.Text = bc.CaptionAbove
-        showFont(butCaptionFontAbove, bc.CaptionFontAbove)
-        butCaptionColorAbove.BackColor = bc.CaptionTopColor
-        cmbCaptionAlignmentAbove.SelectedItem = bc.CaptionTopAlignment
-        nbCaptionSpaceAbove.Text = CStr(cmToUnits(bc.CaptionTopSpace))
-        txCaptionBelow.Text = bc.CaptionBelow
-        showFont(butCaptionFontBelow, bc.CaptionFontBelow)
-        butCaptionColorBelow.BackColor = bc.CaptionBottomColor
-        cmbCaptionAlignmentBelow.SelectedItem = bc.CaptionBottomAlignment
-        nbCaptionSpaceBelow.Text = CStr(cmToUnits(bc.CaptionBottomSpace))
-
-        For Each l As Label In New Label() {lblSuppSeparationUnits, lblBarHeightUnits, lblXDimensionUnits, lblLeftMarginUnits, lblTopMarginUnits, lblTextMarginUnits, lblCaptionSpaceAboveUnits, lblCaptionSpaceBelowUnits}
+        For Each l As Label In New Label() {lblSuppSeparationUnits, lblBarHeightUnits, lblTextMarginUnits}
             l.Text = myDDSubComponent.UnitsName
         Next
-        TabControl1.SelectedTab = tpValue
+        showBarcodeSettings(bc)
     End Sub
 
     ''' <summary>
@@ -121,13 +101,7 @@ ErrorHandler:
         bc.BarHeightCM = unitsToCm(CSng(nbBarHeight.Text))
         bc.DataBarSuggestedHeight = ckDataBarSuggestedHeight.Checked
         bc.ExpandedStackedSegments = CInt(nudExpandedStackedSegments.Value)
-
-        bc.XDimensionCM = unitsToCm(CSng(nbXDimension.Text))
-        bc.LeftMarginCM = unitsToCm(CSng(nbLeftMargin.Text))
-        bc.TopMarginCM = unitsToCm(CSng(nbTopMargin.Text))
-        bc.ApplyTilde = ckApplyTilde.Checked
-        bc.ForeColor = butForeColor.BackColor
-        bc.BackColor = butBackColor.BackColor
+        applyBarcodeSettings(bc)
 
         bc.ShowText = ckShowText.Checked
         If cmbShowTextLocation.SelectedIndex <> -1 Then bc.ShowTextLocation = cmbShowTextLocation.SelectedItem
@@ -145,17 +119,6 @@ ErrorHandler:
         bc.PDFRows = CInt(nudCompositeRows.Value)
         bc.XtoYRatio = CInt(nudCompositeXtoYRatio.Value)
         bc.TruncatePDF417 = ckTruncatePDF417.Checked
-
-        bc.CaptionAbove = txCaptionAbove.Text
-        bc.CaptionFontAbove = CType(butCaptionFontAbove.Tag, Font)
-        bc.CaptionTopColor = butCaptionColorAbove.BackColor
-        If cmbCaptionAlignmentAbove.SelectedIndex <> -1 Then bc.CaptionTopAlignment = cmbCaptionAlignmentAbove.SelectedItem
-        bc.CaptionTopSpace = unitsToCm(CSng(nbCaptionSpaceAbove.Text))
-        bc.CaptionBelow = txCaptionBelow.Text
-        bc.CaptionFontBelow = CType(butCaptionFontBelow.Tag, Font)
-        bc.CaptionBottomColor = butCaptionColorBelow.BackColor
-        If cmbCaptionAlignmentBelow.SelectedIndex <> -1 Then bc.CaptionBottomAlignment = cmbCaptionAlignmentBelow.SelectedItem
-        bc.CaptionBottomSpace = unitsToCm(CSng(nbCaptionSpaceBelow.Text))
         bc.DoPaint = True
 
         MyBase.applyAll()
@@ -199,47 +162,7 @@ ErrorHandler:
         If FontDialog1.ShowDialog(Me) = DialogResult.OK Then showFont(butTextFont, FontDialog1.Font)
     End Sub
 
-    Private Function cmToUnits(ByVal cm As Single) As Single
-        Return myDDSubComponent.PointsToUnits(RulerConverter.UnitsToPoints(cm, supportedUnits.cm))
-    End Function
-
-    Private Function unitsToCm(ByVal value As Single) As Single
-        Return RulerConverter.PointsToUnits(myDDSubComponent.UnitsToPoints(value), supportedUnits.cm)
-    End Function
-
-    Private Shared Sub fillEnum(ByVal c As ComboBox, ByVal t As Type)
-        For Each v As Object In [Enum].GetValues(t)
-            c.Items.Add(v)
-        Next
-    End Sub
-
-    ''' <summary>
-    ''' A font button keeps its pending font in Tag and names it in its text.
-    ''' </summary>
-    Private Sub showFont(ByVal b As Button, ByVal f As Font)
-        b.Tag = f
-        b.Text = f.Name & ", " & Math.Round(f.SizeInPoints, 1) & " pt"
-    End Sub
-
-    ''' <summary>
-    ''' The caption fonts are kept in pixels, the unit the item saves and loads them in.
-    ''' </summary>
-    Private Sub captionFont_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butCaptionFontAbove.Click, butCaptionFontBelow.Click
-        Dim b As Button = CType(sender, Button)
-        FontDialog1.Font = CType(b.Tag, Font)
-        If FontDialog1.ShowDialog(Me) = DialogResult.OK Then
-            Dim g As Graphics = Me.CreateGraphics
-            showFont(b, New Font(FontDialog1.Font.FontFamily, FontDialog1.Font.SizeInPoints * g.DpiY / 72, FontDialog1.Font.Style, GraphicsUnit.Pixel))
-            g.Dispose()
-        End If
-    End Sub
-
-    ''' <summary>
-    ''' A colour button shows its pending colour as its own background.
-    ''' </summary>
-    Private Sub color_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butForeColor.Click, butBackColor.Click, butCaptionColorAbove.Click, butCaptionColorBelow.Click, butTextColor.Click
-        Dim b As Button = CType(sender, Button)
-        ColorDialog1.Color = b.BackColor
-        If ColorDialog1.ShowDialog(Me) = DialogResult.OK Then b.BackColor = ColorDialog1.Color
+    Private Sub textColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles butTextColor.Click
+        MidaDex.Windows.Forms.BarcodeDrawing.PickColor(butTextColor, ColorDialog1)
     End Sub
 End Class

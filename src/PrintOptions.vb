@@ -190,7 +190,9 @@ Public Class PrintOptions
             ' This settings object is only used to test the requested name; the document's own
             ' settings are not touched until the name is accepted.
             Dim ourPrinter As New PrinterSettings
-            ourPrinter.PrinterName = Value
+            ' Mono keeps the name but throws while loading the settings of a printer that is not
+            ' installed; IsValid then answers False below.
+            Try : ourPrinter.PrinterName = Value : Catch ex As NullReferenceException : End Try
 
             Dim validPrinterName As Boolean
 
@@ -569,6 +571,10 @@ err:
         End If
         If result <> DialogResult.Cancel Or silent = True Then
             initStatusForm()
+            updatePageSettings()
+            ' Mono's print preview leaves its own controller on the document; a print goes back to
+            ' the standard one set in New.
+            If TypeOf PrintDocument1.PrintController Is PrintControllerWithStatusDialog Then PrintDocument1.PrintController = New StandardPrintController
             ' Copies and collation are read after the dialog closes, so choices made there apply
             ' to this job.
             PrintDocument1.PrinterSettings.Copies = PrintRangeDefinition.copies
@@ -833,9 +839,10 @@ pageLaidOut:
                 ' pages it has received.
                 PrintPreviewDialog1.Visible = True 'Force print Preview to update its check if there are multiple pages to view
                 ' The runtime's major version picks between the ToolStrip and ToolBar layouts of
-                ' the preview dialog; the page selector is set back to page 1.
+                ' the preview dialog; the preview is set back to page 1 (its page selector counts
+                ' from 1 in .NET and from 0 in Mono).
                 If Left(System.Environment.Version.ToString, 1) >= "2" Then
-                    CType(PrintPreviewDialog1.Controls(1).Controls(0), NumericUpDown).Value = 1
+                    PrintPreviewDialog1.PrintPreviewControl.StartPage = 0
                 Else
                     CType(CType(PrintPreviewDialog1.Controls(1), ToolBar).Controls(1), NumericUpDown).Value = 1
                 End If
@@ -931,6 +938,10 @@ err:
             .Bottom = 0
         End With
         PrintDocument1.DefaultPageSettings.PaperSize = Me.getPrintSettings().DefaultPageSettings.PaperSize
+        ' The stock's paper, where the printer has a size of that name or of those dimensions.
+        For Each pgSize As Printing.PaperSize In Me.getPrintSettings().PaperSizes
+            If pgSize.PaperName = LabelStockDefinition.PaperName OrElse (LabelStockDefinition.PaperSize IsNot Nothing AndAlso pgSize.Width = LabelStockDefinition.PaperSize.Width And pgSize.Height = LabelStockDefinition.PaperSize.Height) Then PrintDocument1.DefaultPageSettings.PaperSize = pgSize : Exit For
+        Next
         PrintDocument1.DefaultPageSettings.PaperSource = Me.getPrintSettings().DefaultPageSettings.PaperSource
         Exit Sub
 err:
@@ -1072,24 +1083,37 @@ err:
 #End Region
 
     ''' <summary>
-    ''' Hides the preview's own print button, using the ToolStrip layout on runtime 2 and later and
-    ''' the ToolBar layout otherwise. If the preview is an MDI child, it also refreshes the main
-    ''' window's menus.
+    ''' Hides the preview's own print button, using the ToolStrip layout where the dialog has one
+    ''' (runtime 2 and later) and the ToolBar layout otherwise (also Mono's). If the preview is an
+    ''' MDI child, it also refreshes the main window's menus.
     ''' </summary>
     Private Sub PrintPreviewDialog1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles PrintPreviewDialog1.Activated
-        If Left(System.Environment.Version.ToString, 1) >= "2" Then
+        If previewControl(PrintPreviewDialog1, GetType(ToolStrip)) IsNot Nothing Then
             Dim tS As System.Windows.Forms.ToolStrip
             Dim tI As System.Windows.Forms.ToolStripItem
             Dim tempString As String = ""
-            tS = CType(PrintPreviewDialog1.Controls(1), System.Windows.Forms.ToolStrip)
+            tS = CType(previewControl(PrintPreviewDialog1, GetType(ToolStrip)), System.Windows.Forms.ToolStrip)
             'hide the print button on the ToolStrip
             tI = tS.Items.Item(0)
             tI.Visible = False
         Else
-            CType(PrintPreviewDialog1.Controls(1), ToolBar).Buttons.Item(0).Visible = False 'Reomves the print button on ToolBar
+            CType(previewControl(PrintPreviewDialog1, GetType(ToolBar)), ToolBar).Buttons.Item(0).Visible = False 'Reomves the print button on ToolBar
         End If
         If PrintPreviewDialog1.MdiParent IsNot Nothing Then
             CType(PrintPreviewDialog1.MdiParent, frmMidaDexMain).UpdateMainMenuItemsAndToolBarButtons(False, Nothing)
         End If
     End Sub
+
+    ''' <summary>
+    ''' The first control of the given type among the preview dialog's controls and theirs, as the
+    ''' runtimes lay the dialog out differently; Nothing if there is none.
+    ''' </summary>
+    Private Function previewControl(ByVal parent As Control, ByVal controlType As Type) As Control
+        For Each c As Control In parent.Controls
+            If controlType.IsInstanceOfType(c) Then Return c
+            Dim found As Control = previewControl(c, controlType)
+            If found IsNot Nothing Then Return found
+        Next
+        Return Nothing
+    End Function
 End Class

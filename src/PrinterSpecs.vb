@@ -783,10 +783,10 @@ premature_termination:
         Dim appFolder As String = "MidaDex"
         ' The cache file is Documents\MidaDex Labels\printerInfo.xml; the folder is created on
         ' the first save.
-        Dim DirectoryWhereTemplatesAreSaved As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\" & appFolder & " Labels\")
+        Dim DirectoryWhereTemplatesAreSaved As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), appFolder & " Labels"))
         If DirectoryWhereTemplatesAreSaved.Exists = False Then DirectoryWhereTemplatesAreSaved.Create()
 
-        Dim fileWhereTemplateIsSaved As String = DirectoryWhereTemplatesAreSaved.FullName & "printerInfo.xml"
+        Dim fileWhereTemplateIsSaved As String = System.IO.Path.Combine(DirectoryWhereTemplatesAreSaved.FullName, "printerInfo.xml")
         Dim tmp As XmlDocument = New System.Xml.XmlDocument
         Dim tempNode As XmlNode
         tmp.CreateNode(XmlNodeType.Element, "Document", "")
@@ -825,8 +825,8 @@ premature_termination:
         ' next constructor loads the file again, or leaves it partly filled.
         knownPrinters = Nothing
         Dim appFolder As String = "MidaDex"
-        Dim DirectoryWhereTemplatesAreSaved As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\" & appFolder & " Labels\")
-        Dim fileWhereTemplateIsSaved As String = DirectoryWhereTemplatesAreSaved.FullName & "printerInfo.xml"
+        Dim DirectoryWhereTemplatesAreSaved As System.IO.DirectoryInfo = New System.IO.DirectoryInfo(System.IO.Path.Combine(System.Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments), appFolder & " Labels"))
+        Dim fileWhereTemplateIsSaved As String = System.IO.Path.Combine(DirectoryWhereTemplatesAreSaved.FullName, "printerInfo.xml")
         ' A missing file gives an empty cache, not Nothing.
         If System.IO.File.Exists(fileWhereTemplateIsSaved) = False Then
             knownPrinters = New Collection

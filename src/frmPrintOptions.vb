@@ -157,7 +157,7 @@ errorHandler:
                 If labelCount >= CType(nudFirstLabelPositionToPrintOn.Value, Single) And _
                 labelCount <= CType((nudFirstLabelPositionToPrintOn.Value + nudLabelsToPrintPerPage.Value - System.Decimal.One), Single) Then
 
-                    gr.DrawImage(mPrintOptions.LabelComponent1.DDCanvas1.getMetafile(), columnLocation, rowLocation, labelWidth, labelHeight)
+                    gr.DrawImage(mPrintOptions.LabelComponent1.DDCanvas1.getBMP(), columnLocation, rowLocation, labelWidth, labelHeight)
                     'draw the already pre-printed labels
                     If labelCount = CType(nudFirstLabelPositionToPrintOn.Value, Single) Then
                         gr.DrawRectangle(New Pen(Color.Red), columnLocation, rowLocation, labelWidth, labelHeight)
@@ -186,6 +186,8 @@ errorHandler:
             End If
 
         Next
+        ' Mono draws into the bitmap only once the Graphics is released.
+        gr.Dispose()
         'if called inside a dialog then draw directly on the control
         If Me.Height > 320 Then
             Dim gr1 As Graphics = Me.pbExample.CreateGraphics

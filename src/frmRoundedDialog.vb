@@ -153,7 +153,6 @@ eh:
     ' The window is clipped to the full outer size with 10 px corners, e.g. 701 x 582.
     r1 = New System.Drawing.Region(getRoundedPathForForm(10, r, i, True, True))
     Me.Region = r1
-    r1.Dispose()
     ' Refresh repaints the title bar and border against the new outline.
     Me.Refresh()
     Exit Sub

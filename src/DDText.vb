@@ -485,6 +485,12 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
             End If
         End If
 
+        ' The font is drawn in pixels of g: Mono draws a font in points at 96 dpi whatever the
+        ' device, so printed text came out at a third of its size. The font in points comes back
+        ' at the end.
+        Dim pointFont As Font = mFont
+        If g.DpiY > 0 Then mFont = New Font(mFont.FontFamily, mFont.SizeInPoints * g.DpiY / 72, mFont.Style, GraphicsUnit.Pixel)
+
         Dim s_brush As New Drawing.SolidBrush(FontColor)
         g.TextRenderingHint = System.Drawing.Text.TextRenderingHint.AntiAlias
         g.TextContrast = 3
@@ -638,10 +644,12 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
         ' ResetTransform clears the whole transform, including any g carried before this call.
         g.ResetTransform()
         g.PageUnit = oldPageUnit
+        mFont = pointFont
 
         stopResize = False
         Exit Sub
-errorH: Call Debugger.errorOut("DDText:drawSelf", False, True, 0, Nothing)
+errorH: If pointFont IsNot Nothing Then mFont = pointFont
+        Call Debugger.errorOut("DDText:drawSelf", False, True, 0, Nothing)
     End Sub
 
     Protected Overrides Function updateMetaFile() As Imaging.Metafile

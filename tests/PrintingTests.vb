@@ -38,6 +38,32 @@ Public Class PrintingTests
         Assert.InRange(preview.GetPreviewPageInfo()(0).Image.Height, 1168, 1170)
     End Sub
 
+    <Fact>
+    Public Sub TextIsPrintedAtItsPointSizeOnAPrinterResolution()
+        ' 36 pt capitals on a 300 dpi page stand about 0.7 x 36 / 72 x 300 = 105 pixels high.
+        Dim t As DDText = New DesignSpace().LabelComponent1.DDCanvas1.addText()
+        t.Value(1) = "HH"
+        t.mFont = New Font("DejaVu Sans", 36)
+        Dim page As New Bitmap(800, 400)
+        page.SetResolution(300, 300)
+        Using g As Graphics = Graphics.FromImage(page)
+            g.Clear(Color.White)
+            g.PageUnit = GraphicsUnit.Point
+            t.drawSelf(g, 10, 10, True)
+        End Using
+        Dim top As Integer = -1, bottom As Integer = -1
+        For y As Integer = 0 To page.Height - 1
+            For x As Integer = 0 To page.Width - 1
+                If page.GetPixel(x, y).R < 128 Then
+                    If top < 0 Then top = y
+                    bottom = y
+                    Exit For
+                End If
+            Next
+        Next
+        Assert.InRange(bottom - top, 90, 120)
+    End Sub
+
     ' Prints labels 1 to 4 from sheet position 2 and answers "row,column" of each sheet position
     ' that holds a label, row by row.
     Private Shared Function filledCells(ByVal ordering As printOrderingTypes) As String()

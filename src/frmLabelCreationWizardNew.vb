@@ -50,10 +50,10 @@ errorhandler:
                     mshortname = Microsoft.VisualBasic.Left(Value, 3) + Replace(Value, Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\" + lookfor + " Labels\", "..")
                 Else
                     Dim temparray() As String
-                    temparray = Split(Value, "\")
-                    ' Keeps the drive and the file name only, e.g. "D:\work\x.lbl" becomes
-                    ' "D:\..\x.lbl".
-                    mshortname = Microsoft.VisualBasic.Left(Value, 3) + "..\" + temparray(temparray.Length - 1)
+                    temparray = Split(Value, IO.Path.DirectorySeparatorChar)
+                    ' Keeps the root and the file name only, e.g. "D:\work\x.lbl" becomes
+                    ' "D:\..\x.lbl" and "/home/me/x.lbl" becomes "/../x.lbl".
+                    mshortname = IO.Path.GetPathRoot(Value) + ".." + IO.Path.DirectorySeparatorChar + temparray(temparray.Length - 1)
 
                 End If
             Else

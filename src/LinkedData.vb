@@ -257,7 +257,7 @@ Public Class LinkedData
 
     ReadOnly Property FriendlyName() As String
         Get
-            ' Without data, only the ID is shown. Otherwise the text after the last backslash of
+            ' Without data, only the ID is shown. Otherwise the text after the last separator of
             ' the file spec is used.
             If linkedDataTable Is Nothing Then
                 Return "Table - " & mtableID
@@ -265,7 +265,7 @@ Public Class LinkedData
             Dim mfriendlyFileName As String = ExternalDataFileSpec
             If ExternalDataFileSpec <> "" Then
                 For i As Integer = Len(ExternalDataFileSpec) To 1 Step -1
-                    If Mid(ExternalDataFileSpec, i, 1) = "\" Then
+                    If Mid(ExternalDataFileSpec, i, 1) = IO.Path.DirectorySeparatorChar Then
                         mfriendlyFileName = Right(ExternalDataFileSpec, Len(ExternalDataFileSpec) - i)
                         Exit For
                     End If

@@ -73,7 +73,7 @@ Partial Public Class DDCanvas
 
 		' xOffset and yOffset are in points by now, matching the Point page unit set above, so the
 		' cached bitmap lands at the same place whatever unit the caller's graphics started in.
-		g.DrawImage(tmpMetaBitmap, CInt(xOffset), CInt(yOffset))
+		g.DrawImage(tmpMetaBitmap, CInt(xOffset), CInt(yOffset), Me.componentWidth, Me.componentHeight)
 		Exit Sub
 errorHandler:
 		' On any error the picture is not drawn; the error is only logged.
@@ -249,6 +249,10 @@ continueWithNextItem:
 		Exit Function
 errorHandler:
 		Debugger.errorOut("DDCanvas:updateMetafile", False, True, 0, Nothing)
+		' An item that fails to draw (Mono draws no metafile) must not keep the items above it
+		' from being validated; an error outside the loop releases the HDC and keeps the result.
+		If currentDDComponent IsNot Nothing Then Resume Next
+		If tmpMetaFileHDC <> IntPtr.Zero Then tmpMetaFileGraphics.Dispose() : g.ReleaseHdc(tmpMetaFileHDC) : metafileToUpdate = tmpmetaFile : Me.Cursor = Cursors.Default
 	End Function
 
 	Public Overrides Sub validateSettings()

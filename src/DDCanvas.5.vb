@@ -503,11 +503,91 @@ errorHandler:
             Me.validateSettings(True, True)
 
         End If
+        ParentDDComponent.drop(Me, e)
 
         Return
 
 errorHandler:
         errorOut("DDCanvas:DDCanvas_MouseUp", False, True, 0, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' The canvas fills its host, so every press on the label lands here: the host's grab selects
+    ''' the item or handle under the mouse and picks the context menu. A left press on empty
+    ''' canvas also starts the rubber band, in points without zoom or scroll.
+    ''' </summary>
+    Private Sub DDCanvas_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+        On Error GoTo errorHandler
+        lastMouseDownLocation = e.Location
+        Me.Focus()
+        Dim g As Graphics = Me.getCanvasGraphicsGDI
+        mouseDownOnCanvasAtPoint = New PointF(RulerConverter.UnitsToPoints(e.X / g.DpiX, supportedUnits.inch) / Me.Zoom, RulerConverter.UnitsToPoints(e.Y / g.DpiY, supportedUnits.inch) / Me.Zoom)
+        ParentDDComponent.grab(Me, e)
+        bDrawingFocusRectange = e.Button = System.Windows.Forms.MouseButtons.Left AndAlso getComponentOverLocation(e.X, e.Y).ClickControl Is Nothing
+        If bDrawingFocusRectange Then
+            drawSelectionRectangle = True
+            startCornerX = mouseDownOnCanvasAtPoint.X
+            startCornerY = mouseDownOnCanvasAtPoint.Y
+            startCornerXPixels = e.X
+            startCornerYPixels = e.Y
+            selectionRectangle = New RectangleF(startCornerX, startCornerY, 0, 0)
+        End If
+        Exit Sub
+errorHandler:
+        errorOut("DDCanvas:DDCanvas_MouseDown", False, True, 0, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Keeps the item under the mouse for the double-click, reports the position in label points,
+    ''' and with the left button held grows the rubber band or passes the move to the host's drag.
+    ''' </summary>
+    Private Sub DDCanvas_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
+        On Error GoTo errorHandler
+        lastMouseOverVirtualControl = getComponentOverLocation(e.X, e.Y)
+        Dim g As Graphics = Me.getCanvasGraphicsGDI
+        Dim ptX As Single = RulerConverter.UnitsToPoints(e.X / g.DpiX, supportedUnits.inch) / Me.Zoom
+        Dim ptY As Single = RulerConverter.UnitsToPoints(e.Y / g.DpiY, supportedUnits.inch) / Me.Zoom
+        With lastMouseOverVirtualControl
+            If .ClickControl Is Nothing Then
+                RaiseEvent MouseMovingInCanvas(ptX + DesignSpaceParent.ScrollX_Offset_pts, ptY + DesignSpaceParent.ScrollY_Offset_pts, 0, 0, False)
+            Else
+                RaiseEvent MouseMovingInCanvas(ptX + DesignSpaceParent.ScrollX_Offset_pts, ptY + DesignSpaceParent.ScrollY_Offset_pts, .ClickControl.DdSubComponent1.componentLeft, .ClickControl.DdSubComponent1.componentTop, False)
+            End If
+        End With
+        If Not e.Button = System.Windows.Forms.MouseButtons.Left Then Exit Sub
+
+        If bDrawingFocusRectange Then
+            selectionRectangle = New RectangleF(Math.Min(startCornerX, ptX), Math.Min(startCornerY, ptY), Math.Abs(ptX - startCornerX), Math.Abs(ptY - startCornerY))
+            Dim og As Graphics = getCanvasOffscreenGraphicsGDI
+            og.DrawImage(mBackGroundBMP, 0, 0)
+            ControlPaint.DrawFocusRectangle(og, New Rectangle(Math.Min(startCornerXPixels, e.X), Math.Min(startCornerYPixels, e.Y), Math.Abs(e.X - startCornerXPixels), Math.Abs(e.Y - startCornerYPixels)))
+            g.DrawImage(mDoubleBackGroundBMP, 0, 0)
+            ReleaseCanvasGraphics()
+        Else
+            ParentDDComponent.drag(Me, e)
+        End If
+        Exit Sub
+errorHandler:
+        errorOut("DDCanvas:DDCanvas_MouseMove", False, True, 0, Nothing)
+    End Sub
+
+    ' The shortcuts and nudges live on the host; the canvas, not its host, has the focus (taken on
+    ' MouseDown).
+    Private Sub DDCanvas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+        ParentDDComponent.multiSelectTest(sender, e)
+    End Sub
+
+    ' The arrow keys nudge the selection instead of moving the focus to the next control.
+    Protected Overrides Function IsInputKey(ByVal keyData As Keys) As Boolean
+        Select Case keyData And Keys.KeyCode
+            Case Keys.Left, Keys.Right, Keys.Up, Keys.Down
+                Return True
+        End Select
+        Return MyBase.IsInputKey(keyData)
+    End Function
+
+    Private Sub DDCanvas_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
+        ParentDDComponent.keyboardControl(sender, e)
     End Sub
 
     Public Sub beginFastRedrawBackground()

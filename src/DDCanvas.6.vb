@@ -35,10 +35,10 @@ Partial Public Class DDCanvas
         Dim refComponentLeft As Single
 
         ' The offset is subtracted only when aligning to the canvas itself, turning the canvas's
-        ' on-screen left into component coordinates. For any other setter it stays 0, so items
-        ' take the setter's component coordinates directly.
+        ' own left (its place beside the ruler) into the label's 0. For any other setter it stays
+        ' 0, so items take the setter's component coordinates directly.
         If setter.ddSubComponent1 Is Me Then
-            refComponentLeft = setter.left / Zoom
+            refComponentLeft = setter.ddSubComponent1.componentLeft
         End If
 
         Dim ddSubs As New Microsoft.VisualBasic.Collection
@@ -79,7 +79,7 @@ errorHandler:
         Dim refComponentTop As Single
 
         If setter.ddSubComponent1 Is Me Then
-            refComponentTop = setter.top / Zoom
+            refComponentTop = setter.ddSubComponent1.componentTop
         End If
 
         Dim ddSubs As New Microsoft.VisualBasic.Collection
@@ -113,12 +113,12 @@ errorHandler:
         On Error GoTo errorHandler
 
         Dim dd As DDComponent
-        Dim refComponentTop As Single
+        Dim refComponentLeft As Single
 
         ' This offset is nonzero only when the setter is the canvas. For any other setter the
         ' middle is computed purely from component coordinates.
         If setter.ddSubComponent1 Is Me Then
-            refComponentTop = setter.top / Zoom
+            refComponentLeft = setter.ddSubComponent1.componentLeft
         End If
 
         Dim ddSubs As New Microsoft.VisualBasic.Collection
@@ -133,7 +133,7 @@ errorHandler:
 
         Dim ddsub As DDSubComponent
         For Each ddsub In ddSubs
-            ddsub.componentLeft = setter.ddSubComponent1.componentLeft + setter.ddSubComponent1.componentWidth / 2 - ddsub.componentWidth / 2 - refComponentTop
+            ddsub.componentLeft = setter.ddSubComponent1.componentLeft + setter.ddSubComponent1.componentWidth / 2 - ddsub.componentWidth / 2 - refComponentLeft
         Next
 
         Dim i As Integer
@@ -152,10 +152,10 @@ errorHandler:
         On Error GoTo errorHandler
 
         Dim dd As DDComponent
-        Dim refComponentLeft As Single
+        Dim refComponentTop As Single
 
         If setter.ddSubComponent1 Is Me Then
-            refComponentLeft = setter.left / Zoom
+            refComponentTop = setter.ddSubComponent1.componentTop
         End If
 
         Dim ddSubs As New Microsoft.VisualBasic.Collection
@@ -170,7 +170,7 @@ errorHandler:
 
         Dim ddsub As DDSubComponent
         For Each ddsub In ddSubs
-            ddsub.componentTop = setter.ddSubComponent1.componentTop + setter.ddSubComponent1.componentHeight / 2 - ddsub.componentHeight / 2 - refComponentLeft
+            ddsub.componentTop = setter.ddSubComponent1.componentTop + setter.ddSubComponent1.componentHeight / 2 - ddsub.componentHeight / 2 - refComponentTop
         Next
         Dim i As Integer
         For i = 1 To ddSubs.Count
@@ -191,7 +191,7 @@ errorHandler:
         Dim refComponentLeft As Single
 
         If setter.ddSubComponent1 Is Me Then
-            refComponentLeft = setter.left / Zoom
+            refComponentLeft = setter.ddSubComponent1.componentLeft
         End If
 
         Dim ddSubs As New Microsoft.VisualBasic.Collection
@@ -227,7 +227,7 @@ errorHandler:
         Dim refComponentTop As Single
 
         If setter.ddSubComponent1 Is Me Then
-            refComponentTop = (setter.top) / Zoom
+            refComponentTop = setter.ddSubComponent1.componentTop
         End If
 
         Dim ddSubs As New Microsoft.VisualBasic.Collection
@@ -260,10 +260,11 @@ errorHandler:
         On Error GoTo errorHandler
 
         Dim dd As DDComponent
-        Dim refComponentLeft As Single
+        Dim refComponentLeft, refComponentTop As Single
 
         If setter.ddSubComponent1 Is Me Then
-            refComponentLeft = setter.left / Zoom
+            refComponentLeft = setter.ddSubComponent1.componentLeft
+            refComponentTop = setter.ddSubComponent1.componentTop
         End If
 
         Dim ddSubs As New Microsoft.VisualBasic.Collection
@@ -278,7 +279,7 @@ errorHandler:
 
         Dim ddsub As DDSubComponent
         For Each ddsub In ddSubs
-            ddsub.componentLocation(False) = New exactPoint(setter.ddSubComponent1.componentLeft + setter.ddSubComponent1.componentWidth / 2 - ddsub.componentWidth / 2 - refComponentLeft, setter.ddSubComponent1.componentTop + setter.ddSubComponent1.componentHeight / 2 - ddsub.componentHeight / 2 - refComponentLeft)
+            ddsub.componentLocation(False) = New exactPoint(setter.ddSubComponent1.componentLeft + setter.ddSubComponent1.componentWidth / 2 - ddsub.componentWidth / 2 - refComponentLeft, setter.ddSubComponent1.componentTop + setter.ddSubComponent1.componentHeight / 2 - ddsub.componentHeight / 2 - refComponentTop)
         Next
         Dim i As Integer
         For i = 1 To ddSubs.Count
@@ -761,7 +762,8 @@ errorHandler:
         End Get
     End Property
     Private Sub ReleaseCanvasGraphics()
-
+        ' What was drawn on the shared canvas Graphics shows only once it is flushed (seen under Mono).
+        If canvasGraphicsGDI IsNot Nothing Then canvasGraphicsGDI.Flush(Drawing2D.FlushIntention.Sync)
     End Sub
     Public ReadOnly Property getCanvasGraphicsGDI() As Graphics
         Get

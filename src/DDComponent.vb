@@ -1475,7 +1475,8 @@ errorHandler:
 
     ''' <summary>
     ''' KeyDown shortcuts for the canvas; each one does nothing when there is no canvas. Keys not
-    ''' handled here go to a selected text element or make the sub-component re-render.
+    ''' handled here go to a selected text element or make the sub-component re-render. Keys are
+    ''' told apart by KeyCode: under Mono KeyValue also carries the Ctrl and Shift bits.
     ''' </summary>
     Sub multiSelectTest(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         On Error GoTo errorHandler
@@ -1483,49 +1484,49 @@ errorHandler:
             HelpFile.Open()
             Exit Sub
         End If
-        If e.KeyValue = 67 And e.Control Then
+        If e.KeyCode = 67 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.copy()
             Exit Sub
         End If
-        If e.KeyValue = 86 And e.Control Then
+        If e.KeyCode = 86 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.paste(Nothing)
             Exit Sub
         End If
-        If e.KeyValue = 46 Then
+        If e.KeyCode = 46 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.deleteSelected()
             Exit Sub
         End If
-        If e.KeyValue = 89 And e.Control Then
+        If e.KeyCode = 89 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.redo()
             Exit Sub
         End If
-        If e.KeyValue = 90 And e.Control Then
+        If e.KeyCode = 90 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.undo()
             Exit Sub
         End If
-        If e.KeyValue = 65 And e.Control Then
+        If e.KeyCode = 65 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.selectAll()
             Exit Sub
         End If
-        If e.KeyValue = 79 And e.Control Then
+        If e.KeyCode = 79 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1534,7 +1535,7 @@ errorHandler:
             CType(CType(getCanvas.ParentForm, frmMidaDexDocument).MdiParent, frmMidaDexMain).OpenExistingDocument()
             Exit Sub
         End If
-        If e.KeyValue = 78 And e.Control Then
+        If e.KeyCode = 78 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1542,7 +1543,7 @@ errorHandler:
             Exit Sub
         End If
 
-        If e.KeyValue = 80 And e.Control Then
+        If e.KeyCode = 80 And e.Control Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1554,7 +1555,7 @@ errorHandler:
         ' These four keys nudge the selection with a step that grows on each repeated KeyDown: by
         ' 1, or by 0.1 with Ctrl or Shift. The first press moves 2 and the next 3; with Ctrl held
         ' they move 1.1, then 1.2.
-        If e.KeyValue = 100 Then
+        If e.KeyCode = 100 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1567,7 +1568,7 @@ errorHandler:
 
             Exit Sub
         End If
-        If e.KeyValue = 104 Then
+        If e.KeyCode = 104 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1580,7 +1581,7 @@ errorHandler:
 
             Exit Sub
         End If
-        If e.KeyValue = 102 Then
+        If e.KeyCode = 102 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1592,7 +1593,7 @@ errorHandler:
             getCanvas.dropSelected(speedUpArrowMove, 0)
             Exit Sub
         End If
-        If e.KeyValue = 98 Then
+        If e.KeyCode = 98 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1606,7 +1607,7 @@ errorHandler:
             Exit Sub
         End If
         ' These three key values end here without reaching the sub-component.
-        If e.KeyValue = 17 Or e.KeyValue = 16 Or e.KeyValue = 18 Then
+        If e.KeyCode = 17 Or e.KeyCode = 16 Or e.KeyCode = 18 Then
             Exit Sub
         End If
         Dim component As DDSubComponent = DdSubComponent1
@@ -1661,28 +1662,28 @@ errorHandler:
         On Error GoTo errorHandler
         Dim offset As Single = 1
         If e.Control Or e.Shift Then offset = 0.1
-        If e.KeyValue = 37 Then
+        If e.KeyCode = 37 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.dropSelected(-offset, 0)
             Exit Sub
         End If
-        If e.KeyValue = 38 Then
+        If e.KeyCode = 38 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.dropSelected(0, -offset)
             Exit Sub
         End If
-        If e.KeyValue = 39 Then
+        If e.KeyCode = 39 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
             getCanvas.dropSelected(offset, 0)
             Exit Sub
         End If
-        If e.KeyValue = 40 Then
+        If e.KeyCode = 40 Then
             If getCanvas Is Nothing Then
                 Exit Sub
             End If
@@ -1690,7 +1691,7 @@ errorHandler:
             Exit Sub
         End If
         ' Releasing one of the accelerating keys resets their step to 1.
-        If e.KeyValue = 98 Or e.KeyValue = 100 Or e.KeyValue = 102 Or e.KeyValue = 104 Then
+        If e.KeyCode = 98 Or e.KeyCode = 100 Or e.KeyCode = 102 Or e.KeyCode = 104 Then
             speedUpArrowMove = 1
             Exit Sub
         End If

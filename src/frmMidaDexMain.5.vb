@@ -376,6 +376,7 @@ ErrorMsg:
             ribButQuickAccessPrint.Enabled = False
             ribButQuickAccessPrintPreview.Enabled = False
         End If
+        showMenuStates(sender, miFile)
     End Sub
 
     ''' <summary>
@@ -688,12 +689,29 @@ UpdateToolBarForExistingWindow:
     End Sub
 
     ''' <summary>
+    ''' Under Mono a maximized document's window shows copies of the main menu's items, and the
+    ''' states set on the originals do not reach them: the copy that opens takes them over.
+    ''' </summary>
+    Private Sub showMenuStates(ByVal sender As Object, ByVal original As MenuItem)
+        Dim shown As MenuItem = TryCast(sender, MenuItem)
+        If shown Is Nothing OrElse shown Is original Then Exit Sub
+        For i As Integer = 0 To Math.Min(shown.MenuItems.Count, original.MenuItems.Count) - 1
+            shown.MenuItems(i).Enabled = original.MenuItems(i).Enabled
+            shown.MenuItems(i).Visible = original.MenuItems(i).Visible
+            shown.MenuItems(i).Checked = original.MenuItems(i).Checked
+            shown.MenuItems(i).Text = original.MenuItems(i).Text
+            showMenuStates(shown.MenuItems(i), original.MenuItems(i))
+        Next
+    End Sub
+
+    ''' <summary>
     ''' Menu states are recomputed each time the Edit menu opens, so they match the current
     ''' selection.
     ''' </summary>
     Private Sub miEdit_Select(ByVal sender As Object, ByVal e As System.EventArgs) Handles miEdit.Select
         On Error GoTo ErrorMsg
         UpdateMainMenuItemsAndToolBarButtons()
+        showMenuStates(sender, miEdit)
         Exit Sub
 ErrorMsg:
         Debugger.errorOut("frmMidaDexMain:miEditAddItemMICR_Click", False, True, 0, Nothing)

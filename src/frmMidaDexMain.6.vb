@@ -527,6 +527,7 @@ ErrHand:
             ribButMeasureInches.Checked = False
             ribCbShowGridLines.Checked = False
         End If
+        showMenuStates(sender, miView)
         Exit Sub
 ErrHand:
         errorOut("frmMidaDexMain:miView_Select", False, True, 0, Nothing)
@@ -665,6 +666,7 @@ ErrHand:
 
     Private Sub miToolsDataSets_Select(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miToolsDataSets.Select
         updateContextDependentDataSetOptions()
+        showMenuStates(sender, miToolsDataSets)
     End Sub
 
     ''' <summary>

@@ -25,8 +25,11 @@ Namespace Windows.Forms.BarcodeDrawing
         Public Resolution As Single
         Public ReadOnly Bars As New List(Of Rectangle)
         Public ReadOnly Texts As New List(Of LayoutText)
+        ''' <summary>Where the symbol's (0, 0) has been moved to by Offset.</summary>
+        Public Origin As PointF
 
         Public Sub Offset(ByVal dx As Integer, ByVal dy As Integer)
+            Origin = New PointF(Origin.X + dx, Origin.Y + dy)
             For i As Integer = 0 To Bars.Count - 1
                 Dim r As Rectangle = Bars(i)
                 r.Offset(dx, dy)
@@ -525,11 +528,7 @@ Namespace Windows.Forms.BarcodeDrawing
                 Using back As New SolidBrush(BackColor)
                     g.FillRectangle(back, 0, 0, lay.Width, lay.Height)
                 End Using
-                Using bar As New SolidBrush(ForeColor)
-                    For Each r As Rectangle In lay.Bars
-                        g.FillRectangle(bar, r)
-                    Next
-                End Using
+                DrawSymbol(g, lay)
                 For Each t As LayoutText In lay.Texts
                     Using brush As New SolidBrush(t.Color), format As New StringFormat()
                         format.Alignment = t.Alignment
@@ -539,6 +538,15 @@ Namespace Windows.Forms.BarcodeDrawing
             Finally
                 g.Restore(state)
             End Try
+        End Sub
+
+        ''' <summary>Draws the symbol itself (by default its bars) in ForeColor, over the BackColor already filled.</summary>
+        Protected Overridable Sub DrawSymbol(ByVal g As Graphics, ByVal lay As SymbolLayout)
+            Using bar As New SolidBrush(ForeColor)
+                For Each r As Rectangle In lay.Bars
+                    g.FillRectangle(bar, r)
+                Next
+            End Using
         End Sub
 
         ''' <summary>Whole device pixels for a length in cm.</summary>

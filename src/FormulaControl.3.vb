@@ -300,8 +300,6 @@ Partial Public Class FormulaControl
                         If UCase(Mid(expression, pos, 6)) = "AMPM()" Then
                             makeColor(colorOffset + pos - 1, 4, EntityColor_ReservedWord)
                             Dim ampmNode As New formulaNode
-                            Dim tempHour As Int32 = Now.Hour + 1
-                            If tempHour > 12 Then tempHour = tempHour - 12
                             ampmNode.value = If(Now.Hour < 12, "AM", "PM")
                             ansNodeCol.Add(ampmNode)
                             temp = ""
@@ -401,7 +399,6 @@ Partial Public Class FormulaControl
                             makeColor(colorOffset + pos - 1, 4, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
                             Dim hour As Int32 = (Now.Hour + 11) Mod 12 + 1
-                            If hour > 12 Then hour = hour - 12
                             newNode.value = hour.ToString
                             ansNodeCol.Add(newNode)
                             temp = ""
@@ -411,7 +408,6 @@ Partial Public Class FormulaControl
                             makeColor(colorOffset + pos - 1, 6, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
                             Dim hourno As Int32 = (Now.Hour + 11) Mod 12 + 1
-                            If hourno > 12 Then hourno = hourno - 12
                             If hourno.ToString.Length = 1 Then
                                 newNode.value = "0" & hourno.ToString
                             Else
@@ -425,7 +421,6 @@ Partial Public Class FormulaControl
                             makeColor(colorOffset + pos - 1, 6, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
                             Dim hour As Int32 = (Now.Hour + 11) Mod 12 + 1
-                            If hour > 12 Then hour = hour - 12
                             newNode.value = hour.ToString
                             ansNodeCol.Add(newNode)
                             temp = ""
@@ -435,7 +430,6 @@ Partial Public Class FormulaControl
                             makeColor(colorOffset + pos - 1, 8, EntityColor_ReservedWord)
                             Dim newNode As New formulaNode
                             Dim hourno As Int32 = (Now.Hour + 11) Mod 12 + 1
-                            If hourno > 12 Then hourno = hourno - 12
                             If hourno.ToString.Length = 1 Then
                                 newNode.value = "0" & hourno.ToString
                             Else

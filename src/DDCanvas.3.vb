@@ -344,13 +344,13 @@ errorHandler:
 			' replacing it fails, it is dropped and the old background stays in use until the next
 			' call.
 			If tmpBackGroundBMP Is Nothing Then
-				tmpBackGroundBMP = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format24bppRgb)
+				tmpBackGroundBMP = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format32bppArgb)
 			Else
 				Try
 					'get a non-dirty bitmap for this background
 					If Not Me.Width = tmpBackGroundBMP.Width Or Not (Me.Height = tmpBackGroundBMP.Height) Then
 						tmpBackGroundBMP.Dispose()
-						tmpBackGroundBMP = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format24bppRgb)
+						tmpBackGroundBMP = New Bitmap(Me.Width, Me.Height, Imaging.PixelFormat.Format32bppArgb)
 					End If
 				Catch
 					'get a new background bitmap

@@ -115,6 +115,29 @@ Public Class CanvasTests
     End Sub
 
     <Fact>
+    Public Sub EachGridlinesToggleShowsTheStateItSetsOnScreen()
+        Using window As New Form With {.StartPosition = FormStartPosition.Manual, .Location = Point.Empty, .Size = New Size(800, 600)}
+            window.Controls.Add(design)
+            window.Show()
+            ' Pixels of the canvas's middle row on screen that are not the label's colour: grid
+            ' lines and the frame outside the printable area.
+            Dim marked = Function() As Integer
+                             Application.DoEvents()
+                             Using shown As New Bitmap(canvas.Width, canvas.Height), g As Graphics = Graphics.FromImage(shown)
+                                 g.CopyFromScreen(canvas.PointToScreen(Point.Empty), Point.Empty, canvas.Size)
+                                 Return Enumerable.Range(0, shown.Width).Count(Function(x) shown.GetPixel(x, shown.Height \ 2).ToArgb <> canvas.labelColor.ToArgb)
+                             End Using
+                         End Function
+            canvas.showGridLines = False
+            Dim frameOnly As Integer = marked()
+            canvas.showGridLines = True
+            Assert.True(marked() > frameOnly)
+            canvas.showGridLines = False
+            Assert.Equal(frameOnly, marked())
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RubberBandSelectsTheItemsItTouches()
         Dim a As DDSubComponent = place(canvas.addText(), 20, 20, 30, 15)
         Dim b As DDSubComponent = place(canvas.addShape(), 60, 30, 30, 15)

@@ -117,14 +117,7 @@ ErrorMsg:
 
     Private Sub ribOrbButExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ribOrbButExit.Click
         On Error GoTo ErrorMsg
-        ' With no document open this handler returns without closing the main window. With one
-        ' open, it goes on to closeMain.
-        If Me.ActiveMdiChild IsNot Nothing Then GoTo closeMain
-        Exit Sub
-CloseThenMain:
-        Me.ActiveMdiChild.Close()
-closeMain:
-        If Me.ActiveMdiChild Is Nothing Then GoTo CloseThenMain
+        ' As File > Exit: closing the main window asks each open label to save.
         Me.Close()
         Exit Sub
 ErrorMsg:

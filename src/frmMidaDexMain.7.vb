@@ -616,8 +616,26 @@ errorhandler:
             WindowState = State.Normal
             WindowState = State.Maximized
         End If
+        remaximizeLabels()
         setGlass()
         Me.ResumeLayout()
+    End Sub
+
+    ''' <summary>
+    ''' Under Mono a maximized label shows a copy of the main window's menu that is made when the
+    ''' label is first maximized, and kept: the copy is dropped, and a maximized label maximized
+    ''' again, so that each label shows the menu just set, or none.
+    ''' </summary>
+    Private Sub remaximizeLabels()
+        Const fields As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        For Each child As Form In MdiChildren
+            Dim manager As Object = GetType(Form).GetField("window_manager", fields)?.GetValue(child)
+            manager?.GetType().GetField("maximized_menu", fields)?.SetValue(manager, Nothing)
+            If child.WindowState = State.Maximized Then
+                child.WindowState = State.Normal
+                child.WindowState = State.Maximized
+            End If
+        Next
     End Sub
 
     Public Sub fixFonts(ByVal cA As Control)

@@ -66,6 +66,7 @@ Partial Public Class frmMidaDexMain
         ' No status bar in ribbon view.
         Me.Controls.Remove(Me.StatusBar1)
 
+        remaximizeLabels()
         Me.setGlass()
         Me.ResumeLayout()
     End Sub

@@ -33,4 +33,20 @@ Public Class MainWindowTests
             IO.File.Delete(path)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub OrbExitClosesTheMainWindowWithNoLabelOpen()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "OrbExitTest.ida")
+        IO.File.WriteAllText(path, LabelXml)
+        Dim main As New frmMidaDexMain(path)
+        Try
+            main.ActiveMdiChild.Close()
+            Assert.Null(main.ActiveMdiChild)
+            GetType(frmMidaDexMain).GetMethod("ribOrbButExit_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(main, {Nothing, EventArgs.Empty})
+            Assert.True(main.IsDisposed)
+        Finally
+            main.Dispose()
+            IO.File.Delete(path)
+        End Try
+    End Sub
 End Class

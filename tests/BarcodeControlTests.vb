@@ -48,7 +48,6 @@ Public Class BarcodeControlTests
         ' A wrong EAN-13 check digit, lower case in plain Code 39, letters in Interleaved 2 of 5.
         For Each wrong As Barcode In {NewLinear(Symbologies.Ean13, "5901234123458"), NewLinear(Symbologies.Code39, "abc"), NewLinear(Symbologies.Interleaved2of5, "12A4")}
             Using wrong
-                Assert.ThrowsAny(Of Exception)(Function() wrong.IndependentEMF)
                 Assert.ThrowsAny(Of Exception)(Function() wrong.Picture)
             End Using
         Next

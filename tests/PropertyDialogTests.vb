@@ -116,6 +116,34 @@ Public Class PropertyDialogTests
         Assert.Equal("CD!", text.Value(1))
     End Sub
 
+    ''' <summary>
+    ''' Letters for EAN-13 reach the item's own check: its message, once, and no error window.
+    ''' </summary>
+    <Fact>
+    Public Sub LinearItemRefusesLettersForEan13WithItsMessage()
+        Dim canvas As DDCanvas = newCanvas()
+        Dim barcode As DDSubComponent = addItem(canvas, "Linear")
+        Dim shown As New List(Of String)
+        Using closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                            If f.Modal Then
+                                                shown.Add(f.GetType().Name)
+                                                f.Close()
+                                            End If
+                                        Next
+                                    End Sub
+            closer.Start()
+            Using page As Form = openPage(barcode)
+                setControl(page, "tx_SV_StandardValue", "ABC123")
+                setControl(page, "cmbSymbology", "Ean13")
+                apply(page)
+            End Using
+        End Using
+
+        Assert.Equal(New String() {"MessageBoxForm"}, shown.ToArray())
+    End Sub
+
     Private Shared Function newCanvas() As DDCanvas
         For Each c As Control In New DesignSpace().Controls
             If TypeOf c Is DDComponent Then Return CType(c, DDComponent).getCanvas()

@@ -104,6 +104,11 @@ Namespace Windows.Forms.BarcodeDrawing
         Protected mRotationDegrees As Integer
         ''' <summary>Each control's Resolutions value: 0 Screen, 1 Printer, 2 Custom.</summary>
         Protected mResolution As Integer
+        ''' <summary>
+        ''' Whether IndependentEMF is blank, not an error, for data the control cannot encode: set
+        ''' where the item checks the data itself after reading it.
+        ''' </summary>
+        Protected mBlankForDataItCannotEncode As Boolean
 
         Private mLayout As SymbolLayout
         Private mPicture As Bitmap
@@ -347,13 +352,18 @@ Namespace Windows.Forms.BarcodeDrawing
 
         ''' <summary>
         ''' The symbol as a metafile, one unit per pixel of Picture, for drawing stretched to any
-        ''' size. Reading it throws when the data cannot be encoded.
+        ''' size. Reading it throws when the data cannot be encoded, unless
+        ''' mBlankForDataItCannotEncode leaves it blank, as the control is on screen.
         ''' </summary>
         Public ReadOnly Property IndependentEMF() As Metafile
             Get
                 If mEMF Is Nothing Then
-                    Dim lay As SymbolLayout = GetLayout()
-                    Dim sz As Size = RotatedSize(lay)
+                    Dim lay As SymbolLayout = Nothing
+                    Try
+                        lay = GetLayout()
+                    Catch ex As Exception When mBlankForDataItCannotEncode
+                    End Try
+                    Dim sz As Size = If(lay Is Nothing, New Size(1, 1), RotatedSize(lay))
                     Dim emf As Metafile
                     Using bmp As New Bitmap(1, 1), reference As Graphics = Graphics.FromImage(bmp)
                         Dim hdc As IntPtr = reference.GetHdc()
@@ -365,7 +375,7 @@ Namespace Windows.Forms.BarcodeDrawing
                     End Using
                     Using g As Graphics = Graphics.FromImage(emf)
                         g.PageUnit = GraphicsUnit.Pixel
-                        Render(g, lay, 0, 0, 1, 1)
+                        If lay IsNot Nothing Then Render(g, lay, 0, 0, 1, 1)
                     End Using
                     mEMF = emf
                 End If

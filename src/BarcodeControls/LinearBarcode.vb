@@ -86,6 +86,8 @@ Namespace Windows.Forms.LinearBarCode
             LeftMarginCM = 0.2!
             TopMarginCM = 0.2!
             XDimensionCM = 0.0305!
+            ' The linear item tells of data its symbology refuses itself.
+            mBlankForDataItCannotEncode = True
         End Sub
 
 #Region " Properties "

@@ -114,6 +114,7 @@ ErrorHandler:
         v.mFormulaValue = FormulaControl1.formula
 
         If cmboTableName.SelectedIndex <> -1 Then v.tableKey = CStr(tableKeys(cmboTableName.SelectedIndex))
+        takeTypedNumbers(Nothing, EventArgs.Empty)
         v.mLinkedValueColumn = CInt(nudSourceColumn.Value)
         v.mLinkedValueStart = CInt(nudStartIndex.Value)
         v.mLinkedValueLength = CInt(nudLength.Value)
@@ -212,6 +213,17 @@ ErrorHandler:
 
     Private Sub example_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudSourceColumn.ValueChanged, nudStartIndex.ValueChanged, nudLength.ValueChanged, chFullLinkedCell.CheckedChanged, txPrefix.TextChanged, txSuffix.TextChanged
         updateExample()
+    End Sub
+
+    ''' <summary>
+    ''' Mono's NumericUpDown counts its first text change after it writes its own text as its own,
+    ''' so a number typed over it can miss Value. The typed text of each box, kept within its
+    ''' range, is taken into Value when a box is left and when the page is stored.
+    ''' </summary>
+    Private Sub takeTypedNumbers(ByVal sender As Object, ByVal e As System.EventArgs) Handles nudSourceColumn.Leave, nudStartIndex.Leave, nudLength.Leave
+        For Each n As NumericUpDown In New NumericUpDown() {nudSourceColumn, nudStartIndex, nudLength}
+            If IsNumeric(n.Text) Then n.Value = Math.Max(n.Minimum, Math.Min(n.Maximum, CDec(n.Text)))
+        Next
     End Sub
 
     Private Sub lblFullLinkedCell_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblFullLinkedCell.Click

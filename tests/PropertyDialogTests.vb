@@ -234,7 +234,9 @@ Public Class PropertyDialogTests
         ElseIf TypeOf c Is RadioButton Then
             CType(c, RadioButton).Checked = CBool(value)
         ElseIf TypeOf c Is NumericUpDown Then
-            CType(c, NumericUpDown).Value = CDec(value)
+            ' Typed into the box, which is then left.
+            c.Text = value
+            GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
         ElseIf TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDownList Then
             CType(c, ComboBox).SelectedItem = value
         Else

@@ -218,6 +218,15 @@ errorHandler:
         Debugger.errorOut("frmExternalDataEditor:DataGrid1_MouseUp", False, True, 0, Nothing)
     End Sub
 
+    ''' <summary>
+    ''' Mono's grid adds the row behind its new-row line only when its current cell is set there,
+    ''' and drops that row when the grid is left with nothing typed in it, so typing there next (as
+    ''' into the first cell of an empty table) had no row to go to. The cell is set again on entry.
+    ''' </summary>
+    Private Sub DataGrid1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid1.Enter
+        If Not DataGrid1.ReadOnly AndAlso DataGrid1.CurrentCell.RowNumber = tmpds.DefaultView.Count Then DataGrid1.CurrentCell = DataGrid1.CurrentCell
+    End Sub
+
     Private Sub fixColumnsWidths(Optional ByVal cols As Integer = 0)
         On Error GoTo errorHandler
         Dim cnt As Integer

@@ -56,6 +56,34 @@ Public Class LinkedDataFormulaTests
         Assert.Equal({"Apple|1001", "Pear|1002", "Plum|1003"}, back.linkedDataTable.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
     End Sub
 
+    ' The record editor of a new data set, shown in the main window as Tools > Data Sets > Create
+    ' shows it. The user enters the grid, types into its first cell (a key press in the cell's
+    ' box, then the text) and leaves it with Tab.
+    <Fact>
+    Public Sub FirstCellTypedIntoANewDataSetIsKept()
+        Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "midadex-create.ida")
+        IO.File.WriteAllText(path, MainWindowTests.LabelXml)
+        Dim main As New frmMidaDexMain(path)
+        Dim editor As New frmExternalDataEditor(New LinkedData(Nothing))
+        Dim flags As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Try
+            editor.MdiParent = main
+            editor.Show()
+            GetType(Control).GetMethod("OnEnter", flags).Invoke(editor.DataGrid1, {EventArgs.Empty})
+            Dim box As DataGridTextBox = editor.DataGrid1.Controls.OfType(Of DataGridTextBox)().Single(Function(t) t.Visible)
+            GetType(Control).GetMethod("OnKeyPress", flags).Invoke(box, {New KeyPressEventArgs("a"c)})
+            box.Text = "a1"
+            editor.DataGrid1.CurrentCell = New DataGridCell(0, 1)
+
+            Assert.Equal("a1", CType(editor.DataGrid1.DataSource, DataTable).DefaultView(0)(0).ToString())
+        Finally
+            click(editor, "butCancel")
+            main.Close()
+            main.Dispose()
+            IO.File.Delete(path)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub TextBoundToAColumnShowsRowNOnLabelN()
         ' A data file exported by the editor (Export writes the editor's DataSet), then linked.

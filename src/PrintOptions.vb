@@ -505,6 +505,8 @@ err:
         ' A clone is cached so later changes to PrintDocument1's settings do not alter the cached
         ' values.
         mPrinterSettings = CType(PrintDocument1.PrinterSettings.Clone, PrinterSettings)
+        ' Mono's Clone gives the default printer's settings; the name brings back the document's.
+        mPrinterSettings.PrinterName = PrintDocument1.PrinterSettings.PrinterName
 
         mps_PrinterName = mPrinterSettings.PrinterName
         Dim temp As Integer = mPrinterSpecifications.minBottomMargin

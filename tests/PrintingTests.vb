@@ -3,12 +3,13 @@ Imports System.Drawing.Printing
 ''' <summary>
 ''' Printing a label document through its PrintOptions: where the labels of a print range land on a
 ''' sheet, how many pages a job takes and which paper it is printed on. Mono prints only with a
-''' printer installed (CI sets up the PDF queue), even to a preview.
+''' printer installed (CI sets up the PDF queue and the Label queue), even to a preview.
 ''' </summary>
 Public Class PrintingTests
     ' Letter sheet, 3 columns x 10 rows of 189 x 72 pt labels; 13.5 pt left and 36 pt top margins,
     ' 9 pt between columns.
     Private Const LetterSheet As String = "<StockDefn LabelName=""30 per sheet"" ProductName=""Generic Letter"" RowsPerPage=""10"" ColsPerPage=""3"" HorizontalSpacing=""9"" VerticalSpacing=""0"" MarginLeft=""13.5"" MarginRight=""13.5"" MarginTop=""36"" MarginBottom=""36"" LabelWidth=""189"" LabelHeight=""72"" Paper=""850::1100::Letter"" />"
+    Private Const RollLabel As String = "<StockDefn LabelName=""4 x 6 in"" ProductName=""Thermal Roll"" RowsPerPage=""1"" ColsPerPage=""1"" HorizontalSpacing=""0"" VerticalSpacing=""0"" MarginLeft=""0"" MarginRight=""0"" MarginTop=""0"" MarginBottom=""0"" LabelWidth=""288"" LabelHeight=""432"" Paper=""400::600::Thermal (4 x 6 in.)"" />"
     Private Const A4Sheet As String = "<StockDefn LabelName=""24 per sheet"" ProductName=""Generic A4"" RowsPerPage=""8"" ColsPerPage=""3"" HorizontalSpacing=""0"" VerticalSpacing=""0"" MarginLeft=""0"" MarginRight=""0"" MarginTop=""1"" MarginBottom=""1"" LabelWidth=""198.43"" LabelHeight=""104.88"" Paper=""827::1169::A4"" />"
 
     <Fact>
@@ -36,6 +37,17 @@ Public Class PrintingTests
         po.PrintDocument1.PrintController = preview
         po.Print(True)
         Assert.InRange(preview.GetPreviewPageInfo()(0).Image.Height, 1168, 1170)
+    End Sub
+
+    <Fact>
+    Public Sub RollStockIsPrintedOnItsPaperOnTheLabelQueue()
+        ' CI's Label queue lists the 4.00x6.00" roll; the default PDF queue has no such paper.
+        Dim po As PrintOptions = newDocument(RollLabel)
+        po.PrinterName = "Label"
+        Dim preview As New PreviewPrintController
+        po.PrintDocument1.PrintController = preview
+        po.Print(True)
+        Assert.InRange(preview.GetPreviewPageInfo()(0).Image.Height, 599, 601)
     End Sub
 
     <Fact>

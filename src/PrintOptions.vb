@@ -665,6 +665,8 @@ err:
         If CType(LabelComponent1.DDCanvas1.DesignSpaceParent.ParentForm.MdiParent, frmMidaDexMain).Ribbon1.Visible = False Then PrintPreviewDialog1.MdiParent = LabelComponent1.DDCanvas1.ParentForm.ParentForm
         PrintPreviewDialog1.Text = "Print Preview - " & CType(LabelComponent1.DDCanvas1.ParentForm, frmMidaDexDocument).Text
         PrintPreviewDialog1.UseAntiAlias = True
+        ' The preview's own Print button is hidden before Show; under Mono Activated may never come.
+        PrintPreviewDialog1_Activated(PrintPreviewDialog1, EventArgs.Empty)
 
         PrintPreviewDialog1.Show()
         Exit Sub

@@ -306,7 +306,7 @@ errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:showPreviewDetail
             End If
             ' A change is detected by comparing the serialized XML of the copy and the original.
             ' Equal XML means nothing is added.
-            If createHelper.bluePrint(curNode, True, "").InnerXml = curDef.bluePrint(checkNode, True, "").InnerXml Then
+            If createHelper.bluePrint(curNode, True, "").OuterXml = curDef.bluePrint(checkNode, True, "").OuterXml Then
                 'nothing was changed
                 'dont do anything.
             Else

@@ -75,6 +75,37 @@ Public Class StockWizardTests
     End Sub
 
     <Fact>
+    Public Sub StockChangedThroughDetailsIsAddedUnderCustomAndSelected()
+        ' Listed by the picker from the custom stock folder, 3 x 8 on A4.
+        Dim s As New StockDefn(Nothing)
+        Assert.True(s.setDimensions(3, 8, 2.5, 1.25, 0.125, 0.25, 0.125, 0.25, 0, 0, 8.27, 11.69, "A4", supportedUnits.inch, False))
+        s.ProductName = "StockWizardTests"
+        s.LabelName = "StockWizardTests " & Guid.NewGuid().ToString("N")
+        s.save(True)
+        Try
+            Using picker As New frmLabelCreationWizardLabelStockPicker(False, New DesignSpace().LabelComponent1.PrintingLayout), answer As New Timer With {.Interval = 200}
+                picker.Show()
+                picker.cmboLabelProducts.SelectedItem = s.ProductName
+                picker.lstLabelNames.SelectedItem = s.LabelName
+                ' The definition page is modal: the timer answers it as a user does, Rows one down with its spinner, then OK.
+                AddHandler answer.Tick, Sub()
+                                            Dim page As frmLabelCreationWizardStockDefinition = Application.OpenForms.OfType(Of frmLabelCreationWizardStockDefinition)().FirstOrDefault()
+                                            If page Is Nothing Then Exit Sub
+                                            answer.Stop()
+                                            page.nudRowsPerPage.DownButton()
+                                            DirectCast(page.Controls.Find("butNext", True)(0), Button).PerformClick()
+                                        End Sub
+                answer.Start()
+                picker.butLabelStockDetails.PerformClick()
+                Assert.Equal("Custom", picker.selectedStockDefinition.ProductName)
+                Assert.Equal(7, picker.selectedStockDefinition.RowsPerPage)
+            End Using
+        Finally
+            IO.File.Delete(s.filename)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CustomPaperBoxAndPickerModeTakeEffect()
         Using page As New frmLabelCreationWizardStockDefinition(New StockDefn(Nothing), supportedUnits.inch, True, "")
             page.ckCustom.Checked = True

@@ -97,7 +97,7 @@ errorCondition:
         If SetterControl.AutoSize Or (Not SetterControl.AutoSize And (SetterControl.TextAlign = ContentAlignment.BottomRight Or SetterControl.TextAlign = ContentAlignment.TopRight Or SetterControl.TextAlign = ContentAlignment.MiddleRight)) Then
             With SetterControl
                 Dim g As Graphics = .CreateGraphics
-                alignOffset += .Width - MeasureDisplayStringWidth(g, .Text, .Font)
+                alignOffset -= .Width - MeasureDisplayStringWidth(g, .Text, .Font)
                 g.Dispose()
             End With
         End If
@@ -313,10 +313,9 @@ errorCondition:
                 If regVersion Is Nothing Then
                     regVersion = Registry.LocalMachine.CreateSubKey("SOFTWARE\\Classes\\" & PublisherName & ".LabelDocument\\shell\\Open\\command")
                 End If
-                ' The quotes keep spaces in the program path together, but %1 is left unquoted. A
-                ' file path with spaces can therefore arrive as several arguments, which Main
-                ' joins back together.
-                regVersion.SetValue("", Chr(34) & appPath & Chr(34) & " %1")
+                ' The quotes keep spaces in the program path and in the file path together, so
+                ' the file arrives as one argument.
+                regVersion.SetValue("", Chr(34) & appPath & Chr(34) & " " & Chr(34) & "%1" & Chr(34))
                 regVersion.Close()
 
                 regVersion = Registry.LocalMachine.OpenSubKey("SOFTWARE\\Classes\\" & PublisherName & ".LabelDocument\\shell\\View\\command", True)
@@ -396,11 +395,14 @@ errorCondition:
                 ' First run creates the key and stores the default, so the theme is on until the
                 ' user turns it off.
                 regVersion.SetValue("useRibbonsTheme", True)
+                regVersion.Close()
                 Return True
             End If
             ' A Boolean passed to SetValue is stored as the string "True" or "False", which CType
             ' converts back. A missing value reads as True.
-            Return CType(regVersion.GetValue("useRibbonsTheme", True), Boolean)
+            Dim useTheme As Boolean = CType(regVersion.GetValue("useRibbonsTheme", True), Boolean)
+            regVersion.Close()
+            Return useTheme
         End Get
         Set(ByVal value As Boolean)
 
@@ -422,6 +424,7 @@ errorCondition:
             If regVersion Is Nothing Then
                 regVersion = Registry.CurrentUser.CreateSubKey("SOFTWARE\\" & PublisherName & "\\Barcode Label Software\\")
             End If
+            regVersion.Close()
             ' The parent key is ensured first, then the QuickAccessItems subkey.
             regVersion = Registry.CurrentUser.OpenSubKey("SOFTWARE\\" & PublisherName & "\\Barcode Label Software\\QuickAccessItems", True)
             If regVersion Is Nothing Then
@@ -430,6 +433,7 @@ errorCondition:
                 regVersion.SetValue("New", True)
                 regVersion.SetValue("Open", True)
                 regVersion.SetValue("Save", True)
+                regVersion.Close()
                 If quickLinkName = "New" Or quickLinkName = "Open" Or quickLinkName = "Save" Then
                     Return True
                 Else
@@ -437,7 +441,9 @@ errorCondition:
                 End If
             End If
             ' Items never stored read as False.
-            Return CType(regVersion.GetValue(quickLinkName, False), Boolean)
+            Dim showItem As Boolean = CType(regVersion.GetValue(quickLinkName, False), Boolean)
+            regVersion.Close()
+            Return showItem
         End Get
         Set(ByVal Value As Boolean)
 
@@ -447,6 +453,7 @@ errorCondition:
             If regVersion Is Nothing Then
                 regVersion = Registry.CurrentUser.CreateSubKey("SOFTWARE\\" & PublisherName & "\\Barcode Label Software\\")
             End If
+            regVersion.Close()
             regVersion = Registry.CurrentUser.OpenSubKey("SOFTWARE\\" & PublisherName & "\\Barcode Label Software\\QuickAccessItems", True)
             If regVersion Is Nothing Then
                 regVersion = Registry.CurrentUser.CreateSubKey("SOFTWARE\\" & PublisherName & "\\Barcode Label Software\\QuickAccessItems")
@@ -500,6 +507,7 @@ errorCondition:
             ' The stored value is negated, so a registry value of "-15" gives 15.
             BORDERWIDTH = -(Integer.Parse(regVersion.GetValue("BorderWidth").ToString()))
             isBORDERWIDTHCached = True
+            regVersion.Close()
         End If
 
         Return BORDERWIDTH

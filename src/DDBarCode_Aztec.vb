@@ -317,6 +317,7 @@ errorOut:
             End If
             Return
 errorOut:
+            Barcode1.DoPaint = True
             Debugger.errorOut("DDBarcode_Aztec:bluePrint", False, True, 0, Nothing)
         End Set
     End Property
@@ -324,6 +325,7 @@ errorOut:
 
 #Region " paint / print / fileOut "
     Public Overrides Sub drawSelf(ByVal g As System.Drawing.Graphics, ByVal xOffset As Single, ByVal yOffset As Single, ByVal printing As Boolean)
+        Dim cachedPageUnit As GraphicsUnit = g.PageUnit
         Try
 
             ' The value "NULL" means there is no data to encode, so nothing is drawn.
@@ -331,7 +333,6 @@ errorOut:
 
             'LOCK CURRENT SYSTEM UNITS AT POINTS FOR PRINTING
             'GET CURRENT UNITS
-            Dim cachedPageUnit As GraphicsUnit = g.PageUnit
 
 
             ' The barcode paints in pixels, so the page unit is switched to Pixel and the offsets
@@ -364,22 +365,29 @@ errorOut:
         Catch ex As Exception
             ' A drawing failure is shown as text at the barcode's position instead of reaching the
             ' caller.
-            g.DrawString(ex.Message, New Font("ARIAL", 12), New SolidBrush(Color.Black), xOffset, yOffset)
+            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
+                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
+            End Using
+        Finally
+            g.PageUnit = cachedPageUnit
         End Try
     End Sub
 
     Protected Overrides Function updateMetaFile() As System.Drawing.Imaging.Metafile
         Dim doNotDraw As Boolean
+        Dim hdc As IntPtr
+        Dim metaFile1 As Metafile, metaGraphics As Graphics, newGraphics As Graphics
         Dim trace As String
         trace = ""
         Try
             trace = "If Not mMetaFile Is Nothing Then mMetaFile.Dispose()"
             ' The previous metafile is disposed before its replacement is built. mMetaFile is then
             ' pointed at the new one.
-            If Not mMetaFile Is Nothing Then mMetaFile.Dispose()
+            If Not mMetaFile Is Nothing Then
+                mMetaFile.Dispose()
+                mMetaFile = Nothing
+            End If
 
-            Dim hdc As IntPtr
-            Dim metaFile1 As Metafile, metaGraphics As Graphics, newGraphics As Graphics
 
             Try
                 trace = "If Barcode1.IndependentEMF.Width > 0 Then"
@@ -418,6 +426,7 @@ errorOut:
             metaGraphics.Dispose()
             trace = "newGraphics.ReleaseHdc(hdc)"
             newGraphics.ReleaseHdc(hdc)
+            hdc = IntPtr.Zero
             trace = "newGraphics.Dispose()"
             newGraphics.Dispose()
             trace = "mMetaFile = metaFile1"
@@ -430,6 +439,10 @@ errorOut:
             ' trace names the step that failed. After this message the function returns Nothing.
             MsgBox("An error occured executing the following line of code" & vbCr & trace & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_Aztec:updateMetafile  - ERROR")
             Err.Clear()
+            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
+            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
+            If Not newGraphics Is Nothing Then newGraphics.Dispose()
+            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
 
         End Try
 
@@ -439,7 +452,7 @@ errorOut:
         'SET THE VALUES OF THE SUBCOMPONENT EQUAL TO ITS EQUIVALENT PROPERTY
         Dim rotationAngle As MidaDex.Windows.Forms.AztecBarcode.RotationAngles
         Try
-            If Barcode1.DataToEncode <> Me.Value(1) Then Barcode1.DataToEncode = Me.Value(1)
+            If Barcode1.DataToEncode <> Me.Value(1) Then Barcode1.DataToEncode = Me.Value(1) : metaFileValid = False
 
             If Barcode1.IndependentEMF.Width > 0 Then
 
@@ -456,6 +469,7 @@ errorOut:
                     Barcode1.DataToEncode = Me.Value(1)
                     metaFileValid = False
                     updateMetaFile()
+                    metaFileValid = False
 
                 Else
                     doNotDrawMe = False
@@ -589,6 +603,7 @@ errorOut:
         ' The canvas is invalidated and revalidated after the dialog closes, whatever the dialog's
         ' result.
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
+        propertyWindow_DDSubComponent.Dispose()
         getCanvas.metaFileValid = False
         getCanvas.validateSettings(True, True)
         getCanvas.Refresh()

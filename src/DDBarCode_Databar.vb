@@ -337,6 +337,7 @@ errorOut:
             End If
             Exit Property
 errorOut:
+            Me.Barcode1.DoPaint = True
             errorOut("DDBarCode_Databar:bluePrint", False, True, 0, Nothing)
         End Set
     End Property
@@ -556,9 +557,9 @@ errorOut:
     ''' PaintOnGraphics. The original unit is restored afterwards.
     ''' </summary>
     Overrides Sub drawSelf(ByVal g As Graphics, ByVal xOffset As Single, ByVal yOffset As Single, ByVal printing As Boolean)
+        Dim origUnit As Drawing.GraphicsUnit = g.PageUnit
         Try
             If Me.Value = "NULL" Then Exit Try 'not painting component when the user analyzes the script for dData
-            Dim origUnit As Drawing.GraphicsUnit = g.PageUnit
             Select Case g.PageUnit
                 Case Drawing.GraphicsUnit.Pixel
                     'no conversion
@@ -584,7 +585,10 @@ errorOut:
             g.PageUnit = origUnit
         Catch ex As Exception
             ' On failure the exception text is drawn at the offset in place of the barcode.
-            g.DrawString(ex.Message, New System.Drawing.Font("ARIAL", 12), New SolidBrush(System.Drawing.Color.Black), xOffset, yOffset)
+            Using errFont As New System.Drawing.Font("ARIAL", 12), errBrush As New SolidBrush(System.Drawing.Color.Black)
+                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
+            End Using
+            g.PageUnit = origUnit
         End Try
     End Sub
 
@@ -597,12 +601,14 @@ errorOut:
         Dim designerError As Boolean
         Dim toReturn As Metafile = Nothing
         oneLine = ""
+        Dim hdc As IntPtr
+        Dim metaFile1 As Metafile = Nothing
+        Dim newGraphics As Graphics = Nothing
+        Dim metaGraphics As Graphics = Nothing
         Try
             oneLine = "If Not mMetaFile Is Nothing Then mMetaFile.Dispose()"
             If Not mMetaFile Is Nothing Then mMetaFile.Dispose()
-            Dim hdc As IntPtr
-            Dim metaFile1 As Metafile
-            Dim newGraphics, metaGraphics As Graphics
+            mMetaFile = Nothing
             Try
                 ' Reading IndependentEMF only probes whether the control can render. If it throws,
                 ' the metafile is still created, but left empty, and the component is flagged not
@@ -651,6 +657,7 @@ errorOut:
             oneLine = "newGraphics.ReleaseHdc(hdc)"
             ' The hdc from GetHdc must be released before newGraphics is disposed.
             newGraphics.ReleaseHdc(hdc)
+            hdc = IntPtr.Zero
 
             oneLine = "newGraphics.Dispose()"
             newGraphics.Dispose()
@@ -663,6 +670,12 @@ errorOut:
         Catch
             MsgBox("An error occured executing the following line of code" & vbCr & oneLine & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarCode_Databar:updateMetafile  - ERROR")
             Err.Clear()
+            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
+            If Not newGraphics Is Nothing Then
+                If Not hdc.Equals(IntPtr.Zero) Then newGraphics.ReleaseHdc(hdc)
+                newGraphics.Dispose()
+            End If
+            If Not metaFile1 Is Nothing AndAlso Not metaFile1 Is mMetaFile Then metaFile1.Dispose()
         End Try
         Return toReturn
     End Function
@@ -677,10 +690,11 @@ errorOut:
         Dim newBarcodeWidth, newBarcodeHeight As Single
 
         Try
-            If Barcode1.DataToEncode <> Me.Value Then Barcode1.DataToEncode = Me.Value
+            If Barcode1.DataToEncode <> Me.Value Then Barcode1.DataToEncode = Me.Value : metaFileValid = False
             If Barcode1.CompositeData <> Me.Value(LinkedDataValuesReferences.CompositeData) Then
                 'CompositeData now includes{nl} and [lt}, must convert before validating symbology.IsvalidForOption
                 Barcode1.CompositeData = Me.Value(LinkedDataValuesReferences.CompositeData)
+                metaFileValid = False
             End If
 
             If Barcode1.IndependentEMF.Width > 0 Then
@@ -703,6 +717,7 @@ errorOut:
 
                     Me.metaFileValid = False
                     updateMetaFile()
+                    metaFileValid = False
                 Else
                     doNotDrawMe = False
                     'just validating
@@ -794,6 +809,7 @@ errorOut:
             End If
             stopPaint = False
         Catch ex As Exception
+            stopPaint = False
             errorOut("DDBarCode_Databar:validateSettings", False, True, 0, Nothing)
         End Try
     End Sub
@@ -822,6 +838,7 @@ errorOut:
     ''' </summary>
     Overrides Sub showPropertyWindow()
         On Error GoTo errorOut
+        If Not propertyWindow_DDSubComponent Is Nothing Then propertyWindow_DDSubComponent.Dispose()
         propertyWindow_DDSubComponent = New frmDDBarCode_Databar(Me)
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
         getCanvas.metaFileValid = False

@@ -165,7 +165,8 @@ errorHandler: errorOut("DDBarcode_QRCode:New", False, True, 0, Nothing)
 
             End If
             Exit Property
-errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
+errorHandler: Barcode1.DoPaint = True
+            errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
 
         End Set
     End Property
@@ -316,7 +317,9 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
 
         Catch ex As Exception
             ' On failure, the exception message is drawn where the symbol would be.
-            g.DrawString(ex.Message, New Font("ARIAL", 12), New SolidBrush(Color.Black), xOffset, yOffset)
+            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
+                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
+            End Using
         End Try
     End Sub
 
@@ -324,17 +327,17 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
         ' lineOfCode holds the step being run, so the error message can name it.
         Dim lineOfCode As String = ""
         Dim smallEMF As Boolean
+        Dim hdc As IntPtr
+        Dim metaFile1 As Imaging.Metafile, newGraphics, g As Graphics
         Try
             'dispose of the old metafile before creating a new one
             lineOfCode = "If Not mMetaFile Is Nothing Then mMetaFile.Dispose()"
             If Not mMetaFile Is Nothing Then
                 mMetaFile.Dispose()
+                mMetaFile = Nothing
             End If
 
             'Create the metafile
-            Dim hdc As IntPtr
-            Dim metaFile1 As Imaging.Metafile
-            Dim newGraphics, g As Graphics
 
             Try
                 lineOfCode = "If Barcode1.IndependentEMF.Width > 0 Then"
@@ -374,6 +377,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
             g.Dispose()
             lineOfCode = "newGraphics.ReleaseHdc(hdc)"
             newGraphics.ReleaseHdc(hdc)
+            hdc = IntPtr.Zero
             lineOfCode = "newGraphics.Dispose()"
             newGraphics.Dispose()
             lineOfCode = "mMetaFile = metaFile1"
@@ -384,6 +388,10 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
         Catch
             MsgBox("An error occured executing the following line of code" & vbCr & lineOfCode & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_QRCode:updateMetafile  - ERROR")
             Err.Clear()
+            If Not g Is Nothing Then g.Dispose()
+            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
+            If Not newGraphics Is Nothing Then newGraphics.Dispose()
+            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
         End Try
     End Function
 
@@ -399,6 +407,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
             ' DataToEncode is synchronised first so that the checks below see the current data.
             If Barcode1.DataToEncode <> Me.Value(1) Then
                 Barcode1.DataToEncode() = Me.Value(1)
+                metaFileValid = False
             End If
 
             'making sure that the emf was created when the Barcode1.DataToEncode changed
@@ -430,6 +439,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
                     metaFileValid = False
                     'Update the Picture before drawing anything on the label
                     updateMetaFile()
+                    metaFileValid = False
                 Else
                     doNotDrawMe = False
                 End If
@@ -512,6 +522,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
             stopPaint = False
 
         Catch ex As Exception
+            stopPaint = False
             errorOut("DDBarcode_QRCode:validateSettings", False, True, 0, Nothing)
         End Try
     End Sub
@@ -537,9 +548,10 @@ errorHandler: errorOut("DDBarcode_DataMatrix:DDBarcode_Load", False, True, 0, No
     Public Overrides Sub showPropertyWindow()
         On Error GoTo errorHandler
 
-        ' A new dialog is created each time. The field keeps it so that Dispose can release it.
+        ' A new dialog is created each time and released once it closes.
         Me.propertyWindow_DDSubComponent = New frmDDBarCode_QRCode(Me)
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
+        propertyWindow_DDSubComponent.Dispose()
 
         ' After the modal dialog closes, the canvas is invalidated and revalidated so that changed
         ' settings resize and redraw the symbol.

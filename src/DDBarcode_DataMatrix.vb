@@ -65,14 +65,14 @@ ErrorHandler:
     ''' <remarks></remarks>
     Public Overrides Sub drawSelf(ByVal g As Graphics, ByVal xOffset As Single, ByVal yOffset As Single, ByVal printing As Boolean)
 
+        ' The caller's page unit is saved so it can be put back after drawing in pixels.
+        Dim currentPageUnit As GraphicsUnit = g.PageUnit
         Try
             ' "NULL" as the linked value means nothing is drawn.
             If Me.Value(1) = "NULL" Then
 
                 Exit Sub
             End If
-            ' The caller's page unit is saved so it can be put back after drawing in pixels.
-            Dim currentPageUnit As GraphicsUnit = g.PageUnit
             If g.PageUnit = GraphicsUnit.Pixel Then
 
             ElseIf g.PageUnit = GraphicsUnit.Point Then
@@ -96,8 +96,11 @@ ErrorHandler:
         Catch ex As Exception
             ' Any failure while drawing puts the exception text on the label at the offsets
             ' instead of the barcode.
-            g.DrawString(ex.Message, New Font("ARIAL", 12.0!), New SolidBrush(Color.Black), xOffset, yOffset)
-
+            Using errorFont As New Font("ARIAL", 12.0!), errorBrush As New SolidBrush(Color.Black)
+                g.DrawString(ex.Message, errorFont, errorBrush, xOffset, yOffset)
+            End Using
+        Finally
+            g.PageUnit = currentPageUnit
         End Try
 
 
@@ -139,8 +142,8 @@ ErrorHandler:
                     Dim s2() As String
                     If UCase(.Name) = UCase(NodeName) Then
                         ' Painting is held off while attributes are applied one by one and turned
-                        ' back on below. An error jumps to ErrorHandler first, so in that case
-                        ' DoPaint stays False.
+                        ' back on below. An error is reported by ErrorHandler and loading goes on
+                        ' with the next statement.
                         Barcode1.DoPaint = False
                         Dim tempStr As String
 
@@ -166,8 +169,8 @@ ErrorHandler:
                                 ' Fonts are stored as "name::size::style", for example
                                 ' "Arial::9::0". The size is parsed with CI_US and the style is
                                 ' the integer FontStyle flags. The font is always rebuilt in pixel
-                                ' units. A value with fewer than three parts raises and ends the
-                                ' load through ErrorHandler.
+                                ' units. A value with fewer than three parts raises, is reported
+                                ' through ErrorHandler, and the load goes on.
                                 s1 = Split(.Attributes(i).Value, "::")
                                 Me.Barcode.CaptionFontAbove = New Font(s1(0), Convert.ToSingle(s1(1), CI_US), CType(s1(2), FontStyle), GraphicsUnit.Pixel)
                             ElseIf tempStr = UCase("CaptionFontBelow") Then
@@ -223,6 +226,7 @@ ErrorHandler:
             Exit Property
 ErrorHandler:
             Debugger.errorOut("DDBarcode_DataMatrix:bluePrint", False, True, 0, Nothing)
+            Resume Next
         End Set
     End Property
 
@@ -361,11 +365,14 @@ ErrorHandler:
 
         Dim currentMethodLine As String = ""
         Dim doNotDrawMeNow As Boolean
+        Dim hdc As IntPtr
+        Dim metaFile1 As Metafile, metaGraphics As Graphics, newGraphics As Graphics
         Try
             currentMethodLine = "If Not mMetaFile Is Nothing Then mMetaFile.Dispose()"
             ' The previous metafile is disposed before the new one is built. If a later step
             ' fails, Nothing is returned and metaFileValid is left unchanged.
             If Not mMetaFile Is Nothing Then mMetaFile.Dispose()
+            mMetaFile = Nothing
             Try
                 currentMethodLine = "If Barcode1.IndependentEMF.Width > 0 Then"
                 ' Reading IndependentEMF is the test itself: if it throws, the component is marked
@@ -380,20 +387,20 @@ ErrorHandler:
 
 
             currentMethodLine = "Dim newGraphics As Graphics = Me.CreateGraphics()"
-            Dim newGraphics As Graphics = Me.CreateGraphics()
+            newGraphics = Me.CreateGraphics()
 
 
             currentMethodLine = "Dim hdc As IntPtr = newGraphics.GetHdc()"
-            Dim hdc As IntPtr = newGraphics.GetHdc()
+            hdc = newGraphics.GetHdc()
 
             currentMethodLine = "Dim metaFile1 As New Metafile(hdc, EmfType.EmfPlusOnly)"
             ' The control's device context is only the reference for the metafile's resolution and
             ' bounds. It stays locked until ReleaseHdc, which comes after the recording Graphics
             ' is disposed.
-            Dim metaFile1 As New Metafile(hdc, EmfType.EmfPlusOnly)
+            metaFile1 = New Metafile(hdc, EmfType.EmfPlusOnly)
 
             currentMethodLine = "Dim metaGraphics As Graphics = Graphics.FromImage(metaFile1)"
-            Dim metaGraphics As Graphics = Graphics.FromImage(metaFile1)
+            metaGraphics = Graphics.FromImage(metaFile1)
 
             currentMethodLine = "metaGraphics.PageUnit = GraphicsUnit.Point"
             ' Point units make componentWidth and componentHeight, which are in points, fill the
@@ -414,6 +421,7 @@ ErrorHandler:
 
             currentMethodLine = "newGraphics.ReleaseHdc(hdc)"
             newGraphics.ReleaseHdc(hdc)
+            hdc = IntPtr.Zero
 
             currentMethodLine = "newGraphics.Dispose()"
             newGraphics.Dispose()
@@ -430,6 +438,10 @@ ErrorHandler:
         Catch
             MsgBox("An error occured executing the following line of code" & vbCr & currentMethodLine & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_DataMatrix:updateMetafile  - ERROR")
             Err.Clear()
+            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
+            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
+            If Not newGraphics Is Nothing Then newGraphics.Dispose()
+            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
             Return Nothing
         End Try
     End Function
@@ -449,7 +461,7 @@ ErrorHandler:
         '' ''********************************************************************
         Try
             ' The encoded data is kept equal to the linked value before anything else is checked.
-            If Barcode1.DataToEncode <> Me.Value(1) Then Barcode1.DataToEncode = Me.Value(1)
+            If Barcode1.DataToEncode <> Me.Value(1) Then Barcode1.DataToEncode = Me.Value(1) : metaFileValid = False
             If Barcode1.IndependentEMF.Width > 0 Then
 
             End If
@@ -464,6 +476,7 @@ ErrorHandler:
                     Barcode1.DataToEncode = Me.Value(1) 'recall updateMetafile()
                     metaFileValid = False
                     updateMetaFile()
+                    metaFileValid = False
                 Else
                     doNotDrawMe = False
                 End If
@@ -579,6 +592,7 @@ ErrorHandler:
     Public Overrides Sub showPropertyWindow()
         On Error GoTo ErrorHandler
         ' The dialog is modal, so the canvas is invalidated and revalidated only after it closes.
+        If propertyWindow_DDSubComponent IsNot Nothing Then propertyWindow_DDSubComponent.Dispose()
         propertyWindow_DDSubComponent = New frmDDBarcode_DataMatrix(Me)
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
         ' The whole canvas metafile is marked stale so the changed barcode and any new size are

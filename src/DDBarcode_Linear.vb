@@ -349,6 +349,7 @@ Public Class DDBarcode_Linear
                     Exit For
                 End If
             Next
+            installedFonts.Dispose()
             If found = True Then
                 If Barcode1.Font.FontFamily.Name <> Value Then
                     metaFileValid = False
@@ -372,6 +373,7 @@ Public Class DDBarcode_Linear
                         End If
                     End If
 
+                    tmper.Dispose()
                     ' The new family keeps the current size.
                     Barcode1.Font = New System.Drawing.Font(Value, BarcodeFontSize, tmpFontStyle)
                 End If
@@ -682,12 +684,12 @@ errorout:
     End Property
 
     Public Overrides Sub drawSelf(ByVal g As Graphics, ByVal xOffset As Single, ByVal yOffset As Single, ByVal printing As Boolean)
+        ' The caller's page unit is saved and restored after painting, because the control
+        ' paints in pixels.
+        Dim thisG_pageUnits As System.Drawing.GraphicsUnit = g.PageUnit
         Try
             ' A value of "NULL" draws nothing.
             If Me.Value(1) = "NULL" Then Exit Sub
-            ' The caller's page unit is saved and restored after painting, because the control
-            ' paints in pixels.
-            Dim thisG_pageUnits As System.Drawing.GraphicsUnit = g.PageUnit
             If g.PageUnit = GraphicsUnit.Pixel Then
             ElseIf g.PageUnit = GraphicsUnit.Point Then
                 g.PageUnit = GraphicsUnit.Pixel
@@ -712,17 +714,24 @@ errorout:
             g.PageUnit = thisG_pageUnits
         Catch ex As Exception
             ' On failure, the exception text is drawn where the barcode would have been.
-            g.DrawString(ex.Message, New System.Drawing.Font("ARIAL", 12), New SolidBrush(Color.Black), xOffset, yOffset)
+            Using errFont As New System.Drawing.Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
+                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
+            End Using
+        Finally
+            g.PageUnit = thisG_pageUnits
         End Try
     End Sub
 
     Protected Overrides Function updateMetaFile() As Imaging.Metafile
         Dim trackScript As String = ""
         Dim flagDoNotDrawMe As Boolean
+        Dim hdc As IntPtr
+        Dim metaFile1 As Metafile, metaGraphics As Graphics, newGraphics As Graphics
         updateMetaFile = Nothing
         Try
             trackScript = "If Not mMetaFile Is Nothing Then mMetaFile.Dispose()"
             If Not mMetaFile Is Nothing Then mMetaFile.Dispose()
+            mMetaFile = Nothing
 
             Try
                 trackScript = "If Barcode1.IndependentEMF.Width > 0 Then"
@@ -739,13 +748,13 @@ errorout:
             trackScript = "Dim newGraphics As Graphics = Me.CreateGraphics()"
             ' The metafile is referenced to this control's device context and records EMF+ records
             ' only.
-            Dim newGraphics As Graphics = Me.CreateGraphics()
+            newGraphics = Me.CreateGraphics()
             trackScript = "Dim hdc As IntPtr = newGraphics.GetHdc()"
-            Dim hdc As IntPtr = newGraphics.GetHdc()
+            hdc = newGraphics.GetHdc()
             trackScript = "Dim metaFile1 As New Metafile(hdc, EmfType.EmfPlusOnly)"
-            Dim metaFile1 As New Metafile(hdc, EmfType.EmfPlusOnly)
+            metaFile1 = New Metafile(hdc, EmfType.EmfPlusOnly)
             trackScript = "Dim metaGraphics As Graphics = Graphics.FromImage(metaFile1)"
-            Dim metaGraphics As Graphics = System.Drawing.Graphics.FromImage(metaFile1)
+            metaGraphics = System.Drawing.Graphics.FromImage(metaFile1)
             trackScript = "metaGraphics.PageUnit = GraphicsUnit.Point"
             ' Point units match componentWidth and componentHeight, which are in points.
             metaGraphics.PageUnit = Drawing.GraphicsUnit.Point
@@ -762,6 +771,7 @@ errorout:
             metaGraphics.Dispose()
             trackScript = "newGraphics.ReleaseHdc(hdc)"
             newGraphics.ReleaseHdc(hdc)
+            hdc = IntPtr.Zero
             trackScript = "newGraphics.Dispose()"
             newGraphics.Dispose()
             trackScript = "mMetaFile = metaFile1"
@@ -774,13 +784,17 @@ errorout:
             ' metaFileValid is left unchanged.
             MsgBox("An error occured executing the following line of code" & Chr(13) & trackScript & Chr(13) & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_Linear:updateMetafile  - ERROR")
             Err.Clear()
+            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
+            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
+            If Not newGraphics Is Nothing Then newGraphics.Dispose()
+            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
         End Try
     End Function
 
     Public Overrides Sub validateSettings()
         Try
             'make sure that we have the right control
-            If Barcode1.DataToEncode <> Me.Value(1) Then Barcode1.DataToEncode = Me.Value(1)
+            If Barcode1.DataToEncode <> Me.Value(1) Then Barcode1.DataToEncode = Me.Value(1) : metaFileValid = False
 
             If Barcode1.IndependentEMF.Width > 0 Then
                 'update the HDC and width
@@ -798,6 +812,7 @@ errorout:
                     Barcode1.DataToEncode = Me.Value(1)
                     metaFileValid = False
                     updateMetaFile()
+                    metaFileValid = False
                 Else
                     doNotDrawMe = False
                 End If
@@ -924,6 +939,7 @@ errorout:
     Dim propertyWindow_DDSubComponent As frmDDBarcode_Linear
     Public Overrides Sub showPropertyWindow()
         On Error GoTo errorout
+        If Not propertyWindow_DDSubComponent Is Nothing Then propertyWindow_DDSubComponent.Dispose()
         propertyWindow_DDSubComponent = New frmDDBarcode_Linear(Me)
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
         ' After the dialog closes, the whole canvas is invalidated, revalidated and repainted,

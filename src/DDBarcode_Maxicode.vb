@@ -229,9 +229,9 @@ errorHandler:
         End Get
     End Property
     Public Overrides Sub drawSelf(ByVal g As System.Drawing.Graphics, ByVal xOffset As Single, ByVal yOffset As Single, ByVal printing As Boolean)
+        Dim xUnit As System.Drawing.GraphicsUnit = g.PageUnit
         Try
             If Me.Value(1) = "NULL" Then Exit Sub 'don't print null fields
-            Dim xUnit As System.Drawing.GraphicsUnit = g.PageUnit
             'assume the offsets are already in the units of the graphic that we are working with and just pass them straight
             Select Case g.PageUnit 'see if the offset needs to be converted to pixels in order to work on the passed in graphis
                 Case System.Drawing.GraphicsUnit.Pixel
@@ -255,7 +255,10 @@ errorHandler:
         Catch ex As Exception
             ' The error text is drawn at the offsets, which may already have been converted to
             ' pixels.
-            g.DrawString(ex.Message, New Font("ARIAL", 12), New SolidBrush(Color.Black), xOffset, yOffset)
+            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
+                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
+            End Using
+            g.PageUnit = xUnit
         End Try
     End Sub
 
@@ -264,10 +267,13 @@ errorHandler:
     '/// </summary>
     Protected Overrides Function updateMetaFile() As System.Drawing.Imaging.Metafile
         Dim tracer As String, isError As Boolean, newMetaFile As System.Drawing.Imaging.Metafile = Nothing
+        Dim hdc As IntPtr
+        Dim metaFile1 As System.Drawing.Imaging.Metafile, metaGraphics As Graphics, newGraphics As System.Drawing.Graphics
         tracer = ""
         Try
             tracer = "If Not mMetaFile Is Nothing Then mMetaFile.Dispose()"
             If Not mMetaFile Is Nothing Then mMetaFile.Dispose()
+            mMetaFile = Nothing
             'MAY NEED TO DO SOMETHING HERE(GDI PLUS LEAK!)
 
             Try
@@ -282,14 +288,14 @@ errorHandler:
                 doNotDrawMe = True
             End Try
             tracer = "Dim newGraphics As Graphics = Me.CreateGraphics()"
-            Dim newGraphics As System.Drawing.Graphics = Me.CreateGraphics()
+            newGraphics = Me.CreateGraphics()
             tracer = "Dim hdc As IntPtr = newGraphics.GetHdc()"
-            Dim hdc As IntPtr = newGraphics.GetHdc()
+            hdc = newGraphics.GetHdc()
             tracer = "Dim metaFile1 As New Metafile(hdc, EmfType.EmfPlusOnly)"
             ' The metafile is recorded against this control's device context.
-            Dim metaFile1 As New System.Drawing.Imaging.Metafile(hdc, System.Drawing.Imaging.EmfType.EmfPlusOnly)
+            metaFile1 = New System.Drawing.Imaging.Metafile(hdc, System.Drawing.Imaging.EmfType.EmfPlusOnly)
             tracer = "Dim metaGraphics As Graphics = Graphics.FromImage(metaFile1)"
-            Dim metaGraphics As Graphics = Graphics.FromImage(metaFile1)
+            metaGraphics = Graphics.FromImage(metaFile1)
             tracer = "metaGraphics.PageUnit = GraphicsUnit.Point"
             ' Point units let componentWidth and componentHeight, which are kept in points, be
             ' used directly as the draw size.
@@ -307,6 +313,7 @@ errorHandler:
             metaGraphics.Dispose()
             tracer = "newGraphics.ReleaseHdc(hdc)"
             newGraphics.ReleaseHdc(hdc)
+            hdc = IntPtr.Zero
             tracer = "newGraphics.Dispose()"
             newGraphics.Dispose()
 
@@ -318,6 +325,10 @@ errorHandler:
         Catch ex As Exception
             MsgBox("An error occured executing the following line of code" & vbCr & tracer & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_Maxicode:updateMetafile  - ERROR")
             Err.Clear()
+            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
+            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
+            If Not newGraphics Is Nothing Then newGraphics.Dispose()
+            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
         End Try
         ' Returns Nothing when any step above throws.
         Return newMetaFile
@@ -327,7 +338,7 @@ errorHandler:
         Dim newHeight As Single, newWidth As Single, newAngle As Windows.Forms.Maxicode.RotationAngles
         'This procedure updates and paints the barcode
         Try
-            If Barcode1.DataToEncode <> Value(1) Then Barcode1.DataToEncode = Value(1)
+            If Barcode1.DataToEncode <> Value(1) Then Barcode1.DataToEncode = Value(1) : metaFileValid = False
             'INITIALIZE DEFAULTS BACK TO SCREEN RESOLUTION SO THAT THE . . . .
             If Barcode1.IndependentEMF.Width > 0 Then
 
@@ -344,6 +355,7 @@ errorHandler:
                     Barcode1.DataToEncode = Value(1)
                     metaFileValid = False
                     updateMetaFile()
+                    metaFileValid = False
                 Else
                     doNotDrawMe = False
                 End If
@@ -440,7 +452,8 @@ errorHandler:
     Dim propertyWindow_DDSubComponent As frmDDBarcode_Maxicode
     Public Overrides Sub showPropertyWindow()
         On Error GoTo errorHandler
-        ' A new dialog is created on every call. Dispose releases only the last one.
+        ' A new dialog is created on every call. The previous one is released first.
+        If propertyWindow_DDSubComponent IsNot Nothing Then propertyWindow_DDSubComponent.Dispose()
         propertyWindow_DDSubComponent = New frmDDBarcode_Maxicode(Me)
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
         ' The canvas is revalidated and repainted however the dialog was closed.

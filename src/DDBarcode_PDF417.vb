@@ -172,6 +172,7 @@ errorHandler:
 L0:
             Exit Property
 errorHandler:
+            Barcode1.DoPaint = True
             Debugger.errorOut("DDBarcode_PDF417:bluePrint", False, True, 0, Nothing)
         End Set
     End Property
@@ -329,7 +330,9 @@ errorHandler:
             g.PageUnit = oldPageUnit
         Catch ex As Exception
             ' Any drawing error is drawn as text at the offset in place of the barcode.
-            g.DrawString(ex.Message, New Font("ARIAL", 12), New SolidBrush(Color.Black), xOffset, yOffset)
+            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
+                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
+            End Using
         End Try
     End Sub
 
@@ -337,6 +340,8 @@ errorHandler:
     Protected Overrides Function updateMetaFile() As System.Drawing.Imaging.Metafile
         ' line records the step in progress so the error message can name it.
         Dim line As String = ""
+        Dim hdc As IntPtr
+        Dim metaFile1 As System.Drawing.Imaging.Metafile, metaGraphics As Graphics, newGraphics As Graphics
         Try
 
             'dispose of metafile if it is non-nothing
@@ -344,6 +349,7 @@ errorHandler:
             ' The old metafile is disposed before it is replaced.
             If Not mMetaFile Is Nothing Then
                 mMetaFile.Dispose()
+                mMetaFile = Nothing
             End If
 
             Dim skipImage As Boolean
@@ -363,18 +369,18 @@ errorHandler:
             'Create a MetaFile2 object
             line = "Dim newGraphics As Graphics = Me.CreateGraphics()"
             ' Create the Graphics object that the code uses to display the image.
-            Dim newGraphics As Graphics = Me.CreateGraphics()
+            newGraphics = Me.CreateGraphics()
 
             'metafile copied code here
             line = "Dim hdc As IntPtr = newGraphics.GetHdc()"
-            Dim hdc As IntPtr = newGraphics.GetHdc()
+            hdc = newGraphics.GetHdc()
             line = "Dim metaFile1 As New Metafile(hdc, EmfType.EmfPlusOnly)"
             ' The screen HDC serves as the reference device for recording.
-            Dim metaFile1 As New System.Drawing.Imaging.Metafile(hdc, System.Drawing.Imaging.EmfType.EmfPlusOnly)
+            metaFile1 = New System.Drawing.Imaging.Metafile(hdc, System.Drawing.Imaging.EmfType.EmfPlusOnly)
 
             line = "Dim metaGraphics As Graphics = Graphics.FromImage(metaFile1)"
             ' Get the Graphics object from the metafile.
-            Dim metaGraphics As Graphics = Graphics.FromImage(metaFile1)
+            metaGraphics = Graphics.FromImage(metaFile1)
 
             line = "metaGraphics.PageUnit = GraphicsUnit.Point"
             ' With points as the page unit, componentWidth and componentHeight map directly onto
@@ -403,6 +409,7 @@ errorHandler:
             line = "newGraphics.ReleaseHdc(hdc)"
             ' The HDC taken by GetHdc must be released before newGraphics is disposed.
             newGraphics.ReleaseHdc(hdc)
+            hdc = IntPtr.Zero
 
             'dispose of newgraphics to release bitmap/image
             line = "newGraphics.Dispose()"
@@ -420,6 +427,10 @@ errorHandler:
         Catch ex As Exception
             MsgBox("An error occured executing the following line of code" & vbCr & line & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_PDF417:updateMetafile  - ERROR")
             Err.Clear()
+            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
+            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
+            If Not newGraphics Is Nothing Then newGraphics.Dispose()
+            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
             Return Nothing
         End Try
     End Function
@@ -438,6 +449,7 @@ errorHandler:
             'ADDED 072803 because UPC screen wasn't showing up correctly
             If Not Barcode1.DataToEncode = Me.Value(1) Then
                 Barcode1.DataToEncode = Me.Value(1)
+                metaFileValid = False
             End If
             ' This read throws when the barcode cannot render, which sends control to the Catch
             ' below.
@@ -457,6 +469,7 @@ errorHandler:
                     Barcode1.DataToEncode = Me.Value(1)
                     metaFileValid = False
                     updateMetaFile()
+                    metaFileValid = False
                 Else
                     doNotDrawMe = False
                 End If
@@ -569,6 +582,7 @@ errorHandler:
     Public Overrides Sub showPropertyWindow()
         On Error GoTo errorHandler
         ' Each call creates a new dialog, and Dispose releases the last one.
+        If Not propertyWindow_DDSubComponent Is Nothing Then propertyWindow_DDSubComponent.Dispose()
         propertyWindow_DDSubComponent = New frmDDBarcode_PDF417(Me)
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
 

@@ -425,7 +425,7 @@ L0:         Debugger.errorOut("DDCanvas:bluePrint", False, True, 0, Nothing)
                 printableHeight = RulerConverter.UnitsToPoints(CSng(.CurrentPaperSize.Height) / 100, supportedUnits.inch)
             End If
             If Not .isThermalPrinter And printableHeight - RulerConverter.UnitsToPoints(.minBottomMargin / 1000, supportedUnits.inch) <= .LabelStockDefinition.PaperHeight - .LabelStockDefinition.MarginBottom Then
-                maxBottomInRange = componentHeight + printableHeight - RulerConverter.UnitsToPoints(.minBottomMargin / 1000, supportedUnits.inch) - (.LabelStockDefinition.horizontalSpacing * (.LabelStockDefinition.RowsPerPage - 1)) - (componentHeight * .LabelStockDefinition.RowsPerPage) - .LabelStockDefinition.MarginTop
+                maxBottomInRange = componentHeight + printableHeight - RulerConverter.UnitsToPoints(.minBottomMargin / 1000, supportedUnits.inch) - (.LabelStockDefinition.verticalSpacing * (.LabelStockDefinition.RowsPerPage - 1)) - (componentHeight * .LabelStockDefinition.RowsPerPage) - .LabelStockDefinition.MarginTop
             Else
                 maxBottomInRange = componentHeight
             End If

@@ -21,6 +21,7 @@ Partial Public Class DDCanvas
 
         If undoList.Count = 0 Then Return ""
         Dim retStr As String
+        Dim temp As Integer = -1
         ' Only read here; it is popped at the end, after the redo entry has been pushed.
         Dim undoAction As undoRedoItem = undoList(undoList.Count)
 
@@ -139,7 +140,7 @@ Partial Public Class DDCanvas
                 skipUndoAdditions = True
                 ' mComponentCount is set to 1 only for the snapshot and the reload and restored
                 ' afterwards. saveComponentIDs is True only around the snapshot call.
-                Dim temp As Integer = mComponentCount
+                temp = mComponentCount
                 mComponentCount = 1
                 saveComponentIDs = True
                 ' The current design is kept for redo before the reset below wipes it.
@@ -173,6 +174,7 @@ ErrorHandler:
         Debugger.errorOut("DDCanvas:undo", False, True, 0, Nothing)
         skipUndoAdditions = False
         saveComponentIDs = False
+        If temp >= 0 Then mComponentCount = temp
     End Function
     ''' <summary>
     ''' Mirror of undo. The stored types mean the same as in undoList, so each case here reverses
@@ -185,6 +187,7 @@ ErrorHandler:
         ' Returns Nothing, not "", when there is nothing to redo.
         If redoList.Count = 0 Then Return Nothing
         Dim retStr As String
+        Dim temp As Integer = -1
         Dim redoAction As undoRedoItem = redoList(redoList.Count)
         Dim undoAction As New undoRedoItem
         unSelectAll()
@@ -201,8 +204,8 @@ ErrorHandler:
                 undoAction.componentID = redoAction.componentID
                 Item(redoAction.componentID).DdSubComponent1.stopResize = True
                 undoAction.changeDefinition = Item(undoAction.componentID).DdSubComponent1.fullBluePrint(False)
-                Item(redoAction.componentID).DdSubComponent1.stopResize = False
                 Item(redoAction.componentID).DdSubComponent1.bluePrint = redoAction.changeDefinition
+                Item(redoAction.componentID).DdSubComponent1.stopResize = False
                 Item(redoAction.componentID).DdSubComponent1.metaFileValid = False
                 Item(redoAction.componentID).Selected = True
                 Item(redoAction.componentID).DdSubComponent1.validateSettings()
@@ -283,7 +286,7 @@ ErrorHandler:
                 ' Same guarded reload as in undo: recording off, count and saveComponentIDs set
                 ' only around the snapshot and reload.
                 skipUndoAdditions = True
-                Dim temp As Integer = mComponentCount
+                temp = mComponentCount
                 mComponentCount = 1
                 saveComponentIDs = True
                 undoAction.changeDefinition = DesignSpaceParent.bluePrint(New Xml.XmlDocument().CreateNode(XmlNodeType.Element, "Document", ""), True, "")
@@ -313,6 +316,7 @@ ErrorHandler:
         Debugger.errorOut("DDCanvas:redo", False, True, 0, Nothing)
         skipUndoAdditions = False
         saveComponentIDs = False
+        If temp >= 0 Then mComponentCount = temp
     End Function
     
 
@@ -403,7 +407,9 @@ ErrorHandler:
     ''' as the state to return to.
     ''' </summary>
     Public Sub cacheCurrentBlueprint()
+        saveComponentIDs = True
         cachedBlueprint = DesignSpaceParent.bluePrint(New Xml.XmlDocument().CreateNode(XmlNodeType.Element, "Document", ""), True, "")
+        saveComponentIDs = False
     End Sub
     ''' <summary>
     ''' Records nothing if no snapshot was cached. Every external-data change is stored as

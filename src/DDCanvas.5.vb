@@ -946,6 +946,7 @@ errorHandler:
         Me.SuspendBackgroundUpdates = True
 
         If xmlClipboard Is Nothing And mXmlClipboard Is Nothing Then
+            Me.SuspendBackgroundUpdates = False
             Exit Sub
         End If
 
@@ -983,6 +984,7 @@ errorHandler:
 
         Exit Sub
 errorHandler:
+        Me.SuspendBackgroundUpdates = False
         errorOut("DDCanvas:paste", False, True, 0, Nothing)
 
     End Sub

@@ -243,6 +243,7 @@ ErrorHandler:
                 If dd.orderedID = bottomDDComponent.component.orderedID Then
                     ddToSwapList.Clear()
                     ddToSwapList = Nothing
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 End If
             End If
@@ -280,6 +281,7 @@ ErrorHandler:
                 ' As in sendSelectedToBack, one selected item at the bottom cancels the whole
                 ' action before saveOrdering runs.
                 If dd.orderedID = bottomDDComponent.component.orderedID Then
+                    Me.Cursor = Cursors.Default
                     Exit Sub
                 Else
                     thereIsSelected = True
@@ -326,6 +328,7 @@ ErrorHandler:
                     ' currentItem equals itemsCount only for the top item. If any selected item is
                     ' already on top, the whole action is dropped.
                     If currentItem = itemsCount Then
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     Else
                         thereIsSelected = True
@@ -377,6 +380,7 @@ ErrorHandler:
                     If currentItem = itemsCount Then
                         ddToSwapList.Clear()
                         ddToSwapList = Nothing
+                        Me.Cursor = Cursors.Default
                         Exit Sub
                     End If
                 End If

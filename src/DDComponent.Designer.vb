@@ -373,7 +373,7 @@ errorHandler:
         Me.Controls.Add(Me.bldd)
         Me.ImeMode = System.Windows.Forms.ImeMode.Off
         Me.Name = "DDComponent"
-        Me.Size = New System.Drawing.Size(96, 96)
+        Me.Size = New System.Drawing.Size(97, 97)
         Me.ResumeLayout(False)
 
     End Sub

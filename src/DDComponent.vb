@@ -389,10 +389,9 @@ errorHandler:
                 myX = RulerConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.x, supportedUnits.inch) * g.DpiX * Me.DdSubComponent1.Zoom - tlDD.Width
                 myY = RulerConverter.PointsToUnits(Me.DdSubComponent1.locationToUpdateOnNextDrawing.y, supportedUnits.inch) * g.DpiY * Me.DdSubComponent1.Zoom - tlDD.Height
             End If
-            myX += xOffset
-            myY += yOffset
             If Me.DdSubComponent1.sizeToUpdateOnNextDrawing Is Nothing Then
-
+                myX += xOffset
+                myY += yOffset
                 bXw = 0
                 bYw = 0
                 If withBorders Then
@@ -596,6 +595,7 @@ errorHandler:
             getCanvas.StretchComponents(False, Nothing)
 
         End With
+        g.Dispose()
     End Sub
 
 
@@ -789,6 +789,7 @@ errorHandler:
         inAStretch = False
         Exit Sub
 errorHandler:
+        inAStretch = False
         Debugger.errorOut("DDComponent:t_stretch", False, True, 0, Nothing)
     End Sub
     ''' <summary>
@@ -1717,7 +1718,7 @@ errorHandler:
         Set(ByVal Value As Boolean)
             mSetter = Value
             If Value Then
-                If ddsetter IsNot Nothing Then
+                If ddsetter IsNot Nothing AndAlso ddsetter IsNot Me Then
                     ddsetter.setter = False
                 End If
 
@@ -1866,6 +1867,7 @@ errorHandler:
                     getCanvas.ContextMenu = getCanvas.cmCanvas
                 End If
             End If
+            g.Dispose()
             Exit Sub
         End If
 
@@ -2503,6 +2505,9 @@ errorHandler:
             Me.ResumeLayout()
             DdSubComponent1.Refresh()
             getCanvas.updateBackground(False, False)
+        Else
+            DdSubComponent1.ResumeLayout(False)
+            Me.ResumeLayout(False)
         End If
         Exit Sub
 errorHandler:

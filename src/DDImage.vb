@@ -56,7 +56,9 @@ Public Class DDControlHandles
     ''' </summary>
     Public Sub PaintNow(ByVal g As System.Drawing.Graphics, ByVal x As Int32, ByVal y As Int32)
         If Me.isSelected Then
-            g.FillEllipse(New SolidBrush(drawColor), x + 1, y + 1, Me.Width - 2, Me.Height - 2)
+            Using handleBrush As New SolidBrush(drawColor)
+                g.FillEllipse(handleBrush, x + 1, y + 1, Me.Width - 2, Me.Height - 2)
+            End Using
             g.DrawEllipse(Pens.Black, x + 1, y + 1, Me.Width - 2, Me.Height - 2)
         End If
     End Sub
@@ -158,7 +160,7 @@ errorH:
                     Case Else
                         img(False).Save(ms, System.Drawing.Imaging.ImageFormat.Bmp)
                 End Select
-                tNode.InnerXml = Convert.ToBase64String(ms.GetBuffer)
+                tNode.InnerXml = Convert.ToBase64String(ms.ToArray)
             End If
 
             parentNode.AppendChild(tNode)
@@ -255,7 +257,9 @@ errorH:
                     fileLocation = fileLocation.Substring(0, fileLocation.Length - 1).Trim
                 Loop
                 ' Image.FromFile keeps the file open for as long as mimg lives.
+                Dim previousImg As Image = mimg
                 mimg = Image.FromFile(fileLocation)
+                If previousImg IsNot Nothing Then previousImg.Dispose()
                 tryedToLoadButFailed = False
                 originalHeight = mimg.GetBounds(GraphicsUnit.Point).Height
                 originalWidth = mimg.GetBounds(GraphicsUnit.Point).Width
@@ -301,7 +305,9 @@ errorH:
             End If
 
             tBitmap = New Bitmap(CInt(B_ComponentWidthInPixels * Me.Zoom), CInt(B_ComponentHeightInPixels * Me.Zoom))
-            Me.drawSelfZoomed(Graphics.FromImage(tBitmap), 0, 0)
+            Using bmpGraphics As Graphics = Graphics.FromImage(tBitmap)
+                Me.drawSelfZoomed(bmpGraphics, 0, 0)
+            End Using
             mBMP = tBitmap
         End If
 
@@ -361,11 +367,11 @@ errorH:
                 ' right by componentWidth. componentWidth and componentHeight are always the
                 ' box on the page after rotation.
                 Case RotationAngles.angle_90
-                    g.TranslateTransform(Me.componentWidth, 0)
+                    g.TranslateTransform(Me.componentWidth * tmpZoom, 0)
                 Case RotationAngles.angle_180
-                    g.TranslateTransform(Me.componentWidth, Me.componentHeight)
+                    g.TranslateTransform(Me.componentWidth * tmpZoom, Me.componentHeight * tmpZoom)
                 Case RotationAngles.angle_270
-                    g.TranslateTransform(0, Me.componentHeight)
+                    g.TranslateTransform(0, Me.componentHeight * tmpZoom)
             End Select
             ' The enum value is used directly as degrees.
             g.RotateTransform(CInt(Me.Angle(False)))
@@ -386,7 +392,11 @@ errorH:
             Dim sf As New StringFormat(StringFormatFlags.FitBlackBox)
             sf = StringFormat.GenericTypographic
             sf.Alignment = StringAlignment.Near
-            g.DrawString("Image file cannot be loaded: '" & Me.img(1) & "'", New Drawing.Font("Arial", 10), tBrush, xtmp * tmpZoom, yTmp * tmpZoom, sf)
+            Dim tFont As New Drawing.Font("Arial", 10)
+            g.DrawString("Image file cannot be loaded: '" & Me.img(1) & "'", tFont, tBrush, xtmp * tmpZoom, yTmp * tmpZoom, sf)
+            tFont.Dispose()
+            tBrush.Dispose()
+            sf.Dispose()
         End If
         g.ResetTransform()
         g.PageUnit = existingPageUnit

@@ -120,7 +120,11 @@ ErrorHandler:
         Dim originX, originY, endX, endY As Single
         With Me.ParentDDComponent
             'Get ourselves consistent conditions
-            If .originPoint Is Nothing Or .endPoint Is Nothing Then Return
+            If .originPoint Is Nothing Or .endPoint Is Nothing Then
+                g.SmoothingMode = oldSmoothing
+                g.PageUnit = goldPageUnit
+                Return
+            End If
 
             'draw for different combinations of vert/horz & origin / end positions
             If Me.isVertical Then 'vertical
@@ -172,11 +176,11 @@ ErrorHandler:
             If endX < 0 Then
                 endX = 0
             End If
-            If originY > Me.getCanvas.Width Then
-                originY = Me.getCanvas.Width
+            If originY > Me.getCanvas.Height Then
+                originY = Me.getCanvas.Height
             End If
-            If endY > Me.getCanvas.Width Then
-                endY = Me.getCanvas.Width
+            If endY > Me.getCanvas.Height Then
+                endY = Me.getCanvas.Height
             End If
             If originY < 0 Then
                 originY = 0
@@ -186,7 +190,9 @@ ErrorHandler:
             End If
         End If
 
-        g.DrawLine(New Pen(lineColor, realLineThicknessPX), xOffset + originX, yOffset + originY, xOffset + endX, yOffset + endY)
+        Dim linePen As New Pen(lineColor, realLineThicknessPX)
+        g.DrawLine(linePen, xOffset + originX, yOffset + originY, xOffset + endX, yOffset + endY)
+        linePen.Dispose()
         g.SmoothingMode = oldSmoothing
         g.PageUnit = goldPageUnit
         Exit Sub
@@ -277,12 +283,17 @@ ErrorHandler:
 
         mGraphic.ReleaseHdc(hdcMeta)
         mGraphic.Dispose()
+        mGraphic = Nothing
 
         Me.mMetaFile = imgMeta
         Me.metaFileValid = True
 
         Return imgMeta
 ErrorHandler:
+        If Not mGraphic Is Nothing Then
+            If hdcMeta <> IntPtr.Zero Then mGraphic.ReleaseHdc(hdcMeta)
+            mGraphic.Dispose()
+        End If
         Debugger.errorOut("DDLine:updateMetaFile", False, True, 0, Nothing)
     End Function
     Public Overrides Sub validateSettings()

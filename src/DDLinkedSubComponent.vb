@@ -40,7 +40,7 @@ Public Class DDLinkedSubComponent
         If ValuesRequried = 1 Then Exit Sub
 
         Dim i As Integer
-        For i = 0 To ValuesRequried
+        For i = 2 To ValuesRequried
             'Add a new default object
             mLinkedDataValue.Add(New LinkedDataValue(Me))
         Next
@@ -160,7 +160,7 @@ Public Class DDLinkedSubComponent
                         End If
 
                     Case linkedValueTypes.formula
-                        Dim tempFormulaControl As FormulaControl
+                        Dim tempFormulaControl As FormulaControl = Nothing
                         Try
                             ' The resolved formula is cached and reused until the formula text or
                             ' label number changes or invalidateCachedLinkedDataValues has set
@@ -195,7 +195,9 @@ Public Class DDLinkedSubComponent
                                 thisString = .cachedFormulaResolvedValue
                             End If
                         Catch ex As Exception
+                            If tempFormulaControl IsNot Nothing Then tempFormulaControl.Dispose()
                             .valueType = linkedValueTypes.standard
+                            thisString = .mStandardValue
                             Dim tempWindow As New frmErrorDisplay("DDLinkedSubComponent:Value(Get) Error", "An error occured when trying to set the value of " & TypeName(Me) & componentID & ":" & vbCrLf & ex.Message & vbCrLf & "Resetting value to the Standard Value", ex.ToString, "", "", False, False)
                             tempWindow.ShowDialog(Me)
                             tempWindow.Dispose()
@@ -211,6 +213,7 @@ Public Class DDLinkedSubComponent
 
                         Catch ex As Exception
                             .valueType = linkedValueTypes.standard
+                            thisString = .mStandardValue
                             Application.DoEvents()
                             If TypeOf ex Is OverflowException Then
                                 ' The limits listed are those of the .NET Decimal type that the

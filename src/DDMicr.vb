@@ -156,7 +156,9 @@ errorhandler:
 
         Catch ex As Exception
             ' On failure, the error text is drawn where the MICR line would be.
-            g.DrawString(ex.Message, New Font("ARIAL", 12), New SolidBrush(Color.Black), xOffset, yOffset)
+            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
+                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
+            End Using
         End Try
     End Sub
 

@@ -245,13 +245,17 @@ genericErrHandler:
                     'draw outer shape (fill with color or empty space)
                     gr.AddEllipse(CSng(xOffset), CSng(yOffset), Width, Height)
                     ' This first fill colours the whole outline with the shape colour.
-                    .FillPath(New SolidBrush(shapeColor), gr)
+                    Dim ellipseFill As New SolidBrush(shapeColor)
+                    .FillPath(ellipseFill, gr)
+                    ellipseFill.Dispose()
 
                     'draw inner shape 
                     gr.AddEllipse(CSng(xOffset + BorderWidthX), CSng(yOffset + BorderWidthY), CSng(Width - BorderWidthX * 2), CSng(Height - BorderWidthY * 2))
                     ' The path now holds two ellipses. With the default alternate fill mode,
                     ' only the ring between them takes the border colour.
-                    .FillPath(New SolidBrush(Me.borderColor), gr)
+                    Dim ellipseBorder As New SolidBrush(Me.borderColor)
+                    .FillPath(ellipseBorder, gr)
+                    ellipseBorder.Dispose()
 
                 Case DDShapes.Rectangle
 
@@ -270,7 +274,9 @@ genericErrHandler:
                     Dim rectangle As System.Drawing.RectangleF
                     rectangle = New RectangleF(CSng(xOffset), CSng(yOffset), Width, Height)
                     gr.AddRectangle(rectangle)
-                    g.FillPath(New SolidBrush(Me.shapeColor), gr)
+                    Dim rectFill As New SolidBrush(Me.shapeColor)
+                    g.FillPath(rectFill, gr)
+                    rectFill.Dispose()
 
                     'draw inner shape (using rectangle)
                     Dim rectangle2 As RectangleF
@@ -278,7 +284,9 @@ genericErrHandler:
                     gr.AddRectangle(rectangle2)
                     ' As with the ellipse, the second fill colours only the band between the
                     ' two rectangles.
-                    .FillPath(New SolidBrush(Me.borderColor), gr)
+                    Dim rectBorder As New SolidBrush(Me.borderColor)
+                    .FillPath(rectBorder, gr)
+                    rectBorder.Dispose()
 
                     rectangle = Nothing
                     rectangle2 = Nothing
@@ -371,9 +379,9 @@ genericErrHandler:
 
     Private Sub DDShape_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error GoTo genericErrHandler
-        ' These defaults are applied on Load and overwrite any colours set before then.
-        borderColor = Color.Black
-        shapeColor = Color.Transparent
+        ' These defaults are applied on Load only to colours that have not been set before then.
+        If mborderColor.IsEmpty Then borderColor = Color.Black
+        If mShapeColor.IsEmpty Then shapeColor = Color.Transparent
         Exit Sub
 genericErrHandler:
         errorOut("DDShape:DDShape_Load", False, True, 0, Nothing)
@@ -385,6 +393,7 @@ genericErrHandler:
         propertyWindow_DDSubComponent = New frmDDShape(Me)
         ' The dialog is modal and owned by the parent form.
         propertyWindow_DDSubComponent.ShowDialog(Me.ParentForm)
+        propertyWindow_DDSubComponent.Dispose()
         Exit Sub
 genericErrHandler:
         errorOut("DDShape:showPropertyWindow", False, True, 0, Nothing)

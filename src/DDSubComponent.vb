@@ -156,7 +156,7 @@ errorOut:
         Get
             Dim g As Graphics = Me.CreateGraphics
             Dim result As Double
-            result = RulerConverter.PointsToUnitsDbl(RulerConverter.UnitsToPointsDbl((Me.maxHeightPixels / g.DpiX), supportedUnits.inch), Me.Units) / 20
+            result = RulerConverter.PointsToUnitsDbl(RulerConverter.UnitsToPointsDbl((Me.maxHeightPixels / g.DpiY), supportedUnits.inch), Me.Units) / 20
             g.Dispose()
             Return result
         End Get
@@ -338,7 +338,7 @@ errorOut:
 
                 Me.Size = New Size(newWidth, newHeight)
             End If
-            If Me.DoFixStartAndEndPoints = True Then
+            If Me.DoFixStartAndEndPoints = True AndAlso IsNothing(Me.ParentDDComponent) = False Then
                 Me.fixStartAndEndPoints()
             End If
             If Me.exactWidth <> Value.width Or Me.exactHeight <> Value.height Then
@@ -792,7 +792,7 @@ Optional ByVal saveLocation As String = "") As System.Xml.XmlNode Implements Ibl
         XmlNewNode.Attributes.Append(XmlNewAttribute)
         ' componentID is written only when the canvas asks for it; loading must cope with its
         ' absence.
-        If Me.getCanvas.saveComponentIDs = True Then
+        If IsNothing(Me.getCanvas) = False AndAlso Me.getCanvas.saveComponentIDs = True Then
             XmlNewAttribute = XmlDoc.CreateAttribute("componentID")
             XmlNewAttribute.Value = CType(Me.componentID, String)
             XmlNewNode.Attributes.Append(XmlNewAttribute)
@@ -1011,6 +1011,7 @@ errorOut:
                 End If
             End If
 
+            p.Dispose()
             Dim clipRectangle As Rectangle = New Rectangle(CType(.locationToUpdateOnNextDrawing.x * Me.Zoom, Integer), CType(.locationToUpdateOnNextDrawing.y * Me.Zoom, Integer), CType(.componentWidth * Me.Zoom, Integer), CType(.componentHeight * Me.Zoom, Integer))
             If TypeOf Me Is DDLine Then
                 Dim lineX As Single
@@ -1058,6 +1059,7 @@ errorOut:
                 Else
                     g.DrawImage(T, New Rectangle(clipRectangle.Left, clipRectangle.Top, clipRectangle.Width, clipRectangle.Height), 0, 0, T.Width, T.Height, GraphicsUnit.Pixel, imageAttributes)
                 End If
+                imageAttributes.Dispose()
             ElseIf TypeOf CType(Me, DDSubComponent) Is DDLine Or TypeOf CType(Me, DDSubComponent) Is DDText Then
                 If Me.getCanvas.RenderingMethod = RenderingTypes.GDI Then
                     g1.DrawImage(Me.getMetafile, clipRectangle)

@@ -321,7 +321,7 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
                         wordWrappedString = VB.Trim(currentString)
                         lineCount = 1
                     Else
-                        If VB.Right(wordWrappedString, 1) <> vbLf And g.MeasureString(wordWrappedString & currentString, mFont, New PointF(0, 0), StringFormat.GenericTypographic).Width > strWidth Then
+                        If VB.Right(wordWrappedString, 1) <> vbLf And RulerConverter.UnitsToPoints(g.MeasureString(wordWrappedString & currentString, mFont, New PointF(0, 0), StringFormat.GenericTypographic).Width / dpi, supportedUnits.inch) > strWidth Then
                             wordWrappedString = wordWrappedString & newLineChar & VB.LTrim(currentString)
                             lineCount = lineCount + 1
                         Else
@@ -382,7 +382,7 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
                             Do While j >= 1
                                 'determine the size of the control
                                 ts = g.MeasureString(VB.Left(currentString, j), mFont, New PointF(0, 0), StringFormat.GenericTypographic)
-                                If (RulerConverter.UnitsToPoints(ts.Width / g.DpiX, supportedUnits.inch)) <= componentWidth Then
+                                If (RulerConverter.UnitsToPoints(ts.Width / dpi, supportedUnits.inch)) <= strWidth Then
                                     If wordWrappedString = "" Then
                                         wordWrappedString = VB.Trim(VB.Left(currentString, j)) & newLineChar
                                         lineCount = 1
@@ -481,6 +481,7 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
                 yOffset = RulerConverter.PointsToUnits(RulerConverter.UnitsToPoints(yOffset, supportedUnits.display), supportedUnits.inch) * g.DpiY
             Else
                 MsgBox("Error: drawSelf does not support grapics with pageUnits of type: " & g.PageUnit)
+                stopResize = False
                 Exit Sub
             End If
         End If
@@ -529,7 +530,9 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
             ' The pen is transparent, so nothing shows; the call only adds the full box to what g
             ' records, which matters for the metafile made in updateMetaFile without a frame
             ' rectangle.
-            g.DrawRectangle(New Pen(System.Drawing.Color.Transparent), xOffset, yOffset, cWidth, cHeight)
+            Using p As New Pen(System.Drawing.Color.Transparent)
+                g.DrawRectangle(p, xOffset, yOffset, cWidth, cHeight)
+            End Using
 
             'translate the graphics object to align passed offset with new text drawing offset
             Select Case Angle(False)
@@ -641,6 +644,8 @@ errorH: Call Debugger.errorOut("DDText:bluePrint", False, True, 0, Nothing)
             sf.Alignment = StringAlignment.Near
             g.DrawString(ValueToDraw, mFont, s_brush, offsetX, offsetY, sf)
         End If
+        s_brush.Dispose()
+        If sf IsNot Nothing Then sf.Dispose()
         ' ResetTransform clears the whole transform, including any g carried before this call.
         g.ResetTransform()
         g.PageUnit = oldPageUnit
@@ -822,7 +827,7 @@ errorH: Call Debugger.errorOut("DDText:updateMetaFile", False, True, 0, Nothing)
                 tempwidth = newHeight
             End If
 
-            If (componentWidth <> tempwidth Or componentHeight <> tempHeight) And ParentDDComponent.StretchComponentOriginalSize Is Nothing Then
+            If (componentWidth <> tempwidth Or componentHeight <> tempHeight) And (ParentDDComponent Is Nothing OrElse ParentDDComponent.StretchComponentOriginalSize Is Nothing) Then
                 componentSize = New MidaDex.exactSize(tempwidth, tempHeight)
             Else
                 metaFileValid = False
@@ -839,6 +844,7 @@ errorH: Call Debugger.errorOut("DDText:updateMetaFile", False, True, 0, Nothing)
         Exit Sub
 ' Both stop flags are cleared so a failure here does not leave painting and resizing blocked.
 errorH: stopResize = False : stopPaint = False : Call Debugger.errorOut("DDText:validateSettings", False, True, 0, Nothing)
+        If g IsNot Nothing Then g.Dispose()
     End Sub
 
     Private propertyWindow_DDSubComponent As frmDDText

@@ -187,10 +187,10 @@ errorHandler:
     Private Sub miRow_Delete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miRow_Delete.Click
         On Error GoTo errorHandler
         If DataGrid1.ReadOnly Then Exit Sub
-        ' Row index equal to Rows.Count is the grid's blank append row, which has no DataRow
-        ' behind it, so RemoveAt would be out of range there.
-        If tmpds.Rows.Count > 0 And hti.Row <> tmpds.Rows.Count Then
-            tmpds.Rows.RemoveAt(hti.Row)
+        ' Row index equal to DefaultView.Count is the grid's blank append row, which has no DataRow
+        ' behind it, so indexing the view would be out of range there.
+        If tmpds.DefaultView.Count > 0 And hti.Row <> tmpds.DefaultView.Count Then
+            tmpds.DefaultView(hti.Row).Delete()
         End If
         Exit Sub
 errorHandler:

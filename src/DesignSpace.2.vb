@@ -49,7 +49,7 @@ Public Class DesignSpace
 
             Dim CompName As String = "MidaDex"
             ' A dialog is shown only for Save As or a never-saved layout. If that dialog is
-            ' cancelled, mFileName stays as it was, and an unsaved layout is not written.
+            ' cancelled, mFileName stays as it was and nothing is written.
             If Me.mFileName = "" Or saveAs Then
                 Me.SaveFileDialog1.Filter = "MidaDexFile(*.ida)|*.ida"
                 Dim dirInfo As System.IO.DirectoryInfo
@@ -89,7 +89,7 @@ Public Class DesignSpace
                     Me.SaveFileDialog1.FileName = dirInfo.FullName & ParentForm.Text & ".ida"
                 End If
 
-                If Me.SaveFileDialog1.ShowDialog(ParentForm) = DialogResult.OK Then mFileName = SaveFileDialog1.FileName
+                If Me.SaveFileDialog1.ShowDialog(ParentForm) = DialogResult.OK Then mFileName = SaveFileDialog1.FileName Else Exit Sub
             End If
 
             If Me.filename <> "" Then
@@ -166,6 +166,7 @@ L0:
         Exit Sub
 
 L0:
+        If strmWriter IsNot Nothing Then strmWriter.Close()
         errorOut("DesignSpace:saveToFile", False, True, 0, Nothing)
     End Sub
 
@@ -591,6 +592,7 @@ L0:
                     Case Else  'default is bmp
                         resizedImageTemp.Save(sav.FileName, System.Drawing.Imaging.ImageFormat.Bmp)
                 End Select
+                resizedImageTemp.Dispose()
                 RaiseEvent ActionOccured("Image of label exported")
             Else
                 RaiseEvent ActionOccured("")

@@ -62,11 +62,13 @@ Partial Public Class FormulaControl
                 Return "Cannot_Divide_Text"
             Case ErrorTypes.NUMBER_UseParenForNeg_NotBoolean
                 If displaySyntaxError And returnOnly = False Then
+                    displaySyntaxError = False
                     MsgBox("The expression could not be resolved." & vbCrLf & "The NUMBER macro did not receive an acceptable value (TRUE, FALSE, 0, 1) for the parameter (parameter 3) determining whether to display negative numbers in parentheses.  Please edit the formula accordingly.", MsgBoxStyle.Critical, "Formula Syntax Error")
                 End If
                 Return "NUMBER_UseParenForNeg_NotBoolean"
             Case ErrorTypes.NUMBER_GroupDigits_NotBoolean
                 If displaySyntaxError And returnOnly = False Then
+                    displaySyntaxError = False
                     MsgBox("The expression could not be resolved." & vbCrLf & "The NUMBER macro did not receive an acceptable value (TRUE, FALSE, 0, 1) for the parameter (parameter 4) determining whether to group numbers.  Please edit the formula accordingly.", MsgBoxStyle.Critical, "Formula Syntax Error")
                 End If
                 Return "NUMBER_GroupDigits_NotBoolean"
@@ -90,6 +92,7 @@ Partial Public Class FormulaControl
                 End If
 
                 If displaySyntaxError And returnOnly = False Then
+                    displaySyntaxError = False
                     MsgBox("The expression could not be resolved." & vbCrLf & "The " & str & " macro can not convert a not numeric parameter into a " & LCase(str) & ".  Please edit the formula accordingly.", MsgBoxStyle.Critical, "Formula Syntax Error")
                 End If
                 If et = ErrorTypes.BASE4_Offset_NotNumeric Then
@@ -386,6 +389,7 @@ Partial Public Class FormulaControl
             ' Entries are indexed from 1. maxRows is raised to the largest Rows.Count among
             ' entries that have a table, and entries without one are skipped. For example, tables
             ' of 5, 12 and 8 rows give 12.
+            maxRows = 0
             For i As Integer = 1 To mLinkedDataSet.AllLinkedData.Count
                 If CType(mLinkedDataSet.AllLinkedData(i), LinkedData).linkedDataTable IsNot Nothing Then
                     If maxRows < CType(mLinkedDataSet.AllLinkedData(i), LinkedData).linkedDataTable.Rows.Count Then

@@ -4,6 +4,7 @@ Partial Public Class FormulaControl
     Inherits System.Windows.Forms.UserControl
 
     Protected Overloads Overrides Sub OnLoad(ByVal e As System.EventArgs)
+        MyBase.OnLoad(e)
         OkToMakeColor = True
         resolveValue(labelNumber, True, 0)
     End Sub
@@ -98,7 +99,7 @@ errorOut:
     End Sub
 
     Private Sub txFormula_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txFormula.KeyDown
-        If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Or e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Shift Or e.KeyCode = Keys.Alt Or e.KeyCode = Keys.ControlKey Then
+        If e.KeyCode = Keys.Back Or e.KeyCode = Keys.Delete Or e.KeyCode = Keys.Left Or e.KeyCode = Keys.Right Or e.KeyCode = Keys.Up Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.ShiftKey Or e.KeyCode = Keys.Menu Or e.KeyCode = Keys.ControlKey Then
             ' Deleting and navigation keys turn off colouring until a different key is pressed, so
             ' the caret is not moved while the user edits.
             OkToMakeColor = False

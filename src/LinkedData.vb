@@ -312,7 +312,7 @@ Public Class LinkedData
                         TempInt += 1
                         ' Resetting x restarts the scan after each bump, so the new candidate is
                         ' compared against the list again.
-                        x = 1
+                        x = 0
                     End If
                 Next
                 mtableID = TempInt
@@ -599,6 +599,7 @@ localError:
         GUIMode = True
         Dim formtoLink As New frmLinkExternalSource(Me)
         formtoLink.ShowDialog()
+        formtoLink.Dispose()
         If Not suppressBroadcastChanges Then broadcastChanges()
         GUIMode = False
         Exit Sub
@@ -617,6 +618,7 @@ localError:
         mExternalDataTableName = ""
         mExternalDataHasHeader = False
         linkedDataTable = Nothing
+        dr = Nothing
         If silent = False Then
             broadcastChanges()
         End If
@@ -867,9 +869,12 @@ localError:
                     If dataSetForEmeddedData.Tables.Count > 0 Then dataSetForEmeddedData.Tables.RemoveAt(dataSetForEmeddedData.Tables.Count - 1)
                     dataSetForEmeddedData.ReadXml(sqlSelection)
                     linkedDataTable = dataSetForEmeddedData.Tables(dataSetForEmeddedData.Tables.Count - 1)
-                    ' When embedding, only the file spec changes to "Embedded". The data type set
-                    ' by the caller is left as it is.
-                    If embed Then mExternalDataFileSpec = "Embedded"
+                    ' When embedding, the file spec changes to "Embedded" and the data type
+                    ' becomes Embedded.
+                    If embed Then
+                        mExternalDataType = ExternalDataTypes.Embedded
+                        mExternalDataFileSpec = "Embedded"
+                    End If
                     Exit Sub
                 Else
                     myConnection.Open()
@@ -1020,7 +1025,7 @@ HaltSearch:
                                 If .Attributes(i).Value = "" Then
                                     ExternalDataFileSpecRelative = ""
                                 Else
-                                    If InStr(Value.BaseURI, "file:///") = -1 Then
+                                    If InStr(Value.BaseURI, "file:///") > 0 Then
                                         tempDirectory = Value.BaseURI.Replace("file:///", "")
                                     Else
                                         tempDirectory = Value.BaseURI.Replace("file:", "")

@@ -54,6 +54,17 @@ Public Class LinkedDataFormulaTests
         Assert.Equal(LinkedData.ExternalDataTypes.Embedded, back.ExternalDataType)
         Assert.Equal({"Name", "Code"}, back.linkedDataTable.Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName))
         Assert.Equal({"Apple|1001", "Pear|1002", "Plum|1003"}, back.linkedDataTable.Rows.Cast(Of DataRow).Select(Function(r) r(0) & "|" & r(1)))
+
+        ' A data file linked with Embed is kept in the label the same way.
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "midadex-embed.idf")
+        back.linkedDataTable.DataSet.WriteXml(file)
+        Dim other As New DesignSpace
+        Dim embedded As LinkedData = canvasOf(other).ExternalDataSet(1)
+        embedded.linkExternalMidaDexDataFile(file, True)
+        IO.File.Delete(file)
+
+        Assert.Equal(LinkedData.ExternalDataTypes.Embedded, embedded.ExternalDataType)
+        Assert.Equal(3, canvasOf(saveAndLoad(other)).ExternalDataSet(1).linkedDataTable.Rows.Count)
     End Sub
 
     ' The record editor of a new data set, shown in the main window as Tools > Data Sets > Create

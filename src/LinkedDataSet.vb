@@ -184,15 +184,15 @@ Public Class LinkedDataSet
     ''' <param name="silent">if True, will work silently without user input.</param>
     ''' <remarks></remarks>
     Public Sub Remove(ByVal i As String, Optional ByVal silent As Boolean = False)
-        ' A missing key, or a failure while unlinking, is swallowed; in the second case the
-        ' entry is already out of the set.
+        ' A missing key, or a failure while unlinking, is passed on to the caller; in the second
+        ' case the entry is already out of the set.
         Try
             Dim _ld As LinkedData = mAllLinkedData(i)
             mAllLinkedData.Remove(i)
             _ld.unLinkExternalData(silent)
             _ld = Nothing
         Catch ex As Exception
-            'Do nothing
+            Throw
         End Try
     End Sub
 

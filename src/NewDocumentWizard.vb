@@ -8,8 +8,10 @@ Public Class NewDocumentWizard
         Dim wizard1 As New frmLabelCreationWizardOptions(unShownDocument.DesignSpace1.LabelComponent1.PrintingLayout)
         ' Parented to the document's ParentForm because the document itself is not shown yet.
         Dim result As DialogResult = wizard1.ShowDialog(unShownDocument.ParentForm)
+        Dim stockPredefined As Boolean = wizard1.rbLabelStockPredefined.Checked
+        wizard1.Dispose()
         If Not result = DialogResult.Cancel Then
-            If wizard1.rbLabelStockPredefined.Checked Then
+            If stockPredefined Then
                 If Not unShownDocument.DesignSpace1.LabelComponent1.PrintingLayout.LabelStockDefinition.choose(True) Then
                     'the user did not select a label
                     unShownDocument.Close()
@@ -23,6 +25,7 @@ Public Class NewDocumentWizard
                 'so run the second part of the wizard
                 Dim wizard2 As New frmLabelCreationWizardStockDefinition(unShownDocument.DesignSpace1.LabelComponent1.PrintingLayout, True)
                 Dim result2 As DialogResult = wizard2.ShowDialog(unShownDocument.ParentForm)
+                wizard2.Dispose()
                 If result2 = DialogResult.Cancel Then
                     'The user did not select a label
                     unShownDocument.Close()

@@ -130,6 +130,7 @@ errorOut:
         If dataTextBoxField.Text = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator And numberOfDecimalPlaces <> 0 Then Exit Sub
 
         If IsNumeric(dataTextBoxField.Text) Then
+            If positiveNumbersOnly AndAlso Microsoft.VisualBasic.Left(Trim(dataTextBoxField.Text), 1) = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then dataTextBoxField.Text = ""
             If Microsoft.VisualBasic.Right(dataTextBoxField.Text, 1) = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
                 ' Writing Text here re-enters this handler with the corrected text, so
                 ' ValueChanged can be raised twice for one edit.

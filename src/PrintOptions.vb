@@ -347,6 +347,7 @@ keepGoing:
                 If pgSize.PaperName = labelPaperSize.PaperName Or _
                   (pgSize.Width = labelPaperSize.Width And pgSize.Height = labelPaperSize.Height) Then
                     p.DefaultPageSettings.PaperSize = pgSize
+                    tempPrintDoc1.Dispose()
                     Return True
                 End If
             Next
@@ -365,6 +366,7 @@ keepGoing:
                 ' In this branch only a name match is accepted.
                 If pgSize.PaperName = labelPaperSize.PaperName Then
                     p.DefaultPageSettings.PaperSize = pgSize
+                    tempPrintDoc1.Dispose()
                     Return True
                 End If
             Next
@@ -610,7 +612,7 @@ err:
         ElseIf errNumber = 5 Then 'bug 42
             MsgBox("The printer you have selected '" & PrintDocument1.PrinterSettings.PrinterName & _
                 "' is unavailable. Please Pick a different printer." & vbCr & _
-                "[" & Err.Description & "]" _
+                "[" & errDesc & "]" _
                 , MsgBoxStyle.Critical, "Printer Unavailable")
         Else
             errorOut("PrintOptions:Print", False, True, errNumber, errString)
@@ -888,10 +890,12 @@ err:
 
         If showAsPrintPreview Then
             showPrinterSelection.butPrint.Text = "Print Preview"
-            Return showPrinterSelection.ShowDialog
+            showPrintOptions = showPrinterSelection.ShowDialog
+            showPrinterSelection.Dispose()
         ElseIf showAsPrint Then
             showPrinterSelection.butPrint.Text = "Print"
-            Return showPrinterSelection.ShowDialog
+            showPrintOptions = showPrinterSelection.ShowDialog
+            showPrinterSelection.Dispose()
         Else
             showPrinterSelection.butPrint.Text = "OK" 'rename our DefaultOption Button
             showPrinterSelection.gbRange.Visible = False
@@ -907,6 +911,7 @@ err:
             showPrinterSelection.Text = "Printer Selection"
             Dim currentPrinter As String = Me.PrinterName
             Dim dlgResult As DialogResult = showPrinterSelection.ShowDialog
+            showPrinterSelection.Dispose()
             If dlgResult <> DialogResult.Cancel Then
                 Return LabelComponent1.PrintingLayout.LabelStockDefinition.ShowDialog(False, supportedUnits.inch, "")
             End If
@@ -1014,16 +1019,16 @@ err:
                             Case Else
                                 MsgBox("Error: " & Me.NodeName & "-unknown attribute:" & .Attributes(i).Name)
                         End Select
-                        Dim j As Integer
-                        For j = 0 To .ChildNodes.Count - 1
-                            Select Case UCase(.ChildNodes(j).Name)
-                                Case UCase(LabelStockDefinition.NodeName)
-                                    LabelStockDefinition.blueprint = .ChildNodes(j)
-                                Case Else
-                                    'Not parsable
-                                    MsgBox(Me.NodeName & " was unable to parse " & .InnerXml & " FOR " & .Name & " NODE")
-                            End Select
-                        Next
+                    Next
+                    Dim j As Integer
+                    For j = 0 To .ChildNodes.Count - 1
+                        Select Case UCase(.ChildNodes(j).Name)
+                            Case UCase(LabelStockDefinition.NodeName)
+                                LabelStockDefinition.blueprint = .ChildNodes(j)
+                            Case Else
+                                'Not parsable
+                                MsgBox(Me.NodeName & " was unable to parse " & .InnerXml & " FOR " & .Name & " NODE")
+                        End Select
                     Next
                 Else
                     MsgBox(Me.NodeName & " was unable to parse " & .InnerXml & " FOR " & .Name & " NODE")

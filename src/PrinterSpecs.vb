@@ -504,7 +504,7 @@ Public Class PrinterSpecs
         gr.Dispose()
         PrinterSpecToUpdate.mPaperSizes = PrinterSpecToUpdate.SourcePrintDocument.PrinterSettings.PaperSizes
         PrinterSpecToUpdate.mDefaultPaperSize = PrinterSpecToUpdate.SourcePrintDocument.PrinterSettings.DefaultPageSettings.PaperSize
-        Return True
+        Return (horzDPI > 0 And vertDPI > 0)
 premature_termination:
         ' Only error number 5 falls back to Letter defaults and the no-printer paper list. Any
         ' other error is logged and leaves the fields as they were. Both paths return False, so
@@ -745,6 +745,7 @@ premature_termination:
                 anAttr.Value = printerIterator.mPrintableAreaWidth
                 aPrinter.Attributes.Append(anAttr)
                 Dim nextPaperType As Printing.PaperSize
+                If printerIterator.PaperSizes IsNot Nothing Then
                 For Each nextPaperType In printerIterator.PaperSizes
                     Dim nextPaperID As XmlNode = doctheFace.CreateNode(XmlNodeType.Element, "Paper", "")
                     anAttr = doctheFace.CreateAttribute("PaperName")
@@ -765,6 +766,7 @@ premature_termination:
                     End If
                     aPrinter.AppendChild(nextPaperID)
                 Next
+                End If
                 retValue.AppendChild(aPrinter)
 
             Next

@@ -578,6 +578,7 @@ errorTrap:
         doc = Nothing
         Exit Sub
 errorTrap:
+        If sw IsNot Nothing Then sw.Close()
         Debugger.errorOut("StockDefn:saveToFile", False, True)
     End Sub
     Private loadedFromFileSoIgnoreRightAndBottomMarginsOutOfBounds As Boolean = False
@@ -695,7 +696,9 @@ errorTrap:
         If Not silent Then
             SaveFileDialog1.InitialDirectory = folder.FullName
             SaveFileDialog1.Filter = "MidaDex Stock Template(*.ids)|*.ids"
-            SaveFileDialog1.FileName = folder.FullName & LabelName & ".ids"
+            Dim suggestedName As String = LabelName
+            If Label1Name = "" Then suggestedName = IO.Path.GetFileNameWithoutExtension(shortFileName)
+            SaveFileDialog1.FileName = folder.FullName & suggestedName & ".ids"
             If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 chosenFile = New IO.FileInfo(SaveFileDialog1.FileName)
                 ' Only the base name chosen by the user is kept. The file is always placed in the

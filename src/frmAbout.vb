@@ -69,10 +69,14 @@ Public Class frmAbout
         ' full form width, with a 3-pixel rule below.
         e.Graphics.FillRectangle(Brushes.White, New Rectangle(0, 0, Me.Width, Me.PictureBox1.Height))
         e.Graphics.DrawImage(Me.PictureBox1.Image, New Rectangle(0, 0, Me.Width, Me.PictureBox1.Height))
-        e.Graphics.DrawLine(New Pen(Color.Black, 3), 0, Me.PictureBox1.Height, Me.Width, Me.PictureBox1.Height)
+        Using linePen As New Pen(Color.Black, 3)
+            e.Graphics.DrawLine(linePen, 0, Me.PictureBox1.Height, Me.Width, Me.PictureBox1.Height)
+        End Using
 
         ' The outline uses the form size less 3, matching the 3-pixel pen.
-        e.Graphics.DrawPath(New Pen(Color.Black, 3), getRoundedPathForForm(8, Me.Width - 3, Me.Height - 3, True, True, 1))
+        Using outlinePen As New Pen(Color.Black, 3), outlinePath As Drawing2D.GraphicsPath = getRoundedPathForForm(8, Me.Width - 3, Me.Height - 3, True, True, 1)
+            e.Graphics.DrawPath(outlinePen, outlinePath)
+        End Using
     End Sub
 
 End Class

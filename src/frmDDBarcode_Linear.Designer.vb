@@ -2,7 +2,7 @@ Partial Class frmDDBarcode_Linear
     Inherits MidaDex.frmDDLinkedSubComponent
 
     'Overloads the base dispose method to free resources within the derived class
-    Protected Overloads Sub Dispose(ByVal disposing As Boolean)
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         On Error GoTo catchError
         If disposing Then
             If Not (components Is Nothing) Then

@@ -410,6 +410,7 @@ errHandler:
         Me.Cursor = Cursors.Default
         Exit Sub
 errHandler:
+        Me.Cursor = Cursors.Default
         Call errorOut("frmDDCanvas:butApply_Click", False, True, 0, Nothing)
     End Sub
 
@@ -684,8 +685,8 @@ errHandler:
         Else
             MsgBox("Unhandeled Sender Type -- Should be impossible")
         End If
-        ' The prompt offers the name currently on the canvas as its default.
-        Dim result As String = InputBox("Please provide a name for FieldName(" & i + 1 & ").", "FieldName Renaming", myDDCanvas.LabelFields.Item(i).fieldName)
+        ' The prompt offers the pending name from namesArray as its default.
+        Dim result As String = InputBox("Please provide a name for FieldName(" & i + 1 & ").", "FieldName Renaming", CStr(namesArray.Item(i)))
         ' Surrounding spaces are removed before the checks. A blank result, or Cancel, which
         ' returns an empty string, leaves the name unchanged.
         result = Trim(result)

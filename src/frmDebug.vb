@@ -77,9 +77,9 @@ errRoutine:
                 Case actionTypes.canvasOrderChanged
                     strItem = "reorder"
                 Case actionTypes.canvasAddExternalData
-                    strItem = "removeExternalData"
-                Case actionTypes.canvasRemoveExternalData
                     strItem = "addExternalData"
+                Case actionTypes.canvasRemoveExternalData
+                    strItem = "removeExternalData"
             End Select
             txUndoRedo.AppendText(mItem.componentID & " - " & strItem & vbLf)
         Next
@@ -93,16 +93,19 @@ errRoutine:
         On Error GoTo tickErr
         ' Drawing through CreateGraphics is not kept, and the next repaint of the box erases it.
         Dim g As Graphics = Me.PictureBox1.CreateGraphics()
-        ' When the error flag is set the timer stops, but this tick still draws once more. The
-        ' title is rewritten every tick, before the draw.
+        ' When the error flag is set the timer stops, the title says so, and this tick does not
+        ' draw.
         If Erroring = True Then
             Timer1.Enabled = False
+            Me.Text = "Stopped Drawing due to the error message: Click form to continue"
+            g.Dispose()
+            Exit Sub
         End If
-        Me.Text = "Stopped Drawing due to the error message: Click form to continue"
         mFrmDocument.DesignSpace1.LabelComponent1.DDCanvas1.drawSelfExtended(g, 0, 0, False, True)
         g.Dispose()
         Exit Sub
 tickErr:
+        If Not g Is Nothing Then g.Dispose()
         Timer1.Enabled = False
         MsgBox("The following error occured in the frmDebug:" & vbCr & Err.Description)
         Err.Clear()
@@ -142,7 +145,7 @@ errRoutine:
         Dim str As String
         Dim mDD As LayeredDDComponent = mFrmDocument.DesignSpace1.LabelComponent1.DDCanvas1.bottomDDComponent
         ' An empty canvas draws nothing, but the offset has already advanced.
-        If mDD Is Nothing Then Exit Sub
+        If mDD Is Nothing Then g.Dispose() : Exit Sub
         str = mDD.component.orderedID
         ' Walks from the bottom component forward, so the list reads back to front.
         While Not mDD.nextComponentForward Is Nothing
@@ -150,7 +153,11 @@ errRoutine:
             str = str & "," & mDD.component.orderedID
         End While
 
-        g.DrawString(str, New Font("Arial", 11), New SolidBrush(Color.Black), 200, mlocation)
+        Dim mFont As New Font("Arial", 11)
+        Dim mBrush As New SolidBrush(Color.Black)
+        g.DrawString(str, mFont, mBrush, 200, mlocation)
+        mFont.Dispose()
+        mBrush.Dispose()
         g.Dispose()
 
         Exit Sub
@@ -172,7 +179,11 @@ errOut:
         Next
 
 
-        g.DrawString(str, New Font("Arial", 11), New SolidBrush(Color.Black), 200, mlocation)
+        Dim mFont As New Font("Arial", 11)
+        Dim mBrush As New SolidBrush(Color.Black)
+        g.DrawString(str, mFont, mBrush, 200, mlocation)
+        mFont.Dispose()
+        mBrush.Dispose()
         g.Dispose()
 
         Exit Sub

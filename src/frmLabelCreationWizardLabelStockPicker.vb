@@ -32,8 +32,10 @@ errorHandler:
             MsgBox("Can not select Stock Definitions " & s.LabelName & " UnKnown ProductName")
             Exit Sub
         End If
-        If lstLabelNames.Items.Contains(s.LabelName) Then
-            lstLabelNames.SelectedIndex = lstLabelNames.Items.IndexOf(s.LabelName)
+        Dim entry As String = s.LabelName
+        If s.Description <> "" Then entry = s.LabelName & " - " & s.Description
+        If lstLabelNames.Items.Contains(entry) Then
+            lstLabelNames.SelectedIndex = lstLabelNames.Items.IndexOf(entry)
         Else
             MsgBox("Can not select Stock Definitions " & s.LabelName & " UnKnown LabelName")
             Exit Sub
@@ -184,7 +186,7 @@ errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:loadinCustoLabel1
         ' loop above has already ruled out an existing category with this name, so Add cannot hit
         ' a duplicate key.
         allKnownStockDefs.Add(newCat, newCat.Name)
-        Exit Function
+        Return True
 errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:addANewStockToKnownList", False, True, 0, Nothing)
     End Function
     Private Sub populateLabelStockCombo()
@@ -312,6 +314,7 @@ errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:showPreviewDetail
             Else
                 'edited really do smthn wit it
                 addANewStockToKnownList(createHelper)
+                cmboLabelProducts_SelectedValueChanged(Nothing, Nothing)
                 selectAStock(createHelper)
             End If
             curNode = Nothing
@@ -360,7 +363,7 @@ errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:butLabelStockDeta
             items = New Collection
         End Sub
         Public Sub Dispose()
-            For i As Integer = 0 To items.Count
+            For i As Integer = items.Count To 1 Step -1
                 items.Remove(i)
             Next
             items = Nothing

@@ -47,7 +47,7 @@ errorhandler:
             If Value.Length > 3 Then
                 Dim lookfor As String = "MidaDex"
                 If InStr(Value, Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\" + lookfor + " Labels\", CompareMethod.Text) > 0 Then
-                    mshortname = Microsoft.VisualBasic.Left(Value, 3) + Replace(Value, Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\" + lookfor + " Labels\", "..")
+                    mshortname = Microsoft.VisualBasic.Left(Value, 3) + Replace(Value, Environment.GetFolderPath(Environment.SpecialFolder.Personal) + "\" + lookfor + " Labels\", "..", 1, -1, CompareMethod.Text)
                 Else
                     Dim temparray() As String
                     temparray = Split(Value, IO.Path.DirectorySeparatorChar)

@@ -92,9 +92,8 @@ errDef:
         If Err.Number = 5 Then
             MsgBox("The printer you have selected '" & cmboPrinter.GetItemText(cmboPrinter.Items(cmboPrinter.SelectedIndex)) & "' is unavailable. Please pick a different printer." & vbCr & "[" & Err.Description & "]", MsgBoxStyle.Critical, "Printer Unavailable")
         Else
-            Debugger.errorOut("PrintOptions:Print", False, True)
+            Debugger.errorOut("frmLabelCreationWizardOptions:validateData", False, True)
         End If
-        Debugger.errorOut("frmLabelCreationWizardOptions:validateData", False, True)
     End Function
 
     ''' <summary>

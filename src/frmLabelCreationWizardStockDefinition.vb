@@ -570,7 +570,10 @@ errorHandler:
          totalHeightOfLabels = pbExample.Height
       End If
 
-      g.FillPath(New SolidBrush(Color.Gainsboro), rectPath)
+      Dim fillBrush As New SolidBrush(Color.Gainsboro)
+      g.FillPath(fillBrush, rectPath)
+      fillBrush.Dispose()
+      rectPath.Dispose()
 
       For r = 1 To CInt(nudRowsPerPage.Text)
          currentX = marginLeft
@@ -595,12 +598,24 @@ errorHandler:
             If mPrintOptions IsNot Nothing Then
                'draw the way the user has defined in the components package class
                g.DrawImage(mPrintOptions.LabelComponent1.DDCanvas1.getMetafile, currentX, currentY, currentLabelWidth, currentLabelHeight)
-               g.DrawRectangle(New System.Drawing.Pen(Color.Gray), currentX, currentY, currentLabelWidth, currentLabelHeight)
+               Dim grayPen As New System.Drawing.Pen(Color.Gray)
+               g.DrawRectangle(grayPen, currentX, currentY, currentLabelWidth, currentLabelHeight)
+               grayPen.Dispose()
             Else
                'wizard is not using components options class, uses this form to customize the labelstockdefinition
-               g.FillRectangle(New SolidBrush(Color.LightGray), currentX, currentY, currentLabelWidth, currentLabelHeight)
-               g.DrawString("Label " & count, New Font("Arial", 6), New SolidBrush(Color.Black), New RectangleF(currentX, currentY, currentLabelWidth, currentLabelHeight), New System.Drawing.StringFormat(System.Drawing.StringFormatFlags.FitBlackBox))
-               g.DrawRectangle(New System.Drawing.Pen(Color.Black), currentX, currentY, currentLabelWidth, currentLabelHeight)
+               Dim cellBrush As New SolidBrush(Color.LightGray)
+               Dim cellFont As New Font("Arial", 6)
+               Dim textBrush As New SolidBrush(Color.Black)
+               Dim cellFormat As New System.Drawing.StringFormat(System.Drawing.StringFormatFlags.FitBlackBox)
+               Dim blackPen As New System.Drawing.Pen(Color.Black)
+               g.FillRectangle(cellBrush, currentX, currentY, currentLabelWidth, currentLabelHeight)
+               g.DrawString("Label " & count, cellFont, textBrush, New RectangleF(currentX, currentY, currentLabelWidth, currentLabelHeight), cellFormat)
+               g.DrawRectangle(blackPen, currentX, currentY, currentLabelWidth, currentLabelHeight)
+               cellBrush.Dispose()
+               cellFont.Dispose()
+               textBrush.Dispose()
+               cellFormat.Dispose()
+               blackPen.Dispose()
             End If
 
             currentX = currentX + currentLabelWidth + horizontalSpacing
@@ -610,8 +625,10 @@ errorHandler:
 
       If showNegativeMarginCondition Then
          'draw big red x when signifigant problem encountered (i.e. if too many labels or margins cramp two labels together)
-         g.DrawLine(New Pen(Color.Red), 0, 0, pbExample.Width, pbExample.Height)
-         g.DrawLine(New Pen(Color.Red), 0, pbExample.Height, pbExample.Width, 0)
+         Dim redPen As New Pen(Color.Red)
+         g.DrawLine(redPen, 0, 0, pbExample.Width, pbExample.Height)
+         g.DrawLine(redPen, 0, pbExample.Height, pbExample.Width, 0)
+         redPen.Dispose()
       End If
 
       ' Only one gap direction is highlighted, and horizontal wins when both flags are set. Each
@@ -619,17 +636,23 @@ errorHandler:
       ' and spacing 4, the first bar is at x = 72 and covers 70 to 74.
       If showHGaps Then 'if the user has changed the horizontal between values it is good to show a bar where the gaps will be located
          currentX = labelWidth + marginLeft + horizontalSpacing / 2
+         Dim hGapPen As New Pen(Color.Red, horizontalSpacing)
          For c = 2 To CInt(nudColsPerPage.Text)
-            g.DrawLine(New Pen(Color.Red, horizontalSpacing), currentX, 0, currentX, pbExample.Height)
+            g.DrawLine(hGapPen, currentX, 0, currentX, pbExample.Height)
             currentX = currentX + labelWidth + horizontalSpacing
          Next
+         hGapPen.Dispose()
       ElseIf showVGaps Then
          currentY = labelHeight + marginTop + verticalSpacing / 2
+         Dim vGapPen As New Pen(Color.Red, verticalSpacing)
          For r = 2 To CInt(nudRowsPerPage.Text)
-            g.DrawLine(New Pen(Color.Red, verticalSpacing), 0, currentY, pbExample.Width, currentY)
+            g.DrawLine(vGapPen, 0, currentY, pbExample.Width, currentY)
             currentY = currentY + labelHeight + verticalSpacing
          Next
+         vGapPen.Dispose()
       End If
+
+      g.Dispose()
 
       ' Display the highlighted path.
       Dim ggg As Graphics = pbExample.CreateGraphics

@@ -121,6 +121,7 @@ Catch_Exception:
 
         Exit Function
 Catch_Exception:
+        Me.Cursor = Cursors.Default
         Call errorOut("frmMidaDexDocument:openFromFile at location: " & locationWhenErrorOccurred, False, True, 0, Nothing)
     End Function
 
@@ -240,10 +241,13 @@ Catch_Exception:
             End If
         End If
 
-        ' These two lines run even when the close was cancelled, which brings the label-number
-        ' controls back.
+        ' The label-number controls are brought back only when the close was cancelled.
         Me.setMDIStatusPanelMessage("")
-        Me.ParentMidaDexMain.addLabelNumberControls(Me)
+        If e.Cancel Then
+            Me.ParentMidaDexMain.addLabelNumberControls(Me)
+        Else
+            Me.ParentMidaDexMain.hideLabelNumberControls()
+        End If
 
         Exit Sub
 Catch_Exception:

@@ -50,10 +50,10 @@ Partial Public Class frmMidaDexMain
                     Dim dsM As frmDataSetManager = New frmDataSetManager(.ExternalDataSet, f, True)
                     dsM.ShowDialog(Me)
                     thisEditor = dsM.selectedselectedLinkedDataIndex
+                    dsM.Dispose()
                     ' -1 from the manager means nothing was chosen. The method leaves here
                     ' without opening an editor or updating the refresh icon.
                     If thisEditor = -1 Then Exit Sub
-                    dsM.Dispose()
                 End If
 
                 ' An entry that is Nothing and an entry with no linkedDataTable get the same
@@ -247,6 +247,7 @@ errorhandler:
                 End If
             Next
         End If
+        pC.Dispose()
         Exit Sub
 errorhandler:
         Debugger.errorOut("frmMidaDexMain:miToolsConfigurePrinter_Click")
@@ -403,6 +404,7 @@ errorhandler:
         Cursor = Cursors.Default
         Exit Sub
 errorhandler:
+        Cursor = Cursors.Default
         Debugger.errorOut("frmMidaDexMain:miEditProperties_Click")
     End Sub
 

@@ -161,6 +161,9 @@ Partial Public Class frmMidaDexMain
                 'hide the controls!
                 Me.Ribbon1.Controls.Remove(Me.activeDocumentLabelNumber_Label)
                 Me.Ribbon1.Controls.Remove(Me.activeDocumentLabelNumber_NumericUpDown)
+                Me.Ribbon1.Controls.Remove(Me.activeDocument_MinimizeView)
+                Me.Ribbon1.Controls.Remove(Me.activeDocument_NormalView)
+                Me.Ribbon1.Controls.Remove(Me.activeDocument_Close)
                 Me.activeDocumentLabelNumber_Label = Nothing
                 Me.activeDocumentLabelNumber_NumericUpDown = Nothing
             End If
@@ -401,6 +404,11 @@ Partial Public Class frmMidaDexMain
         Me.Ribbon1.Controls.Remove(activeDocument_MinimizeView)
         Me.Ribbon1.Controls.Remove(activeDocument_NormalView)
         Me.Ribbon1.Controls.Remove(activeDocument_Close)
+        If activeDocumentLabelNumber_Label IsNot Nothing Then activeDocumentLabelNumber_Label.Dispose()
+        If activeDocumentLabelNumber_NumericUpDown IsNot Nothing Then activeDocumentLabelNumber_NumericUpDown.Dispose()
+        If activeDocument_MinimizeView IsNot Nothing Then activeDocument_MinimizeView.Dispose()
+        If activeDocument_NormalView IsNot Nothing Then activeDocument_NormalView.Dispose()
+        If activeDocument_Close IsNot Nothing Then activeDocument_Close.Dispose()
 
         Dim tmpButtonClose As New Button
         tmpButtonClose.Size = New Size(20, 20)
@@ -500,11 +508,11 @@ Partial Public Class frmMidaDexMain
 
     Public Sub showLabelNumberControls()
         If Not Me.activeDocumentLabelNumber_Label Is Nothing Then
-            Me.activeDocumentLabelNumber_Label.Visible = False
-            Me.activeDocumentLabelNumber_NumericUpDown.Visible = False
-            Me.activeDocument_MinimizeView.Visible = False
-            Me.activeDocument_NormalView.Visible = False
-            Me.activeDocument_Close.Visible = False
+            Me.activeDocumentLabelNumber_Label.Visible = True
+            Me.activeDocumentLabelNumber_NumericUpDown.Visible = True
+            Me.activeDocument_MinimizeView.Visible = True
+            Me.activeDocument_NormalView.Visible = True
+            Me.activeDocument_Close.Visible = True
         End If
     End Sub
 

@@ -53,7 +53,9 @@ pageError:
         e.Graphics.DrawImage(Me.pbIcon.Image, CInt(Me.pbIcon.Left * 96 / e.Graphics.DpiX), CInt(Me.pbIcon.Top * 96 / e.Graphics.DpiY), CInt(Me.pbIcon.Width * 96 / e.Graphics.DpiX), CInt(Me.pbIcon.Height * 96 / e.Graphics.DpiY))
         ' The 4-pixel pen is centred on the rectangle's edge. At 96 DPI, part of the outline falls
         ' outside the client area.
-        e.Graphics.DrawEllipse(New Pen(Color.Black, 4), New Rectangle(0, 0, CInt(Me.ClientSize.Width * 96 / e.Graphics.DpiX), CInt(Me.ClientSize.Height * 96 / e.Graphics.DpiY)))
+        Using blackPen As New Pen(Color.Black, 4)
+            e.Graphics.DrawEllipse(blackPen, New Rectangle(0, 0, CInt(Me.ClientSize.Width * 96 / e.Graphics.DpiX), CInt(Me.ClientSize.Height * 96 / e.Graphics.DpiY)))
+        End Using
     End Sub
     Private Sub frmSplash_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         If Me.Visible Then

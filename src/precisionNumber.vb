@@ -35,8 +35,8 @@ Public Class precisionNumber
 
         'Compare numbers with a different number of digits: (be sure to account for negative numbers
         'A positive number with fewer digits is always less than a number with more digits.
-        If Len(n.uValue) < Len(Me.uValue) Then
-            ' Lengths are of the unsigned text, with the separator and fraction digits included.
+        If Len(n.int) < Len(Me.int) Then
+            ' Lengths are of the whole parts, which share the same sign here.
             ' When magnitudes are both positive, the longer one wins; when both are negative, the
             ' result flips.
             If Me.isPositive Then
@@ -44,7 +44,7 @@ Public Class precisionNumber
             Else
                 Return False
             End If
-        ElseIf Len(n.uValue) > Len(Me.uValue) Then
+        ElseIf Len(n.int) > Len(Me.int) Then
             If Me.isPositive Then
                 Return False
             Else
@@ -57,9 +57,10 @@ Public Class precisionNumber
         Dim j As Integer
         Dim b, a As Byte
         Dim pass As Boolean
-        ' Same length: the first differing character from the left decides. A larger digit means
+        ' Same whole length: the first differing digit from the left decides. A larger digit means
         ' greater for positives and smaller for negatives.
-        For j = 1 To Len(n.uValue)
+        For j = 1 To Math.Min(Len(n.uValue), Len(Me.uValue))
+            If Mid(n.uValue, j, 1) = NumberFormatInfo.CurrentInfo.NumberDecimalSeparator Then Continue For
             b = CByte(Mid(n.uValue, j, 1))
             a = CByte(Mid(Me.uValue, j, 1))
             If a > b Then
@@ -77,8 +78,11 @@ Public Class precisionNumber
             End If
         Next
 
-        ' Only equal values reach this line. pass is never assigned, so the result is False and
-        ' greaterThan is strict.
+        ' Values equal up to the shorter text reach this line. The longer one has more fraction
+        ' digits and so the larger magnitude; equal values give False, so greaterThan is strict.
+        If Len(Me.uValue) <> Len(n.uValue) Then
+            pass = (Len(Me.uValue) > Len(n.uValue)) = Me.isPositive
+        End If
         Return pass
     End Function
 
@@ -346,7 +350,7 @@ Public Class precisionNumber
 
             'Remove any trailing zeroes (if there is no decimal point then do nothing.
             'this handles values with zeroes after the decimal place)
-            If InStr(inputNumber, NumberFormatInfo.CurrentInfo.NumberDecimalSeparator) > 0 Then 'Bug fix for international numbering systems
+            If InStr(inputNumber, NumberFormatInfo.CurrentInfo.NumberDecimalSeparator) > 0 And InStr(1, inputNumber, "E", CompareMethod.Text) = 0 Then 'Bug fix for international numbering systems
                 'Loop through the right most character in the number
                 'and truncate it, if it is zero, for any zeros to the right of
                 'a decimal place.
@@ -411,8 +415,8 @@ Public Class precisionNumber
                 '   preDecimal = "12"
                 '   postDecimal = "79"
                 Number = Mid(inputNumber, I, 1) 'The current character in the string
-                ' Each character is tested on its own. Digits go to the exponent once an uppercase
-                ' "E" has been seen, otherwise before or after the separator.
+                ' Each character is tested on its own. Digits go to the exponent once an "E" or
+                ' "e" has been seen, otherwise before or after the separator.
                 If IsNumeric(Number) Then
                     'Number is a digit
                     If inScientificNotation Or inScientificNotationPositive Then
@@ -434,9 +438,9 @@ Public Class precisionNumber
                     If Not Number = NumberFormatInfo.CurrentInfo.CurrencyGroupSeparator Then  'skip the group separator
                         'Number is not a digit. Perform an action based on the type of non digit it is. 
 
-                        If Number = "E" And Not inScientificNotation And Not inScientificNotationPositive Then
+                        If UCase(Number) = "E" And Not inScientificNotation And Not inScientificNotationPositive Then
                             'make sure an "E" has trailing charcaters to be checked for negative or positive.
-                            If Len(inputNumber) > I + 1 Then
+                            If Len(inputNumber) > I Then
 
                                 'determine if scientifc notation value is positive or negative
                                 If Mid(inputNumber, I + 1, 1) = "-" Then
@@ -505,6 +509,14 @@ Public Class precisionNumber
                     End If
                 End If
             Next
+            If inputNumber = "0" Then
+                'Nothing parsed before a rejected character is kept
+                preDecimal = ""
+                postDecimal = ""
+                isNegative = False
+                inScientificNotation = False
+                inScientificNotationPositive = False
+            End If
             If inScientificNotation Or inScientificNotationPositive Then
 
                 Dim j, k As Integer
@@ -540,6 +552,13 @@ Public Class precisionNumber
                         End If
                     End If
                 Next
+                'Drop leading whole zeros and trailing fraction zeros left by the shift
+                While Left(preDecimal, 1) = "0"
+                    preDecimal = Mid(preDecimal, 2)
+                End While
+                While Right(postDecimal, 1) = "0"
+                    postDecimal = Left(postDecimal, Len(postDecimal) - 1)
+                End While
             End If
             If preDecimal = "" Then
                 preDecimal = CStr(0)

@@ -6,6 +6,7 @@ Public Class PrecisionNumberTests
         Assert.Equal("100", New precisionNumber("100.").Value)
         Assert.Equal("-7", New precisionNumber("-007").Value)
         Assert.Equal("0", New precisionNumber("").Value)
+        Assert.Equal("25000000000", New precisionNumber("2.5E+10").Value)
     End Sub
 
     <Fact>
@@ -21,5 +22,6 @@ Public Class PrecisionNumberTests
         Assert.True(New precisionNumber("10").greaterThan(New precisionNumber("9")))
         Assert.False(New precisionNumber("-10").greaterThan(New precisionNumber("-9")))
         Assert.False(New precisionNumber("3").greaterThan(New precisionNumber("3")))
+        Assert.False(New precisionNumber("1.5").greaterThan(New precisionNumber("12")))
     End Sub
 End Class

@@ -475,7 +475,7 @@ err:
     Public ReadOnly Property cachedPrintSettings_PrinterName() As String
         Get
             'There is bug caching the printer setting 
-            'This change is needed for bug 44 'when user selects a default printer on print setup table, 
+            'This change is needed when user selects a default printer on print setup table, 
             'the printer are not selected by default
             If Not isCachedPrinterSettingsValid Then
                 refreshPrinterSettingCache()
@@ -607,9 +607,9 @@ err:
             frmPrintingStatus.Dispose()
             frmPrintingStatus = Nothing
         End If
-        If errDesc = "A StartDocPrinter call was not issued" Then 'bug #55
+        If errDesc = "A StartDocPrinter call was not issued" Then
             MsgBox("Printer currently unavailable: " & PrinterName, MsgBoxStyle.Critical)
-        ElseIf errNumber = 5 Then 'bug 42
+        ElseIf errNumber = 5 Then
             MsgBox("The printer you have selected '" & PrintDocument1.PrinterSettings.PrinterName & _
                 "' is unavailable. Please Pick a different printer." & vbCr & _
                 "[" & errDesc & "]" _
@@ -719,7 +719,7 @@ err:
         End If
         LabelComponent1.DDCanvas1.validateSettings(False) 'always refresh prior to printing
 
-        'Answer to bug #55 is that if the using inches with e.Graphics it doesn't work on a thermal printer
+        'The answer to "A StartDocPrinter call was not issued" is that if the using inches with e.Graphics it doesn't work on a thermal printer
         'I change this back all internals are now points, as it was working before.. not sure about all the work already done to fix bugs. 
         'e.Graphics default size is 1/10 of an size
         e.Graphics.PageScale = 1

@@ -163,7 +163,6 @@ Public Class DDBarCode_Databar
         Barcode1.CaptionFontAbove = New Font("Arial", 9, FontStyle.Regular, GraphicsUnit.Pixel)
         Barcode1.CaptionFontBelow = New Font("Arial", 9, FontStyle.Regular, GraphicsUnit.Pixel)
 
-        'BUG FIX: bugFix_i011
         Barcode1.Font = New Font("Arial", 9, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
 
         ' Replaces the Code128 symbology set in InitializeComponent.

@@ -709,7 +709,7 @@ err:
         exitPrinting = False
         pageCount = pageCount + 1
         ' Page settings are reapplied only on the first page, so later pages reuse them.
-        If printingFirstPage = True Then 'iDesign-959: Selected Paper size minus the margin is greater than the physical size of the label
+        If printingFirstPage = True Then 'Selected Paper size minus the margin is greater than the physical size of the label
             updatePageSettings()
         End If
 
@@ -959,7 +959,7 @@ err:
 
     'Added this code in PrintOptions object since this event was not getting fired when user was selecting print preview multiple
     'time, in this sub when user is closing the print preview form by click on close button at the top right side of form, this form is 
-    'not getting closed, this code is fix for bug - 471 - iDesign_3- "Hiding" Print Preview Window Instead of Closing It
+    'not getting closed, this code keeps the Print Preview window from being hidden instead of closed
     'Add code if user close the printpreview form assume that he is hiding and add this code.
     Private Sub PrintPreviewDialog1_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles PrintPreviewDialog1.Closing
         On Error GoTo err

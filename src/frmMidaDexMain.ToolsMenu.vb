@@ -256,7 +256,7 @@ errorhandler:
     Private Sub miToolsNoDirectX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miToolsAdvancedRenderingOptions.Click, ribButAdvancedToolsRenderingOptions.Click
         'for some reason when the application restarts, and the main form is the place 1 form 
         'of the application to be rendered,
-        'the process crashes, this appears to be a C# bug ref # FDBK35877 FDBK35885
+        'the process crashes, this appears to be a C# bug
         On Error GoTo errorhandler
         If Not Visible Then Exit Sub
 

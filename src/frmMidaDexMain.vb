@@ -122,7 +122,6 @@ choose_create_open_label:
             ' over.
             labelCreationWizard = New frmLabelCreationWizardNew
 
-            'added 7/9/2007 due to fix 1
             labelCreationWizard.loaded = True
 
             result = labelCreationWizard.ShowDialog

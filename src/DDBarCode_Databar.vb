@@ -33,7 +33,7 @@ Public Class DDBarCode_Databar
                 ' / 2.54 = 28.346457 points per cm. For example, 5.67 points becomes 0.2 cm.
                 mBarcodeTextMargins = Value
                 'margins are now in CM
-                Barcode1.TextMarginCM = Value / 28.346457!
+                Barcode1.TextMarginCM = Value / RulerConverter.CMtoPoints_ConversionFactor
             End If
         End Set
     End Property

@@ -142,7 +142,7 @@ Public Class DDBarcode_Linear
                 ' BarHeight and the three margin/X-dimension properties below are kept in points,
                 ' while the control takes centimetres, so 28.346457 is points per cm (72 / 2.54).
                 ' Example: a 1 cm bar is 28.35 pt here and BarHeightCM = 1.0 on the control.
-                Barcode1.BarHeightCM = mBarHeight / 28.346457F
+                Barcode1.BarHeightCM = mBarHeight / RulerConverter.CMtoPoints_ConversionFactor
             End If
         End Set
     End Property
@@ -156,7 +156,7 @@ Public Class DDBarcode_Linear
             If mBarcodeLeftMargin <> Value Then
                 metaFileValid = False
                 mBarcodeLeftMargin = Value
-                Barcode1.LeftMarginCM = mBarcodeLeftMargin / 28.346457F
+                Barcode1.LeftMarginCM = mBarcodeLeftMargin / RulerConverter.CMtoPoints_ConversionFactor
             End If
         End Set
     End Property
@@ -170,7 +170,7 @@ Public Class DDBarcode_Linear
             If mBarcodeTopMargin <> Value Then
                 metaFileValid = False
                 mBarcodeTopMargin = Value
-                Barcode1.TopMarginCM = mBarcodeTopMargin / 28.346457F
+                Barcode1.TopMarginCM = mBarcodeTopMargin / RulerConverter.CMtoPoints_ConversionFactor
             End If
         End Set
     End Property
@@ -184,7 +184,7 @@ Public Class DDBarcode_Linear
             If mBarXDimension <> Value Then
                 metaFileValid = False
                 mBarXDimension = Value
-                Barcode1.XDimensionCM = mBarXDimension / 28.346457F
+                Barcode1.XDimensionCM = mBarXDimension / RulerConverter.CMtoPoints_ConversionFactor
             End If
         End Set
     End Property
@@ -296,7 +296,7 @@ Public Class DDBarcode_Linear
             If mBarcodeTextMargins <> Value Then
                 metaFileValid = False
                 mBarcodeTextMargins = Value
-                Barcode1.TextMarginCM = Value / 28.346457F
+                Barcode1.TextMarginCM = Value / RulerConverter.CMtoPoints_ConversionFactor
             End If
         End Set
     End Property
@@ -483,10 +483,10 @@ Public Class DDBarcode_Linear
         ' Backing fields are filled straight from the control's cm values without going through
         ' the setters. The setters compare against these fields, so they must hold the control's
         ' real sizes rather than 0. Example: 0.2 cm becomes 5.67 pt.
-        mBarcodeLeftMargin = Barcode1.LeftMarginCM * 28.346457F
-        mBarXDimension = Barcode1.XDimensionCM * 28.346457F
-        mBarHeight = Barcode1.BarHeightCM * 28.346457F
-        mBarcodeTopMargin = Barcode1.TopMarginCM * 28.346457F
+        mBarcodeLeftMargin = Barcode1.LeftMarginCM * RulerConverter.CMtoPoints_ConversionFactor
+        mBarXDimension = Barcode1.XDimensionCM * RulerConverter.CMtoPoints_ConversionFactor
+        mBarHeight = Barcode1.BarHeightCM * RulerConverter.CMtoPoints_ConversionFactor
+        mBarcodeTopMargin = Barcode1.TopMarginCM * RulerConverter.CMtoPoints_ConversionFactor
         Exit Sub
 errorout:
         errorOut("DDBarcode_Linear:New", False, True, 0, Nothing)

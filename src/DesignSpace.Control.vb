@@ -360,7 +360,7 @@ L0:
         DDCanvas1.componentTop = RulerConverter.UnitsToPoints(butRulerUnits.Height / tmpG.DpiY, supportedUnits.inch)
         tmpG.Dispose()
         ' This is the same size as defaultWidth and defaultHeight.
-        DDCanvas1.componentSize = New exactSize(384, 384)
+        DDCanvas1.componentSize = New exactSize(defaultWidth, defaultHeight)
         Me.Controls.AddRange(New Control() {tmpDD})
         ' This is set last so the rulers, button caption and canvas all switch from the designer's
         ' cm setting to inches together.
@@ -810,7 +810,7 @@ L0:
         ' A component placed at exactly this default position is taken as newly added. It is
         ' shifted by the current scroll offset and divided by the zoom, so it lands in the visible
         ' corner of the canvas and not at the scrolled-away origin.
-        If c.componentLeft = 7.086614F And c.componentTop = 7.086614F Then ' if this is a new label. 
+        If c.componentLeft = DDSubComponent.defaultLocation And c.componentTop = DDSubComponent.defaultLocation Then ' if this is a new label. 
             Dim tmpG As Graphics = Me.CreateGraphics
             Dim xMovement As Single
             Dim yMovement As Single
@@ -818,8 +818,8 @@ L0:
             yMovement = RulerConverter.UnitsToPoints(Me.VScrollBar1.Value / tmpG.DpiY, supportedUnits.inch)
             tmpG.Dispose()
             c.componentLocation(False) = New exactPoint( _
-                (xMovement + 7.086614F) / Me.Zoom, _
-                (yMovement + 7.086614F) / Me.Zoom)
+                (xMovement + DDSubComponent.defaultLocation) / Me.Zoom, _
+                (yMovement + DDSubComponent.defaultLocation) / Me.Zoom)
         End If
     End Sub
 #End Region

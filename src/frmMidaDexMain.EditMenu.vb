@@ -548,12 +548,12 @@ ErrHand:
             ' The limits are matched with exact equality. Zoom-in is disabled only when Zoom holds
             ' exactly 16, and zoom-out only when it equals the Single value 0.1F. Any other value
             ' enables both.
-            If oVbForm.DesignSpace1.Zoom = 16 Then
+            If oVbForm.DesignSpace1.Zoom = DesignSpace.MaxZoomRatio Then
                 zoomInEnabled = False
             Else
                 zoomInEnabled = True
             End If
-            If oVbForm.DesignSpace1.Zoom = 0.1F Then
+            If oVbForm.DesignSpace1.Zoom = DesignSpace.MinZoomRatio Then
                 zoomOutEnabled = False
             Else
                 zoomOutEnabled = True
@@ -573,12 +573,12 @@ ErrHand:
             oVbForm.sbPnlZoom.Text = "Zoom: " & Split(CStr(oVbForm.DesignSpace1.Zoom * 100), CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)(0) & "%"
             ' These are the same bounds as zoom in. Both flags are recomputed after every step, so
             ' zooming out from 16 enables zoom-in again.
-            If oVbForm.DesignSpace1.Zoom = 16 Then
+            If oVbForm.DesignSpace1.Zoom = DesignSpace.MaxZoomRatio Then
                 zoomInEnabled = False
             Else
                 zoomInEnabled = True
             End If
-            If oVbForm.DesignSpace1.Zoom = 0.1F Then
+            If oVbForm.DesignSpace1.Zoom = DesignSpace.MinZoomRatio Then
                 zoomOutEnabled = False
             Else
                 zoomOutEnabled = True

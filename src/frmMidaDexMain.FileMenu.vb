@@ -662,12 +662,12 @@ UpdateToolBarForExistingWindow:
         ' These are exact comparisons. Zoom-in is disabled only when Zoom is exactly 16, and
         ' zoom-out only when it is exactly 0.1F. A zoom step that lands beside either bound leaves
         ' the button enabled.
-        If aDesignSpace.Zoom = 16 Then
+        If aDesignSpace.Zoom = DesignSpace.MaxZoomRatio Then
             Me.zoomInEnabled = False
         Else
             Me.zoomInEnabled = True
         End If
-        If aDesignSpace.Zoom = 0.1F Then
+        If aDesignSpace.Zoom = DesignSpace.MinZoomRatio Then
             Me.zoomOutEnabled = False
         Else
             Me.zoomOutEnabled = True

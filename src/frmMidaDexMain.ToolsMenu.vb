@@ -420,57 +420,57 @@ errorhandler:
 
         Select Case tbTopToolBar.Buttons.IndexOf(e.Button)
             'For Standard Buttons
-            Case 0
+            Case toolbarMainButtons.ButtonNew
                 miFileNew_Click(sender, e)
-            Case 1
+            Case toolbarMainButtons.ButtonOpen
                 miFileOpen_Click(sender, e)
-            Case 2
+            Case toolbarMainButtons.ButtonSave
                 miFileSave_Click(sender, e)
-            Case 4
+            Case toolbarMainButtons.ButtonPrint
                 miFilePrint_Click(sender, e)
-            Case 5
+            Case toolbarMainButtons.ButtonPrintPreview
                 miFilePrintPreview_Click(sender, e)
-            Case 7
+            Case toolbarMainButtons.ButtonUndo
                 miEditUndo_Click(sender, e)
-            Case 8
+            Case toolbarMainButtons.ButtonRedo
                 miEditRedo_Click(sender, e)
-            Case 10
+            Case toolbarMainButtons.ButtonCopy
                 miEditCopy_Click(sender, e)
-            Case 11
+            Case toolbarMainButtons.ButtonPaste
                 miEditPaste_Click(sender, e)
-            Case 13
+            Case toolbarMainButtons.ButtonZoomIn
                 miViewZoomIn_Click(sender, e)
-            Case 14
+            Case toolbarMainButtons.ButtonZoomOut
                 miViewZoomOut_Click(sender, e)
-            Case 16
+            Case toolbarMainButtons.ButtonAddText
                 miEditAddItemText_Click(sender, e)
-            Case 17
+            Case toolbarMainButtons.ButtonAddImage
                 miEditAddItemImage_Click(sender, e)
-            Case 18
+            Case toolbarMainButtons.ButtonAddBarcode
                 miEditAddItemBarcode_Click(sender, e)
-            Case 19
+            Case toolbarMainButtons.ButtonADDBarcode_PDF417
                 miEditAddItemBarcodePDF417_Click(sender, e)
-            Case 20
+            Case toolbarMainButtons.ButtonADDBarcode_Maxicode
                 miEditAddItemBarcodeMaxicode_Click(sender, e)
-            Case 21
+            Case toolbarMainButtons.ButtonADDBarcode_DataMatrix
                 miEditAddItemBarcodeDataMatrix_Click(sender, e)
-            Case 22
+            Case toolbarMainButtons.ButtonADDBarcode_Aztec
                 miEditAddItemBarcodeAztec_Click(sender, e)
-            Case 23
+            Case toolbarMainButtons.ButtonADDBarcode_QRCode
                 miEditAddItemBarcodeQRCode_Click(sender, e)
-            Case 24
+            Case toolbarMainButtons.ButtonADDBarCode_Databar
                 miEditAddItemBarcodeRSS_Click(sender, e)
-            Case 25
+            Case toolbarMainButtons.ButtonAddMICR
                 miEditAddItemMICR_Click(sender, e)
-            Case 27
+            Case toolbarMainButtons.ButtonAddLine
                 miEditAddItemLine_Click(sender, e)
-            Case 28
+            Case toolbarMainButtons.ButtonAddEllipse
                 miEditAddItemShapeEllipse_Click(sender, e)
-            Case 29
+            Case toolbarMainButtons.ButtonAddRectangle
                 miEditAddItemShapeRectangle_Click(sender, e)
-            Case 31
+            Case toolbarMainButtons.ButtonDelete
                 miEditDelete_Click(sender, e)
-            Case 33
+            Case toolbarMainButtons.ButtonDBRefresh
                 toolbarDBRefesh()
 
         End Select
@@ -487,25 +487,25 @@ errorhandler:
         On Error GoTo errorhandler
         'for click and for state update
         Select Case tbLeftToolBar.Buttons.IndexOf(e.Button)
-            Case 0
+            Case toolbarAlignmentButtons.ButtonAlignLefts
                 miEditAlignVerticalLeft_Click(sender, e)
-            Case 1
+            Case toolbarAlignmentButtons.ButtonAlignCenter_VerticalMiddle
                 miEditAlignVerticalMiddle_Click(sender, e)
-            Case 2
+            Case toolbarAlignmentButtons.ButtonAlignRight
                 miEditAlignVerticalRight_Click(sender, e)
-            Case 4
+            Case toolbarAlignmentButtons.ButtonAlignTop
                 miEditAlignHorizontalTop_Click(sender, e)
-            Case 5
+            Case toolbarAlignmentButtons.ButtonAlignMiddle_HorizontalMiddle
                 miEditAlignHorizontalMiddle_Click(sender, e)
-            Case 6
+            Case toolbarAlignmentButtons.ButtonAlignBottom
                 miEditAlignHorizontalBottom_Click(sender, e)
-            Case 8
+            Case toolbarAlignmentButtons.ButtonRotationClockwise90
                 miEditRotateClockwise_Click(sender, e)
-            Case 9
+            Case toolbarAlignmentButtons.ButtonRotationCounterClockwise90
                 miEditRotateCounterClockwise_Click(sender, e)
-            Case 11
+            Case toolbarAlignmentButtons.ButtonSpacingHorizontal
                 miEditSpacingHorizontal_Click(sender, e)
-            Case 12
+            Case toolbarAlignmentButtons.ButtonSpacingVertical
                 miEditSpacingVertical_Click(sender, e)
         End Select
         Exit Sub

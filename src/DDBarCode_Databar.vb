@@ -373,11 +373,11 @@ errorOut:
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionAbove")
-            newAttribute.Value = CType(Barcode1.CaptionAbove, String)
+            newAttribute.Value = Barcode1.CaptionAbove
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionBelow")
-            newAttribute.Value = CType(Barcode1.CaptionBelow, String)
+            newAttribute.Value = Barcode1.CaptionBelow
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionBottomAlignment")
@@ -389,17 +389,17 @@ errorOut:
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionBottomSpace")
-            newAttribute.Value = CType(Barcode1.CaptionBottomSpace.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.CaptionBottomSpace.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionFontAbove")
             ' Same name::size::style format that the reader splits on "::". The style is written
             ' as its integer value.
-            newAttribute.Value = CType(Barcode1.CaptionFontAbove.Name & "::" & Barcode1.CaptionFontAbove.Size.ToString(CI_US) & "::" & CType(Barcode1.CaptionFontAbove.Style, Integer), String)
+            newAttribute.Value = Barcode1.CaptionFontAbove.Name & "::" & Barcode1.CaptionFontAbove.Size.ToString(CI_US) & "::" & CType(Barcode1.CaptionFontAbove.Style, Integer)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionFontBelow")
-            newAttribute.Value = CType(Barcode1.CaptionFontBelow.Name & "::" & Barcode1.CaptionFontBelow.Size.ToString(CI_US) & "::" & CType(Barcode1.CaptionFontBelow.Style, Integer), String)
+            newAttribute.Value = Barcode1.CaptionFontBelow.Name & "::" & Barcode1.CaptionFontBelow.Size.ToString(CI_US) & "::" & CType(Barcode1.CaptionFontBelow.Style, Integer)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionTopAlignment")
@@ -411,7 +411,7 @@ errorOut:
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("CaptionTopSpace")
-            newAttribute.Value = CType(Barcode1.CaptionTopSpace.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.CaptionTopSpace.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("PDFMode")
@@ -427,19 +427,19 @@ errorOut:
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("LeftMarginCM")
-            newAttribute.Value = CType(Barcode1.LeftMarginCM.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.LeftMarginCM.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("TopMarginCM")
-            newAttribute.Value = CType(Barcode1.TopMarginCM.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.TopMarginCM.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("XDimensionCM")
-            newAttribute.Value = CType(Barcode1.XDimensionCM.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.XDimensionCM.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("XDimensionMILS")
-            newAttribute.Value = CType(Barcode1.XDimensionMILS.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.XDimensionMILS.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("PDFColumns")
@@ -463,7 +463,7 @@ errorOut:
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("BarHeightCM")
-            newAttribute.Value = CType(Barcode1.BarHeightCM.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.BarHeightCM.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("Code128Set")
@@ -491,7 +491,7 @@ errorOut:
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("SuppSeparationCM")
-            newAttribute.Value = CType(Barcode1.SuppSeparationCM.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.SuppSeparationCM.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("SymbologyID")
@@ -504,11 +504,11 @@ errorOut:
 
 
             newAttribute = d.CreateAttribute("TextMarginCM")
-            newAttribute.Value = CType(Barcode1.TextMarginCM.ToString(CI_US), String)
+            newAttribute.Value = Barcode1.TextMarginCM.ToString(CI_US)
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("UPCESystem")
-            newAttribute.Value = CType(Barcode1.UPCESystem, String)
+            newAttribute.Value = Barcode1.UPCESystem
             thisNode.Attributes.Append(newAttribute)
 
             newAttribute = d.CreateAttribute("ExpandedStackedSegments")

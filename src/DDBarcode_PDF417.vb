@@ -195,11 +195,11 @@ errorHandler:
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionAbove")
-            newAttribute.Value = CStr(Barcode1.CaptionAbove)
+            newAttribute.Value = Barcode1.CaptionAbove
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionBelow")
-            newAttribute.Value = CStr(Barcode1.CaptionBelow)
+            newAttribute.Value = Barcode1.CaptionBelow
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionBottomAlignment")
@@ -211,15 +211,15 @@ errorHandler:
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionBottomSpace")
-            newAttribute.Value = CStr(Barcode1.CaptionBottomSpace.ToString(CI_US))
+            newAttribute.Value = Barcode1.CaptionBottomSpace.ToString(CI_US)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionFontAbove")
-            newAttribute.Value = CStr(Barcode1.CaptionFontAbove.Name & "::" & Barcode1.CaptionFontAbove.Size.ToString(CI_US) & "::" & CInt(Barcode1.CaptionFontAbove.Style))
+            newAttribute.Value = Barcode1.CaptionFontAbove.Name & "::" & Barcode1.CaptionFontAbove.Size.ToString(CI_US) & "::" & CInt(Barcode1.CaptionFontAbove.Style)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionFontBelow")
-            newAttribute.Value = CStr(Barcode1.CaptionFontBelow.Name & "::" & Barcode1.CaptionFontBelow.Size.ToString(CI_US) & "::" & CInt(Barcode1.CaptionFontBelow.Style))
+            newAttribute.Value = Barcode1.CaptionFontBelow.Name & "::" & Barcode1.CaptionFontBelow.Size.ToString(CI_US) & "::" & CInt(Barcode1.CaptionFontBelow.Style)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionTopAlignment")
@@ -231,7 +231,7 @@ errorHandler:
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("CaptionTopSpace")
-            newAttribute.Value = CStr(Barcode1.CaptionTopSpace.ToString(CI_US))
+            newAttribute.Value = Barcode1.CaptionTopSpace.ToString(CI_US)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("PDFMode")
@@ -247,19 +247,19 @@ errorHandler:
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("LeftMarginCM")
-            newAttribute.Value = CStr(Barcode1.LeftMarginCM.ToString(CI_US))
+            newAttribute.Value = Barcode1.LeftMarginCM.ToString(CI_US)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("TopMarginCM")
-            newAttribute.Value = CStr(Barcode1.TopMarginCM.ToString(CI_US))
+            newAttribute.Value = Barcode1.TopMarginCM.ToString(CI_US)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("XDimensionCM")
-            newAttribute.Value = CStr(Barcode1.XDimensionCM.ToString(CI_US))
+            newAttribute.Value = Barcode1.XDimensionCM.ToString(CI_US)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("XDimensionMILS")
-            newAttribute.Value = CStr(Barcode1.XDimensionMILS.ToString(CI_US))
+            newAttribute.Value = Barcode1.XDimensionMILS.ToString(CI_US)
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("PDFColumns")
@@ -279,7 +279,7 @@ errorHandler:
             newNode.Attributes.Append(newAttribute)
 
             newAttribute = myOwnerDocument.CreateAttribute("XtoYRatio")
-            newAttribute.Value = CStr(Barcode1.XtoYRatio.ToString(CI_US))
+            newAttribute.Value = Barcode1.XtoYRatio.ToString(CI_US)
             newNode.Attributes.Append(newAttribute)
 
             myOwnerDocument = Nothing

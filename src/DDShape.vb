@@ -243,14 +243,14 @@ genericErrHandler:
                     g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
 
                     'draw outer shape (fill with color or empty space)
-                    gr.AddEllipse(CSng(xOffset), CSng(yOffset), Width, Height)
+                    gr.AddEllipse(xOffset, yOffset, Width, Height)
                     ' This first fill colours the whole outline with the shape colour.
                     Dim ellipseFill As New SolidBrush(shapeColor)
                     .FillPath(ellipseFill, gr)
                     ellipseFill.Dispose()
 
                     'draw inner shape 
-                    gr.AddEllipse(CSng(xOffset + BorderWidthX), CSng(yOffset + BorderWidthY), CSng(Width - BorderWidthX * 2), CSng(Height - BorderWidthY * 2))
+                    gr.AddEllipse(xOffset + BorderWidthX, yOffset + BorderWidthY, Width - BorderWidthX * 2, Height - BorderWidthY * 2)
                     ' The path now holds two ellipses. With the default alternate fill mode,
                     ' only the ring between them takes the border colour.
                     Dim ellipseBorder As New SolidBrush(Me.borderColor)
@@ -272,7 +272,7 @@ genericErrHandler:
 
                     'draw shape background using path and fillPath (the same was as ellipse above)
                     Dim rectangle As System.Drawing.RectangleF
-                    rectangle = New RectangleF(CSng(xOffset), CSng(yOffset), Width, Height)
+                    rectangle = New RectangleF(xOffset, yOffset, Width, Height)
                     gr.AddRectangle(rectangle)
                     Dim rectFill As New SolidBrush(Me.shapeColor)
                     g.FillPath(rectFill, gr)
@@ -280,7 +280,7 @@ genericErrHandler:
 
                     'draw inner shape (using rectangle)
                     Dim rectangle2 As RectangleF
-                    rectangle2 = New RectangleF(CSng(xOffset + BorderWidthX), CSng(yOffset + BorderWidthY), CSng(Width - BorderWidthX * 2), CSng(Height - BorderWidthY * 2))
+                    rectangle2 = New RectangleF(xOffset + BorderWidthX, yOffset + BorderWidthY, Width - BorderWidthX * 2, Height - BorderWidthY * 2)
                     gr.AddRectangle(rectangle2)
                     ' As with the ellipse, the second fill colours only the band between the
                     ' two rectangles.

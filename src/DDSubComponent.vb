@@ -1060,7 +1060,7 @@ errorOut:
                     g.DrawImage(T, New Rectangle(clipRectangle.Left, clipRectangle.Top, clipRectangle.Width, clipRectangle.Height), 0, 0, T.Width, T.Height, GraphicsUnit.Pixel, imageAttributes)
                 End If
                 imageAttributes.Dispose()
-            ElseIf TypeOf CType(Me, DDSubComponent) Is DDLine Or TypeOf CType(Me, DDSubComponent) Is DDText Then
+            ElseIf TypeOf Me Is DDLine Or TypeOf Me Is DDText Then
                 If Me.getCanvas.RenderingMethod = RenderingTypes.GDI Then
                     g1.DrawImage(Me.getMetafile, clipRectangle)
                 Else

@@ -53,7 +53,7 @@ L0:
                 rbJustificationRight.Checked = True
         End Select
         If m.UseFonts Then
-            FillComboBoxFontName(CType(m, DDMicr).mFont.Name)
+            FillComboBoxFontName(m.mFont.Name)
         Else
             FillComboBoxFontName("")
         End If

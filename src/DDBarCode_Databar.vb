@@ -40,8 +40,7 @@ Public Class DDBarCode_Databar
 
     Property BarcodeFont() As Font
         Get
-            Dim toReturn As Font = Barcode1.Font
-            Return toReturn
+            Return Barcode1.Font
         End Get
         Set(ByVal Value As Font)
             If Barcode1.Font.Equals(Value) = False Then

@@ -303,8 +303,7 @@ Public Class DDBarcode_Linear
 
     Public Property BarcodeFont() As Font
         Get
-            Dim aFont As System.Drawing.Font = Barcode1.Font
-            Return aFont
+            Return Barcode1.Font
         End Get
         Set(ByVal Value As Font)
             If Not Barcode1.Font.Equals(Value) Then

@@ -622,14 +622,12 @@ errorHandler:
 
 	Public ReadOnly Property undoListCount() As Integer
 		Get
-			Dim tmpUndoList As Collection = Me.undoList
-			undoListCount = tmpUndoList.Count
+			undoListCount = Me.undoList.Count
 		End Get
 	End Property
 	Public ReadOnly Property redoListCount() As Integer
 		Get
-			Dim tmpRedoList As Collection = Me.redoList
-			redoListCount = tmpRedoList.Count
+			redoListCount = Me.redoList.Count
 		End Get
 	End Property
 

@@ -510,8 +510,7 @@ Partial Public Class FormulaControl
                             Dim newNode As New formulaNode
                             ' TimeOfDay carries only the time of day, and ToShortTimeString
                             ' follows the culture's short time pattern.
-                            Dim tmeNow As String = TimeOfDay.ToShortTimeString.ToString
-                            newNode.value = tmeNow
+                            newNode.value = TimeOfDay.ToShortTimeString
                             ansNodeCol.Add(newNode)
                             temp = ""
                             pos = pos + 5

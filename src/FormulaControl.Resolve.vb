@@ -331,8 +331,7 @@ Partial Public Class FormulaControl
     Public Property ToolTipValue() As String
         Get
             ' Returns the text exactly as stored, including the help suffix that the setter adds.
-            Dim returnValue As String = ToolTip1.GetToolTip(txFormula)
-            Return returnValue
+            Return ToolTip1.GetToolTip(txFormula)
         End Get
         Set(value As String)
             ' The suffix is added only when it is missing. Writing back a value read from the

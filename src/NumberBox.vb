@@ -38,9 +38,7 @@ oops:
 
     Public Property positiveNumbersOnly() As Boolean
         Get
-            Dim temp As Boolean
-            temp = mpositiveNumbersOnly
-            Return temp
+            Return mpositiveNumbersOnly
         End Get
         Set(ByVal value As Boolean)
             mpositiveNumbersOnly = value

@@ -585,9 +585,7 @@ premature_termination:
 
     Public ReadOnly Property NodeName() As String Implements Iblueprint.NodeName
         Get
-            Dim result As String
-            result = mNodeName
-            Return result
+            Return mNodeName
         End Get
     End Property
 

@@ -107,38 +107,28 @@ Public Class StockDefn
 
     Public ReadOnly Property RowsPerPage() As Integer
         Get
-            Dim returnValue As Integer
-            returnValue = mRowsPerPage
-            Return returnValue
+            Return mRowsPerPage
         End Get
     End Property
     Public ReadOnly Property ColsPerPage() As Integer
         Get
-            Dim returnValue As Integer
-            returnValue = mColsPerPage
-            Return returnValue
+            Return mColsPerPage
         End Get
     End Property
     Public ReadOnly Property horizontalSpacing() As Single
         Get
-            Dim returnValue As Single
-            returnValue = mHorizontalSpacing
-            Return returnValue
+            Return mHorizontalSpacing
         End Get
     End Property
     Public ReadOnly Property verticalSpacing() As Single
         Get
-            Dim returnValue As Single
-            returnValue = mVerticalSpacing
-            Return returnValue
+            Return mVerticalSpacing
         End Get
     End Property
 
     Public Property MarginLeft() As Single
         Get
-            Dim returnValue As Single
-            returnValue = mMarginLeft
-            Return returnValue
+            Return mMarginLeft
         End Get
         Set(ByVal value As Single)
             mMarginLeft = value
@@ -147,9 +137,7 @@ Public Class StockDefn
 
     Public Property MarginRight() As Single
         Get
-            Dim returnValue As Single
-            returnValue = mMarginRight
-            Return returnValue
+            Return mMarginRight
         End Get
         Set(ByVal value As Single)
             mMarginRight = value
@@ -158,9 +146,7 @@ Public Class StockDefn
 
     Public Property MarginTop() As Single
         Get
-            Dim returnValue As Single
-            returnValue = mMarginTop
-            Return returnValue
+            Return mMarginTop
         End Get
         Set(ByVal value As Single)
             mMarginTop = value
@@ -168,9 +154,7 @@ Public Class StockDefn
     End Property
     Public Property MarginBottom() As Single
         Get
-            Dim returnValue As Single
-            returnValue = mMarginBottom
-            Return returnValue
+            Return mMarginBottom
         End Get
         Set(ByVal value As Single)
             mMarginBottom = value

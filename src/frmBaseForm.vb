@@ -4,8 +4,7 @@ Public Class frmBaseForm
 
     Public ReadOnly Property isDesignMode() As Boolean
         Get
-            Dim result As Boolean = (Process.GetCurrentProcess().ProcessName = "devenv")
-            Return result
+            Return (Process.GetCurrentProcess().ProcessName = "devenv")
         End Get
     End Property
 

@@ -52,7 +52,7 @@ Public Class PrintOptions
 
     Private mPrinterName As String 'global name of the printer - DO NOT ACCESS DIRECTLY!
     Private mFirstLabelStockPosition As Integer = 1 'Defaults to first position on a page
-    Private Label1sToPrintPerPage As Integer = 0 'labels to print per page on this design - 0 means the rest of the sheet from the first position
+    Private mLabelsToPrintPerPage As Integer = 0 'labels to print per page on this design - 0 means the rest of the sheet from the first position
     Public UseSubsetForFirstPageOnly As Boolean = True
     Private misThermalPrinter As Boolean = False
     Private mPrinterNameCachedBy As String = ""
@@ -75,16 +75,16 @@ Public Class PrintOptions
     End Property
     Public Property LabelsToPrintPerPage() As Integer
         Get
-            If Label1sToPrintPerPage = 0 Then 'their is no page preset use default 
+            If mLabelsToPrintPerPage = 0 Then 'their is no page preset use default 
                 ' With no preset, the rest of the sheet from the first position is printed, e.g. 3
                 ' rows x 10 columns with first position 5 gives 30 - 5 + 1 = 26 labels.
                 Return LabelStockDefinition.RowsPerPage * LabelStockDefinition.ColsPerPage - mFirstLabelStockPosition + 1
             Else
-                Return Label1sToPrintPerPage
+                Return mLabelsToPrintPerPage
             End If
         End Get
         Set(ByVal Value As Integer)
-            Label1sToPrintPerPage = Value
+            mLabelsToPrintPerPage = Value
         End Set
     End Property
 

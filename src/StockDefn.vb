@@ -43,10 +43,10 @@ Public Class StockDefn
         End Get
     End Property
 
-    Private Label1Name As String = ""
-    Private Label1Id As Integer = 0
-    Private Label1Height As Single = 0
-    Private Label1Width As Single = 0
+    Private mLabelName As String = ""
+    Private mLabelId As Integer = 0
+    Private mLabelHeight As Single = 0
+    Private mLabelWidth As Single = 0
     Private mRowsPerPage As Integer = 1
     Private mColsPerPage As Integer = 1
     Private mHorizontalSpacing As Single = 0
@@ -71,22 +71,22 @@ Public Class StockDefn
     Public Property LabelName() As String
         Get
             ' Falls back to the file name, extension included, when no label name is set.
-            If Label1Name <> "" Then
-                Return Label1Name
+            If mLabelName <> "" Then
+                Return mLabelName
             End If
             Return shortFileName
         End Get
         Set(ByVal Value As String)
-            Label1Name = Value
+            mLabelName = Value
         End Set
     End Property
 
     Public Property LabelID() As Integer
         Get
-            Return Label1Id
+            Return mLabelId
         End Get
         Set(ByVal Value As Integer)
-            Label1Id = Value
+            mLabelId = Value
         End Set
     End Property
 
@@ -163,16 +163,16 @@ Public Class StockDefn
     Public Property LabelHeight() As Single
         Get
             ' With print options attached, the label size lives on the design canvas and the
-            ' Label1Height field is not used.
+            ' mLabelHeight field is not used.
             If mPrintOptions Is Nothing Then
-                Return Label1Height
+                Return mLabelHeight
             Else
                 Return mPrintOptions.LabelComponent1.DDCanvas1.componentHeight
             End If
         End Get
         Set(ByVal value As Single)
             If mPrintOptions Is Nothing Then
-                Label1Height = value
+                mLabelHeight = value
             Else
                 mPrintOptions.LabelComponent1.DDCanvas1.componentHeight = value
             End If
@@ -181,14 +181,14 @@ Public Class StockDefn
     Public Property LabelWidth() As Single
         Get
             If mPrintOptions Is Nothing Then
-                Return Label1Width
+                Return mLabelWidth
             Else
                 Return mPrintOptions.LabelComponent1.DDCanvas1.componentWidth
             End If
         End Get
         Set(ByVal value As Single)
             If mPrintOptions Is Nothing Then
-                Label1Width = value
+                mLabelWidth = value
             Else
                 mPrintOptions.LabelComponent1.DDCanvas1.componentWidth = value
             End If
@@ -377,11 +377,11 @@ errorTrap:
                     For z = 0 To .Attributes.Count - 1
                         temp = UCase(.Attributes(z).Name)
                         If temp = UCase("LabelName") Then
-                            Label1Name = .Attributes(z).Value
+                            mLabelName = .Attributes(z).Value
                         ElseIf temp = UCase("ProductName") Then
                             mProductName = .Attributes(z).Value
                         ElseIf temp = UCase("LabelID") Then
-                            Label1Id = CInt(.Attributes(z).Value)
+                            mLabelId = CInt(.Attributes(z).Value)
                         ElseIf temp = UCase("RowsPerPage") Then
                             mRowsPerPage = CInt(.Attributes(z).Value)
                         ElseIf temp = UCase("ColsPerPage") Then
@@ -451,7 +451,7 @@ errorTrap:
             thisElement = newDoc.CreateNode(System.Xml.XmlNodeType.Element, mNodeName, "")
 
             thisAttribute = newDoc.CreateAttribute("LabelName")
-            thisAttribute.Value = Label1Name
+            thisAttribute.Value = mLabelName
             thisElement.Attributes.Append(thisAttribute)
 
             thisAttribute = newDoc.CreateAttribute("ProductName")
@@ -601,7 +601,7 @@ errorTrap:
         mFileName = fileName
         ' The requested ID is kept so the not-found message can show it. A definition found later
         ' overwrites it with the ID from the file.
-        Label1Id = IDofLabel
+        mLabelId = IDofLabel
         oThis = Nothing
         Dim node As Xml.XmlNode
 
@@ -658,7 +658,7 @@ errorTrap:
         ' Reached when no definition matched or the file had no Label_Stock_Definition. In -1 mode
         ' the function falls through and returns Nothing.
         If IDofLabel <> -1 Then
-            MsgBox("Error: Unable to find Label " & Label1Id & " in " & vbCr & mFileName, , "StockDefn:loadFromFile")
+            MsgBox("Error: Unable to find Label " & mLabelId & " in " & vbCr & mFileName, , "StockDefn:loadFromFile")
             Return Nothing
         End If
         Exit Function
@@ -681,7 +681,7 @@ errorTrap:
             SaveFileDialog1.InitialDirectory = folder.FullName
             SaveFileDialog1.Filter = "MidaDex Stock Template(*.ids)|*.ids"
             Dim suggestedName As String = LabelName
-            If Label1Name = "" Then suggestedName = IO.Path.GetFileNameWithoutExtension(shortFileName)
+            If mLabelName = "" Then suggestedName = IO.Path.GetFileNameWithoutExtension(shortFileName)
             SaveFileDialog1.FileName = folder.FullName & suggestedName & ".ids"
             If SaveFileDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK Then
                 chosenFile = New IO.FileInfo(SaveFileDialog1.FileName)

@@ -87,7 +87,7 @@ errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:getSelectedStock"
         Exit Sub
 errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:loadinPredefinedLabels", False, True, 0, Nothing)
     End Sub
-    Private Sub loadinCustoLabel1s()
+    Private Sub loadinCustomLabels()
         On Error GoTo errorHandler
         Dim dirinfo As New System.IO.DirectoryInfo(StockDefn.CustomStockDefinitionsFolderName)
         If dirinfo.Exists Then
@@ -209,7 +209,7 @@ errorHandler: errorOut("frmLabelCreationWizardLabelStockPicker:populateLabelStoc
         ' name as a predefined stock therefore raises the naming-conflict dialog.
         allKnownStockDefs = New Collection
         loadinPredefinedLabels()
-        loadinCustoLabel1s()
+        loadinCustomLabels()
         ' The combo is filled only after both sources have loaded, so every category is listed.
         populateLabelStockCombo()
         ' Picks the second product when more than one is listed. Setting SelectedIndex fires the

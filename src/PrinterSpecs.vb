@@ -14,19 +14,19 @@ Public Class PrinterSpecs
     ''' device pixels, except LOGPIXELSX and LOGPIXELSY, which return dots per inch.
     ''' </summary>
     Private Declare Function GetDeviceCaps Lib "GDI32" (ByVal hdc As System.IntPtr, ByVal nIndex As Short) As Short
-    Private Const ShORTHORZSIZE As Short = 4
-    Private Const ShORTVERTSIZE As Short = 6
-    Private Const ShORTHORZRES As Short = 8
-    Private Const ShORTVERTRES As Short = 10
+    Private Const HORZSIZE As Short = 4
+    Private Const VERTSIZE As Short = 6
+    Private Const HORZRES As Short = 8
+    Private Const VERTRES As Short = 10
 
-    Private Const ShORTPHYSICALWIDTH As Short = 110
-    Private Const ShORTPHYSICALHEIGHT As Short = 111
+    Private Const PHYSICALWIDTH As Short = 110
+    Private Const PHYSICALHEIGHT As Short = 111
 
-    Private Const ShORTPHYSICALOFFSETX As Short = 112
-    Private Const ShORTPHYSICALOFFSETY As Short = 113
+    Private Const PHYSICALOFFSETX As Short = 112
+    Private Const PHYSICALOFFSETY As Short = 113
 
-    Private Const ShORTLOGPIXELSX As Short = 88
-    Private Const ShORTLOGPIXELSY As Short = 90
+    Private Const LOGPIXELSX As Short = 88
+    Private Const LOGPIXELSY As Short = 90
 
     ''' <summary>
     ''' Cache files whose version attribute is lower than this are discarded on load, so raising it
@@ -429,24 +429,24 @@ Public Class PrinterSpecs
 
         '
         ' (this is the Maximum size paper that the printer can feed)
-        PhysicalWidth = Convert.ToSingle(GetDeviceCaps(hdc, ShORTPHYSICALWIDTH))
-        PhysicalHeight = Convert.ToSingle(GetDeviceCaps(hdc, ShORTPHYSICALHEIGHT))
+        PhysicalWidth = Convert.ToSingle(GetDeviceCaps(hdc, PHYSICALWIDTH))
+        PhysicalHeight = Convert.ToSingle(GetDeviceCaps(hdc, PHYSICALHEIGHT))
 
 
         ' The offset of the printable area from the origin of the physial page.
-        nPhysicalOffsetX = Convert.ToSingle(GetDeviceCaps(hdc, ShORTPHYSICALOFFSETX))
-        nPhysicalOffsetY = Convert.ToSingle(GetDeviceCaps(hdc, ShORTPHYSICALOFFSETY))
+        nPhysicalOffsetX = Convert.ToSingle(GetDeviceCaps(hdc, PHYSICALOFFSETX))
+        nPhysicalOffsetY = Convert.ToSingle(GetDeviceCaps(hdc, PHYSICALOFFSETY))
 
         ' Get the resolution of the printer in dpi.
         Dim horzDPI As Single
         Dim vertDPI As Single
-        horzDPI = Convert.ToSingle(GetDeviceCaps(hdc, ShORTLOGPIXELSX))
-        vertDPI = Convert.ToSingle(GetDeviceCaps(hdc, ShORTLOGPIXELSY))
+        horzDPI = Convert.ToSingle(GetDeviceCaps(hdc, LOGPIXELSX))
+        vertDPI = Convert.ToSingle(GetDeviceCaps(hdc, LOGPIXELSY))
 
         Dim PrintableAreaWidth As Single
         Dim PrintableAreaHeight As Single
-        PrintableAreaWidth = Convert.ToSingle(GetDeviceCaps(hdc, ShORTHORZRES))
-        PrintableAreaHeight = Convert.ToSingle(GetDeviceCaps(hdc, ShORTVERTRES))
+        PrintableAreaWidth = Convert.ToSingle(GetDeviceCaps(hdc, HORZRES))
+        PrintableAreaHeight = Convert.ToSingle(GetDeviceCaps(hdc, VERTRES))
 
         '
         'Set the Margins from 
@@ -613,30 +613,30 @@ premature_termination:
                 '   located an exact match, or have "gone up to"
                 '   the first match.
                 For Each n In Value.ChildNodes
-                    Dim keepItsCareful As XmlNode = n
+                    Dim printerNode As XmlNode = n
                     ' Element and attribute names are matched case-insensitively. An unknown
                     ' Printer attribute shows a message, but parsing continues.
-                    If UCase(keepItsCareful.Name) = UCase("Printer") Then
-                        Dim nua As New PrinterSpecs(Nothing)
-                        For i = 0 To keepItsCareful.Attributes.Count - 1
-                            Select Case UCase(keepItsCareful.Attributes(i).Name)
+                    If UCase(printerNode.Name) = UCase("Printer") Then
+                        Dim loadedPrinter As New PrinterSpecs(Nothing)
+                        For i = 0 To printerNode.Attributes.Count - 1
+                            Select Case UCase(printerNode.Attributes(i).Name)
                                 Case UCase("PrinterName")
-                                    nua.printerName = keepItsCareful.Attributes(i).Value
+                                    loadedPrinter.printerName = printerNode.Attributes(i).Value
                                 Case UCase("minBottomMargin")
-                                    nua.mBottom = CInt(keepItsCareful.Attributes(i).Value)
+                                    loadedPrinter.mBottom = CInt(printerNode.Attributes(i).Value)
                                 Case UCase("minTopMargin")
-                                    nua.mTop = CInt(keepItsCareful.Attributes(i).Value)
+                                    loadedPrinter.mTop = CInt(printerNode.Attributes(i).Value)
                                 Case UCase("minLeftMargin")
-                                    nua.mLeft = CInt(keepItsCareful.Attributes(i).Value)
+                                    loadedPrinter.mLeft = CInt(printerNode.Attributes(i).Value)
                                 Case UCase("minRightMargin")
-                                    nua.mRight = CInt(keepItsCareful.Attributes(i).Value)
+                                    loadedPrinter.mRight = CInt(printerNode.Attributes(i).Value)
                                 Case UCase("PrintableAreaHeight")
-                                    nua.mPrintableAreaHeight = CInt(keepItsCareful.Attributes(i).Value)
+                                    loadedPrinter.mPrintableAreaHeight = CInt(printerNode.Attributes(i).Value)
                                 Case UCase("PrintableAreaWidth")
-                                    nua.mPrintableAreaWidth = CInt(keepItsCareful.Attributes(i).Value)
+                                    loadedPrinter.mPrintableAreaWidth = CInt(printerNode.Attributes(i).Value)
 
                                 Case Else
-                                    MsgBox("Error: " & Me.NodeName & "-unknown attribute:" & keepItsCareful.Attributes(i).Name)
+                                    MsgBox("Error: " & Me.NodeName & "-unknown attribute:" & printerNode.Attributes(i).Name)
 
                             End Select
                         Next
@@ -645,7 +645,7 @@ premature_termination:
                         '
                         Dim myPaperCollection As New Collection
                         Dim CurrentPaper As XmlNode
-                        For Each CurrentPaper In keepItsCareful.ChildNodes
+                        For Each CurrentPaper In printerNode.ChildNodes
                             Dim nxtPaperName As String = ""
                             Dim nxtPaperSizeH As Integer = 0
                             Dim nxtPaperSizeW As Integer = 0
@@ -667,7 +667,7 @@ premature_termination:
                             If nxtPaperName <> "" And nxtPaperSizeW <> 0 And nxtPaperSizeH <> 0 Then
                                 myPaperCollection.Add(New PaperSize(nxtPaperName, nxtPaperSizeW, nxtPaperSizeH))
                                 If nxtDefault = True Then
-                                    nua.mDefaultPaperSize = New PaperSize(nxtPaperName, nxtPaperSizeW, nxtPaperSizeH)
+                                    loadedPrinter.mDefaultPaperSize = New PaperSize(nxtPaperName, nxtPaperSizeW, nxtPaperSizeH)
                                 End If
                             End If
                         Next
@@ -682,20 +682,20 @@ premature_termination:
                                 myPapers(i) = p
                                 i += 1
                             Next
-                            nua.mPaperSizes = New PrinterSettings.PaperSizeCollection(myPapers)
+                            loadedPrinter.mPaperSizes = New PrinterSettings.PaperSizeCollection(myPapers)
 
                         End If
                         '
                         'add a new printer to list
                         '
-                        knownPrinters.Add(nua)
+                        knownPrinters.Add(loadedPrinter)
 
 
                     Else
-                        MsgBox(Me.NodeName & " was unable to parse " & keepItsCareful.InnerXml & " FOR " & keepItsCareful.Name & " NODE")
+                        MsgBox(Me.NodeName & " was unable to parse " & printerNode.InnerXml & " FOR " & printerNode.Name & " NODE")
 
                     End If
-                    keepItsCareful = Nothing
+                    printerNode = Nothing
                 Next
             Else
                 MsgBox(Me.NodeName & "'Printers' was unable to parse " & Value.InnerXml & " FOR " & Value.Name & " NODE")
@@ -712,53 +712,53 @@ premature_termination:
             ' Now Fill in the values for what members of the 
             '   Node to blueprint:
             On Error GoTo premature_termination
-            Dim doctheFace As XmlDocument = parentNode.OwnerDocument
-            Dim retValue As XmlNode = doctheFace.CreateNode(XmlNodeType.Element, mNodeName, "")
+            Dim ownerDoc As XmlDocument = parentNode.OwnerDocument
+            Dim retValue As XmlNode = ownerDoc.CreateNode(XmlNodeType.Element, mNodeName, "")
 
             Dim printerIterator As PrinterSpecs
             ' Appends the element to parentNode and also returns it. Every cached printer is
             ' written, with its papers in hundredths of an inch as PaperSize stores them.
             For Each printerIterator In knownPrinters
-                Dim aPrinter As XmlNode = doctheFace.CreateNode(XmlNodeType.Element, "Printer", "")
+                Dim aPrinter As XmlNode = ownerDoc.CreateNode(XmlNodeType.Element, "Printer", "")
                 Dim anAttr As XmlAttribute
-                anAttr = doctheFace.CreateAttribute("PrinterName")
+                anAttr = ownerDoc.CreateAttribute("PrinterName")
                 anAttr.Value = printerIterator.printerName
                 aPrinter.Attributes.Append(anAttr)
-                anAttr = doctheFace.CreateAttribute("minBottomMargin")
+                anAttr = ownerDoc.CreateAttribute("minBottomMargin")
                 anAttr.Value = printerIterator.mBottom
                 aPrinter.Attributes.Append(anAttr)
-                anAttr = doctheFace.CreateAttribute("minTopMargin")
+                anAttr = ownerDoc.CreateAttribute("minTopMargin")
                 anAttr.Value = printerIterator.mTop
                 aPrinter.Attributes.Append(anAttr)
-                anAttr = doctheFace.CreateAttribute("minLeftMargin")
+                anAttr = ownerDoc.CreateAttribute("minLeftMargin")
                 anAttr.Value = printerIterator.mLeft
                 aPrinter.Attributes.Append(anAttr)
-                anAttr = doctheFace.CreateAttribute("minRightMargin")
+                anAttr = ownerDoc.CreateAttribute("minRightMargin")
                 anAttr.Value = printerIterator.mRight
                 aPrinter.Attributes.Append(anAttr)
-                anAttr = doctheFace.CreateAttribute("PrintableAreaHeight")
+                anAttr = ownerDoc.CreateAttribute("PrintableAreaHeight")
                 anAttr.Value = printerIterator.mPrintableAreaHeight
                 aPrinter.Attributes.Append(anAttr)
-                anAttr = doctheFace.CreateAttribute("PrintableAreaWidth")
+                anAttr = ownerDoc.CreateAttribute("PrintableAreaWidth")
                 anAttr.Value = printerIterator.mPrintableAreaWidth
                 aPrinter.Attributes.Append(anAttr)
                 Dim nextPaperType As Printing.PaperSize
                 If printerIterator.PaperSizes IsNot Nothing Then
                 For Each nextPaperType In printerIterator.PaperSizes
-                    Dim nextPaperID As XmlNode = doctheFace.CreateNode(XmlNodeType.Element, "Paper", "")
-                    anAttr = doctheFace.CreateAttribute("PaperName")
+                    Dim nextPaperID As XmlNode = ownerDoc.CreateNode(XmlNodeType.Element, "Paper", "")
+                    anAttr = ownerDoc.CreateAttribute("PaperName")
                     anAttr.Value = nextPaperType.PaperName
                     nextPaperID.Attributes.Append(anAttr)
-                    anAttr = doctheFace.CreateAttribute("Width")
+                    anAttr = ownerDoc.CreateAttribute("Width")
                     anAttr.Value = CStr(nextPaperType.Width)
                     nextPaperID.Attributes.Append(anAttr)
-                    anAttr = doctheFace.CreateAttribute("Height")
+                    anAttr = ownerDoc.CreateAttribute("Height")
                     anAttr.Value = CStr(nextPaperType.Height)
                     nextPaperID.Attributes.Append(anAttr)
                     ' Default is matched by name, so any paper sharing the default's name is
                     ' flagged too.
                     If Not printerIterator.DefaultPaperSize Is Nothing AndAlso nextPaperType.PaperName = printerIterator.DefaultPaperSize.PaperName Then
-                        anAttr = doctheFace.CreateAttribute("Default")
+                        anAttr = ownerDoc.CreateAttribute("Default")
                         anAttr.Value = CStr(True)
                         nextPaperID.Attributes.Append(anAttr)
                     End If
@@ -768,7 +768,7 @@ premature_termination:
                 retValue.AppendChild(aPrinter)
 
             Next
-            doctheFace = Nothing
+            ownerDoc = Nothing
             parentNode.AppendChild(retValue)
 
             Return retValue
@@ -839,14 +839,14 @@ premature_termination:
         Dim j As Integer
         Dim k As Integer
         '' just a quick check to make sure that the nodeNames for each "Document" parentNode have the same name as OUR name (PrinterSpecs, whatever
-        Dim customerXMLFileString As XmlDataDocument = New XmlDataDocument
+        Dim printerInfoDoc As XmlDataDocument = New XmlDataDocument
         Dim allPrinterDataNode As XmlNodeList
         Dim tmpnode As XmlNode
         Dim fileVersion As Integer
         ' With no resolver, any DTD or external reference in the file is not fetched.
-        customerXMLFileString.XmlResolver = Nothing
-        customerXMLFileString.Load(fileWhereTemplateIsSaved)
-        allPrinterDataNode = customerXMLFileString.ChildNodes
+        printerInfoDoc.XmlResolver = Nothing
+        printerInfoDoc.Load(fileWhereTemplateIsSaved)
+        allPrinterDataNode = printerInfoDoc.ChildNodes
         For i = 0 To allPrinterDataNode.Count - 1
             ' Only the XML declaration and Known_Printers are accepted at top level. Anything else
             ' stops loading with knownPrinters still Nothing.
@@ -883,7 +883,7 @@ premature_termination:
             End If
         Next
         allPrinterDataNode = Nothing
-        customerXMLFileString = Nothing
+        printerInfoDoc = Nothing
         Exit Sub
 premature_termination:
         Debugger.errorOut("StockDefn:loadFromFile - Corrupt Stock Definition File", False, True, 0, Nothing)

@@ -21,7 +21,7 @@ errorhandler:
 #End Region
 
 #Region "Labels"
-    Private Sub frmLabelCreationWizard1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmLabelCreationWizardTemplate_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 On Error GoTo errorhandler
         ' Uses the owning form's icon when there is one; otherwise the designer icon stays.
         If Not Me.ParentForm Is Nothing Then Me.Icon = Me.ParentForm.Icon

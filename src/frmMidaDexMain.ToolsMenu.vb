@@ -253,7 +253,7 @@ errorhandler:
         Debugger.errorOut("frmMidaDexMain:miToolsConfigurePrinter_Click")
     End Sub
 
-    Private Sub miToolsNoDirectX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miToolsAdvancedRenderingOptions.Click, ribButAdvancedToolsRenderingOptions.Click
+    Private Sub miToolsAdvancedRenderingOptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles miToolsAdvancedRenderingOptions.Click, ribButAdvancedToolsRenderingOptions.Click
         'for some reason when the application restarts, and the main form is the place 1 form 
         'of the application to be rendered,
         'the process crashes, this appears to be a C# bug

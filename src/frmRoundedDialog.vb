@@ -38,7 +38,7 @@ eh:
   End Function
 
   'tie to the forms load event
-  Private Sub frmLabelCreationWizard1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+  Private Sub frmRoundedDialog_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     On Error GoTo eh
     'copy the parents form icon to this form icon
     If Me.ParentForm IsNot Nothing Then Me.Icon = Me.ParentForm.Icon

@@ -787,14 +787,14 @@ errorOut:
                     Barcode1.Resolution = Databar.Resolutions.Custom
                 End If
 
-                Dim random As Graphics
-                random = Me.CreateGraphics
+                Dim screenGraphics As Graphics
+                screenGraphics = Me.CreateGraphics
                 ' Picture is measured in printer pixels at ResolutionCustomDPI, so pixels / DPI
                 ' gives inches, then points. For example, 600 pixels at 300 DPI is 2 inches, or
                 ' 144 points.
                 newBarcodeWidth = RulerConverter.UnitsToPoints(Barcode1.Picture.Width / Barcode1.ResolutionCustomDPI, supportedUnits.inch)
                 newBarcodeHeight = RulerConverter.UnitsToPoints(Barcode1.Picture.Height / Barcode1.ResolutionCustomDPI, supportedUnits.inch)
-                random.Dispose()
+                screenGraphics.Dispose()
 
                 ' componentSize is replaced only when the size changed, and is derived from the
                 ' barcode, never set by the user.

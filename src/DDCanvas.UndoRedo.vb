@@ -432,15 +432,15 @@ ErrorHandler:
             ' Compares the concatenated LinkedData XML of the newest entry with the cached
             ' snapshot. If they match, the link did not change and no entry is added.
             If Not CType(undoList(undoList.Count), undoRedoItem).changeDefinition Is Nothing Then
-                Dim indat1 As String = ""
-                For Each indat2 As Xml.XmlNode In CType(undoList(undoList.Count), undoRedoItem).changeDefinition.SelectNodes("/DesignSpace/LinkedData")
-                    indat1 += indat2.OuterXml
+                Dim previousLinkedXml As String = ""
+                For Each previousNode As Xml.XmlNode In CType(undoList(undoList.Count), undoRedoItem).changeDefinition.SelectNodes("/DesignSpace/LinkedData")
+                    previousLinkedXml += previousNode.OuterXml
                 Next
-                Dim indat3 As String = ""
-                For Each indat4 As Xml.XmlNode In holderundoredoitem.changeDefinition.SelectNodes("/DesignSpace/LinkedData")
-                    indat3 += indat4.OuterXml
+                Dim newLinkedXml As String = ""
+                For Each newNode As Xml.XmlNode In holderundoredoitem.changeDefinition.SelectNodes("/DesignSpace/LinkedData")
+                    newLinkedXml += newNode.OuterXml
                 Next
-                If indat1 = indat3 Then Return
+                If previousLinkedXml = newLinkedXml Then Return
             End If
         End If
 

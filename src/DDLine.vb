@@ -98,7 +98,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         Dim oldSmoothing As Drawing2D.SmoothingMode = g.SmoothingMode
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
-        Dim goldPageUnit As GraphicsUnit = g.PageUnit
+        Dim oldPageUnit As GraphicsUnit = g.PageUnit
         Select Case g.PageUnit
             Case GraphicsUnit.Pixel
             Case GraphicsUnit.Point
@@ -122,7 +122,7 @@ ErrorHandler:
             'Get ourselves consistent conditions
             If .originPoint Is Nothing Or .endPoint Is Nothing Then
                 g.SmoothingMode = oldSmoothing
-                g.PageUnit = goldPageUnit
+                g.PageUnit = oldPageUnit
                 Return
             End If
 
@@ -194,7 +194,7 @@ ErrorHandler:
         g.DrawLine(linePen, xOffset + originX, yOffset + originY, xOffset + endX, yOffset + endY)
         linePen.Dispose()
         g.SmoothingMode = oldSmoothing
-        g.PageUnit = goldPageUnit
+        g.PageUnit = oldPageUnit
         Exit Sub
 ErrorHandler:
         Debugger.errorOut("DDLine:drawSelf", False, True, 0, Nothing)

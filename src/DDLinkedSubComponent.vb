@@ -77,7 +77,7 @@ Public Class DDLinkedSubComponent
         Get
             Dim thisString As String = ""
             Dim writeDataSetColumnNumber As Integer
-            Dim temp_AnnouncementsDataRowVersion As DataRowVersion
+            Dim rowVersion As DataRowVersion
 
             With LinkedDataValues(Index)
                 Select Case .valueType
@@ -113,7 +113,7 @@ Public Class DDLinkedSubComponent
 
                         If Not getCanvas(.mtableKey).updating Then
                             Try
-                                temp_AnnouncementsDataRowVersion = DataRowVersion.Default
+                                rowVersion = DataRowVersion.Default
 
                                 'Make sure we can even view the label
                                 writeDataSetColumnNumber = getCanvas.currentLabelNumber
@@ -129,21 +129,21 @@ Public Class DDLinkedSubComponent
                                     thisString = "NULL"
                                 ElseIf Not .mLinkedValueFullCell Then
                                     'This one assumes that typecasting the whole cell to a string will work best...
-                                    If IsArray(getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, temp_AnnouncementsDataRowVersion)) Then
+                                    If IsArray(getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, rowVersion)) Then
                                         thisString = .mStandardValue
                                         MsgBox("Byte Arrays can not be linked to " & TypeName(Me) & "." & vbCr & "Resetting the value to the 'Standard Value'", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "DDLinkedSubComponent:Value(Get) Error")
                                     Else
                                         ' Mid is 1-based; a cell of "ABCDEFG" with start 3 and
                                         ' length 2 gives "CD".
-                                        thisString = Mid(getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, temp_AnnouncementsDataRowVersion), .mLinkedValueStart, .mLinkedValueLength)
+                                        thisString = Mid(getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, rowVersion), .mLinkedValueStart, .mLinkedValueLength)
                                     End If
                                 Else
                                     'This one assumes that you are loading from a dataView that already has the substrings setup
-                                    If IsArray(getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, temp_AnnouncementsDataRowVersion)) Then
+                                    If IsArray(getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, rowVersion)) Then
                                         thisString = .mStandardValue
                                         MsgBox("Byte Arrays can not be linked to " & TypeName(Me) & "." & vbCr & "Resetting the value to the 'Standard Value'", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "DDLinkedSubComponent:Value(Get) Error")
                                     Else
-                                        thisString = getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, temp_AnnouncementsDataRowVersion)
+                                        thisString = getCanvas(.mtableKey).linkedDataTable.Rows(writeDataSetColumnNumber - 1)(.mLinkedValueColumn, rowVersion)
                                     End If
                                 End If
                             Catch ex As Exception

@@ -260,7 +260,7 @@ genericErrHandler:
                 Case DDShapes.Rectangle
 
                     'set smoothing
-                    Dim originalsssmooth As Drawing2D.SmoothingMode = g.SmoothingMode
+                    Dim rectangleSmoothingMode As Drawing2D.SmoothingMode = g.SmoothingMode
                     ' Default smoothing is used here, unlike the anti-aliased ellipse.
                     g.SmoothingMode = Drawing2D.SmoothingMode.Default
 
@@ -290,7 +290,7 @@ genericErrHandler:
 
                     rectangle = Nothing
                     rectangle2 = Nothing
-                    g.SmoothingMode = originalsssmooth
+                    g.SmoothingMode = rectangleSmoothingMode
 
                 Case Else
                     MsgBox("Error: bad shape type(ddshape-updateMetafile)")

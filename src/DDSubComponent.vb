@@ -958,13 +958,13 @@ errorOut:
             .componentLocationAndSize = New DDSubComponent.LocationAndSize(.locationToUpdateOnNextDrawing, .sizeToUpdateOnNextDrawing)
 
             Dim rct As New System.Drawing.RectangleF(0, 0, 0, 0) 'for line components
-            Dim vaA As Single
-            Dim vaT As Single
+            Dim bufferX As Single
+            Dim bufferY As Single
             If TypeOf Me Is DDLine Then
                 With CType(Me, DDLine)
                     rct = .getBoundingRectangle(g.DpiX)
-                    vaA = rct.Left 'to make drawing region buffer
-                    vaT = rct.Top 'to make drawing region buffer
+                    bufferX = rct.Left 'to make drawing region buffer
+                    bufferY = rct.Top 'to make drawing region buffer
                 End With
             End If
             g.CompositingQuality = Drawing2D.CompositingQuality.HighSpeed
@@ -973,14 +973,14 @@ errorOut:
             Dim h1 As Integer, w1 As Integer
             Dim xTemp As Integer
             Dim yTemp As Integer
-            xTemp = (((RulerConverter.PointsToUnits(drawLocation.x, supportedUnits.inch) * DPIX) - vaA) * Me.Zoom) - Me.ParentDDComponent.ldd.Width
-            yTemp = (((RulerConverter.PointsToUnits(drawLocation.y, supportedUnits.inch) * DPIY) - vaT) * Me.Zoom) - Me.ParentDDComponent.ldd.Width - 1
+            xTemp = (((RulerConverter.PointsToUnits(drawLocation.x, supportedUnits.inch) * DPIX) - bufferX) * Me.Zoom) - Me.ParentDDComponent.ldd.Width
+            yTemp = (((RulerConverter.PointsToUnits(drawLocation.y, supportedUnits.inch) * DPIY) - bufferY) * Me.Zoom) - Me.ParentDDComponent.ldd.Width - 1
             Dim xx1 As Integer
             Dim yy1 As Integer
-            xx1 = (((RulerConverter.PointsToUnits(drawLocation.x, supportedUnits.inch) * DPIX) - vaA) * Me.Zoom) - Me.ParentDDComponent.ldd.Width
-            yy1 = (((RulerConverter.PointsToUnits(drawLocation.y, supportedUnits.inch) * DPIY) - vaT) * Me.Zoom) - Me.ParentDDComponent.ldd.Height - 1
-            w1 = ((((RulerConverter.PointsToUnits(drawSize.width, supportedUnits.inch) * DPIX) + vaA + vaA) * Me.Zoom) + (3 * Me.ParentDDComponent.ldd.Width))
-            h1 = ((((RulerConverter.PointsToUnits(drawSize.height, supportedUnits.inch) * DPIY) + vaT + vaT) * Me.Zoom) + (3 * Me.ParentDDComponent.ldd.Width))
+            xx1 = (((RulerConverter.PointsToUnits(drawLocation.x, supportedUnits.inch) * DPIX) - bufferX) * Me.Zoom) - Me.ParentDDComponent.ldd.Width
+            yy1 = (((RulerConverter.PointsToUnits(drawLocation.y, supportedUnits.inch) * DPIY) - bufferY) * Me.Zoom) - Me.ParentDDComponent.ldd.Height - 1
+            w1 = ((((RulerConverter.PointsToUnits(drawSize.width, supportedUnits.inch) * DPIX) + bufferX + bufferX) * Me.Zoom) + (3 * Me.ParentDDComponent.ldd.Width))
+            h1 = ((((RulerConverter.PointsToUnits(drawSize.height, supportedUnits.inch) * DPIY) + bufferY + bufferY) * Me.Zoom) + (3 * Me.ParentDDComponent.ldd.Width))
 
 
             If w1 > 0 And h1 > 0 AndAlso (Me.getCanvas.RenderingMethod = RenderingTypes.GDIPlusDirectX_Vista Or Me.getCanvas.RenderingMethod = RenderingTypes.GDI) Then

@@ -1029,46 +1029,46 @@ tableJMP:
                                         Return New formulaNode("NUMBER(sExp,[sDec],[bParenNeg],[bGroup]):" & _
                                                 ErrorMessageFromErrorType(ErrorTypes.Too_Many_Parameters, silent, "", Nothing), False)
                                     End If
-                                    ' sDec holds the first argument, which is the number
-                                    ' itself. bParenNeg holds the decimal places, default -1.
-                                    ' bGroup holds the third argument, used below to choose
-                                    ' parentheses for negative numbers, default FALSE. blnG1g2
+                                    ' sNum holds the first argument, which is the number
+                                    ' itself. sDec holds the decimal places, default -1.
+                                    ' bParenNeg holds the third argument, used below to choose
+                                    ' parentheses for negative numbers, default FALSE. bGroup
                                     ' holds the fourth, digit grouping, default TRUE.
-                                    Dim sDec, bParenNeg, bGroup, blnG1g2 As String
-                                    sDec = Split(sExp, ",")(0)
-                                    If Trim(sDec) = "" Then sDec = "0"
+                                    Dim sNum, sDec, bParenNeg, bGroup As String
+                                    sNum = Split(sExp, ",")(0)
+                                    If Trim(sNum) = "" Then sNum = "0"
 
                                     If UBound(Split(sExp, ",")) = 0 Then
-                                        bParenNeg = "-1"
+                                        sDec = "-1"
                                     Else
-                                        bParenNeg = Split(sExp, ",")(1)
-                                        If Trim(bParenNeg) = "" Then bParenNeg = "-1"
+                                        sDec = Split(sExp, ",")(1)
+                                        If Trim(sDec) = "" Then sDec = "-1"
                                     End If
                                     If UBound(Split(sExp, ",")) <= 1 Then
-                                        bGroup = "FALSE"
+                                        bParenNeg = "FALSE"
                                     Else
-                                        bGroup = UCase(Split(sExp, ",")(2))
-                                        If Trim(bGroup) = "" Then bGroup = "FALSE"
+                                        bParenNeg = UCase(Split(sExp, ",")(2))
+                                        If Trim(bParenNeg) = "" Then bParenNeg = "FALSE"
                                     End If
 
                                     If UBound(Split(sExp, ",")) <= 2 Then
-                                        blnG1g2 = "TRUE"
+                                        bGroup = "TRUE"
                                     Else
-                                        blnG1g2 = UCase(Split(sExp, ",")(3))
-                                        If Trim(blnG1g2) = "" Then blnG1g2 = "TRUE"
+                                        bGroup = UCase(Split(sExp, ",")(3))
+                                        If Trim(bGroup) = "" Then bGroup = "TRUE"
                                     End If
-                                    Dim formatNumString, formatNumPlace, formatNumLeadZero, formatNumGroup As String
+                                    Dim formatNumString, formatNumPlace, formatNumParenNeg, formatNumGroup As String
                                     index = 1
-                                    formatNumString = resolveExpression(sDec, silent).value
+                                    formatNumString = resolveExpression(sNum, silent).value
                                     If IsExpressionValueSetAsError(formatNumString) Then Return New formulaNode(formatNumString, False)
                                     index = 1
-                                    formatNumPlace = resolveExpression(bParenNeg, silent).value
+                                    formatNumPlace = resolveExpression(sDec, silent).value
                                     If IsExpressionValueSetAsError(formatNumPlace) Then Return New formulaNode(formatNumPlace, False)
                                     index = 1
-                                    formatNumLeadZero = resolveExpression(bGroup, silent).value
-                                    If IsExpressionValueSetAsError(formatNumLeadZero) Then Return New formulaNode(formatNumLeadZero, False)
+                                    formatNumParenNeg = resolveExpression(bParenNeg, silent).value
+                                    If IsExpressionValueSetAsError(formatNumParenNeg) Then Return New formulaNode(formatNumParenNeg, False)
                                     index = 1
-                                    formatNumGroup = resolveExpression(blnG1g2, silent).value
+                                    formatNumGroup = resolveExpression(bGroup, silent).value
                                     If IsExpressionValueSetAsError(formatNumGroup) Then Return New formulaNode(formatNumGroup, False)
                                     index = prevIndex
 
@@ -1084,17 +1084,17 @@ tableJMP:
                                                 ' Both flags accept only TRUE, FALSE, 1 or 0.
                                                 ' Anything else is an error rather than falling back
                                                 ' to a default.
-                                                If formatNumLeadZero = "TRUE" Or formatNumLeadZero = "1" Or formatNumLeadZero = "FALSE" Or formatNumLeadZero = "0" Then
+                                                If formatNumParenNeg = "TRUE" Or formatNumParenNeg = "1" Or formatNumParenNeg = "FALSE" Or formatNumParenNeg = "0" Then
                                                     If formatNumGroup = "TRUE" Or formatNumGroup = "1" Or formatNumGroup = "FALSE" Or formatNumGroup = "0" Then
-                                                        Dim trring As TriState
-                                                        Dim trflead As TriState
-                                                        If formatNumGroup = "TRUE" Or formatNumGroup = "1" Then trring = TriState.True Else trring = TriState.False
-                                                        If formatNumLeadZero = "TRUE" Or formatNumLeadZero = "1" Then trflead = TriState.True Else trflead = TriState.False
+                                                        Dim groupState As TriState
+                                                        Dim parenNegState As TriState
+                                                        If formatNumGroup = "TRUE" Or formatNumGroup = "1" Then groupState = TriState.True Else groupState = TriState.False
+                                                        If formatNumParenNeg = "TRUE" Or formatNumParenNeg = "1" Then parenNegState = TriState.True Else parenNegState = TriState.False
                                                         ' The leading digit is left to the regional setting.
                                                         ' Example: the value -1234.5 with 1 place and
                                                         ' parentheses on gives (1,234.5) where the culture
                                                         ' groups with ',' and uses '.' for decimals.
-                                                        fieldNameNode.value = FormatNumber(formatNumString, CType(formatNumPlace, Int32), TriState.UseDefault, trflead, trring)
+                                                        fieldNameNode.value = FormatNumber(formatNumString, CType(formatNumPlace, Int32), TriState.UseDefault, parenNegState, groupState)
                                                     Else
                                                         fieldNameNode.value = ErrorMessageFromErrorType(ErrorTypes.NUMBER_GroupDigits_NotBoolean, silent, "", Nothing)
                                                     End If
@@ -1354,13 +1354,13 @@ tableJMP:
                                     Else
                                         If isFinite(labelIndex) Then
                                             Dim fieldIndex As Int32 = CType(mLinkedDataSet.AllLinkedData(tempNdex), LinkedData).linkedDataTable.Columns.IndexOf(ColIndex) + 1
-                                            Dim fieldNdex As Int32 = CType(labelIndex, Int32)
+                                            Dim rowIndex As Int32 = CType(labelIndex, Int32)
                                             With CType(mLinkedDataSet.AllLinkedData(tempNdex), LinkedData).linkedDataTable
                                                 If fieldIndex > 0 And fieldIndex <= .Columns.Count Then
-                                                    If fieldNdex > 0 And fieldNdex <= .Rows.Count Then
-                                                        If .Rows(fieldNdex - 1).IsNull(fieldIndex - 1) Then
+                                                    If rowIndex > 0 And rowIndex <= .Rows.Count Then
+                                                        If .Rows(rowIndex - 1).IsNull(fieldIndex - 1) Then
                                                             fieldNameNode.value = ""
-                                                        Else : fieldNameNode.value = .Rows(fieldNdex - 1)(fieldIndex - 1)
+                                                        Else : fieldNameNode.value = .Rows(rowIndex - 1)(fieldIndex - 1)
                                                         End If
                                                     Else : fieldNameNode.value = ErrorMessageFromErrorType(ErrorTypes.Row_Index_OutOfBounds, silent, "", Nothing)
                                                     End If
@@ -1429,13 +1429,13 @@ tableJMP:
                                         ' The column is a 1-based number, the row is
                                         ' labelNumber, and the table is AllLinkedData(1).
                                         Dim fieldIndex As Int32 = CType(ColIndex, Int32)
-                                        Dim fieldNdex As Int32 = CType(labelIndex, Int32)
+                                        Dim rowIndex As Int32 = CType(labelIndex, Int32)
                                         With CType(mLinkedDataSet.AllLinkedData(1), LinkedData).linkedDataTable
                                             If fieldIndex > 0 And fieldIndex <= .Columns.Count Then
-                                                If fieldNdex > 0 And fieldNdex <= .Rows.Count Then
-                                                    If .Rows(fieldNdex - 1).IsNull(fieldIndex - 1) Then
+                                                If rowIndex > 0 And rowIndex <= .Rows.Count Then
+                                                    If .Rows(rowIndex - 1).IsNull(fieldIndex - 1) Then
                                                         fieldNameNode.value = ""
-                                                    Else : fieldNameNode.value = .Rows(fieldNdex - 1)(fieldIndex - 1)
+                                                    Else : fieldNameNode.value = .Rows(rowIndex - 1)(fieldIndex - 1)
                                                     End If
                                                 Else : fieldNameNode.value = ErrorMessageFromErrorType(ErrorTypes.Row_Index_OutOfBounds, silent, "", Nothing)
                                                 End If

@@ -411,13 +411,13 @@ errorTrap:
                             ' "Custom" when there is no file name.
                             If Trim(.Attributes(z).Value) = "*" Then
                                 'can't read custom header info
-                                Dim videoType As String
+                                Dim legacyPaperName As String
                                 If Me.shortFileName = "" Then
-                                    videoType = "Custom"
+                                    legacyPaperName = "Custom"
                                 Else
-                                    videoType = Me.shortFileName
+                                    legacyPaperName = Me.shortFileName
                                 End If
-                                setPaperSize(RulerConverter.UnitsToPoints(8.5, supportedUnits.inch), RulerConverter.UnitsToPoints(11, supportedUnits.inch), videoType)
+                                setPaperSize(RulerConverter.UnitsToPoints(8.5, supportedUnits.inch), RulerConverter.UnitsToPoints(11, supportedUnits.inch), legacyPaperName)
                             Else
                                 tempSplit = Split(.Attributes(z).Value, "::")
                                 ' Only exactly three parts are accepted, so a paper name

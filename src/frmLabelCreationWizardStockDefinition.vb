@@ -397,7 +397,7 @@ errorHandler:
    ''' <param name="showHGaps">shows the spaces between the labels by drawing a red transparent bar thicker than the space</param>
    ''' <param name="showVGaps">shows the spaces between the labels by drawing a red transparent bar thicker than the space</param>
    ''' <remarks></remarks>
-   Public Overloads Sub updateExample(ByVal showHGaps As Boolean, ByVal showVGaps As Boolean, ByVal NoIgnoreCalAuto As Boolean)
+   Public Overloads Sub updateExample(ByVal showHGaps As Boolean, ByVal showVGaps As Boolean, ByVal recalculateAutoSize As Boolean)
 
       'this sub draws the labels simulating what the sheet will look like
       On Error Resume Next
@@ -485,9 +485,9 @@ errorHandler:
       End If
 
       ' The label size boxes are overwritten only when automatic sizing is checked and the caller
-      ' passes NoIgnoreCalAuto. The parameterless overload passes False, so a repaint never
+      ' passes recalculateAutoSize. The parameterless overload passes False, so a repaint never
       ' rewrites the user's label size.
-      If ckLabelSizeAutomatic.Checked And NoIgnoreCalAuto Then
+      If ckLabelSizeAutomatic.Checked And recalculateAutoSize Then
          'this portion of the code just updates the label size
          nbLabelWidth.Enabled = True
          nbLabelHeight.Enabled = True

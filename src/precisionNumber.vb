@@ -89,63 +89,63 @@ Public Class precisionNumber
     'Add the number pn to the current number (without having to convert it to a float)
     Public Shared Operator +(ByVal augend As precisionNumber, ByVal pn As precisionNumber) As precisionNumber
         'Get the integer and fraction values of the numbers to add
-        Dim PW1 As String, PW2 As String, F1 As String, F2 As String, WHN1 As String, WNH2 As String, tmp As String, tmp2 As String, paddedNumber As String
+        Dim addendWhole As String, addendFraction As String, augendFraction As String, unpaddedNumber As String, augendWhole As String, augendSign As String, addendSign As String, tmp2 As String, paddedNumber As String
         Dim FracPlaces As Integer
-        tmp = ""
+        addendSign = ""
         tmp2 = ""
-        F1 = ""
-        F2 = ""
-        PW1 = ""
-        PW2 = ""
-        WHN1 = ""
-        WNH2 = ""
+        augendFraction = ""
+        unpaddedNumber = ""
+        addendWhole = ""
+        addendFraction = ""
+        augendWhole = ""
+        augendSign = ""
 
         'The negative sign of each number is stored separately from its digits.
         'The whole part and the fraction of each number are then joined into one whole number with the negative sign prepended.
         'The number with fewer fraction digits gets trailing zeros so that both have the same number of fraction digits.
         'The whole numbers are then added and the decimal separator is put back.
         'Convert number 1 to numbers that can be added
-        WHN1 = augend.int
-        ' WNH2 carries this number's sign and tmp carries pn's sign. WHN1/F1 and PW1/PW2 end up as
-        ' unsigned whole and fraction digits.
-        F1 = augend.fraction
+        augendWhole = augend.int
+        ' augendSign carries this number's sign and addendSign carries pn's sign. augendWhole,
+        ' augendFraction, addendWhole and addendFraction end up as unsigned whole and fraction digits.
+        augendFraction = augend.fraction
         If Not augend.isPositive Then
-            WNH2 = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+            augendSign = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign
             ' The fraction part never carries the sign after normalisation, but the guard keeps
             ' the strip harmless.
-            If Left(F1, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                F1 = Right(F1, Len(F1) - 1)
+            If Left(augendFraction, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
+                augendFraction = Right(augendFraction, Len(augendFraction) - 1)
             End If
-            If Left(WHN1, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                WHN1 = Right(WHN1, Len(WHN1) - 1)
+            If Left(augendWhole, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
+                augendWhole = Right(augendWhole, Len(augendWhole) - 1)
             End If
         End If
         'Convert number 2 to numbers that can be added
-        PW1 = pn.int
-        PW2 = pn.fraction
+        addendWhole = pn.int
+        addendFraction = pn.fraction
         If Not pn.isPositive Then
-            tmp = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign
-            If Left(PW2, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                PW2 = Right(PW2, Len(PW2) - 1)
+            addendSign = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign
+            If Left(addendFraction, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
+                addendFraction = Right(addendFraction, Len(addendFraction) - 1)
             End If
-            If Left(PW1, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
-                PW1 = Right(PW1, Len(PW1) - 1)
+            If Left(addendWhole, 1) = Globalization.CultureInfo.CurrentCulture.NumberFormat.NegativeSign Then
+                addendWhole = Right(addendWhole, Len(addendWhole) - 1)
             End If
         End If
 
         Dim i, z As Integer
         'Add zeros to the number that has fewer fraction digits so that both numbers have the same number of fraction digits
         i = Len(pn.fraction) - Len(augend.fraction)
-        ' F2 takes the operand with more fraction digits unchanged. paddedNumber takes the other
+        ' unpaddedNumber takes the operand with more fraction digits unchanged. paddedNumber takes the other
         ' one, to be padded with zeros.
         If i >= 0 Then
-            FracPlaces = Len(PW2)
-            F2 = tmp & PW1 & PW2
-            paddedNumber = WNH2 & WHN1 & F1
+            FracPlaces = Len(addendFraction)
+            unpaddedNumber = addendSign & addendWhole & addendFraction
+            paddedNumber = augendSign & augendWhole & augendFraction
         Else
-            FracPlaces = Len(F1)
-            F2 = WNH2 & WHN1 & F1
-            paddedNumber = tmp & PW1 & PW2
+            FracPlaces = Len(augendFraction)
+            unpaddedNumber = augendSign & augendWhole & augendFraction
+            paddedNumber = addendSign & addendWhole & addendFraction
         End If
         ' Each appended zero multiplies the joined value by ten, so both joined values share one
         ' scale. The separator is later reinserted FracPlaces digits from the right.
@@ -155,7 +155,7 @@ Public Class precisionNumber
 
         ' Example: -1.25 + 3.5 joins as "-125" and "35"+"0"="350". The digit sum gives "225", and
         ' the separator put back two places from the right gives "2.25".
-        tmp2 = augend.sumWholeNumbers(paddedNumber, F2)
+        tmp2 = augend.sumWholeNumbers(paddedNumber, unpaddedNumber)
 
         'Put the decimal separator back in front of the fraction digits
         tmp2 = Left(tmp2, Len(tmp2) - FracPlaces) & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & Right(tmp2, FracPlaces)

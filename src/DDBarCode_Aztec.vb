@@ -439,10 +439,7 @@ errorOut:
             ' trace names the step that failed. After this message the function returns Nothing.
             MsgBox("An error occured executing the following line of code" & vbCr & trace & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_Aztec:updateMetafile  - ERROR")
             Err.Clear()
-            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
-            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
-            If Not newGraphics Is Nothing Then newGraphics.Dispose()
-            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
+            releaseFailedRecording(metaGraphics, newGraphics, hdc, metaFile1)
 
         End Try
 

@@ -668,12 +668,7 @@ errorOut:
         Catch
             MsgBox("An error occured executing the following line of code" & vbCr & oneLine & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarCode_Databar:updateMetafile  - ERROR")
             Err.Clear()
-            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
-            If Not newGraphics Is Nothing Then
-                If Not hdc.Equals(IntPtr.Zero) Then newGraphics.ReleaseHdc(hdc)
-                newGraphics.Dispose()
-            End If
-            If Not metaFile1 Is Nothing AndAlso Not metaFile1 Is mMetaFile Then metaFile1.Dispose()
+            releaseFailedRecording(metaGraphics, newGraphics, hdc, metaFile1)
         End Try
         Return toReturn
     End Function

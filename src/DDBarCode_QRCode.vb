@@ -388,10 +388,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
         Catch
             MsgBox("An error occured executing the following line of code" & vbCr & lineOfCode & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_QRCode:updateMetafile  - ERROR")
             Err.Clear()
-            If Not g Is Nothing Then g.Dispose()
-            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
-            If Not newGraphics Is Nothing Then newGraphics.Dispose()
-            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
+            releaseFailedRecording(g, newGraphics, hdc, metaFile1)
         End Try
     End Function
 

@@ -438,10 +438,7 @@ ErrorHandler:
         Catch
             MsgBox("An error occured executing the following line of code" & vbCr & currentMethodLine & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_DataMatrix:updateMetafile  - ERROR")
             Err.Clear()
-            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
-            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
-            If Not newGraphics Is Nothing Then newGraphics.Dispose()
-            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
+            releaseFailedRecording(metaGraphics, newGraphics, hdc, metaFile1)
             Return Nothing
         End Try
     End Function

@@ -783,10 +783,7 @@ errorout:
             ' metaFileValid is left unchanged.
             MsgBox("An error occured executing the following line of code" & Chr(13) & trackScript & Chr(13) & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_Linear:updateMetafile  - ERROR")
             Err.Clear()
-            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
-            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
-            If Not newGraphics Is Nothing Then newGraphics.Dispose()
-            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
+            releaseFailedRecording(metaGraphics, newGraphics, hdc, metaFile1)
         End Try
     End Function
 

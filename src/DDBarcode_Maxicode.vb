@@ -325,10 +325,7 @@ errorHandler:
         Catch ex As Exception
             MsgBox("An error occured executing the following line of code" & vbCr & tracer & vbCr & Err.Source & "-" & Err.Description, MsgBoxStyle.Critical, "DDBarcode_Maxicode:updateMetafile  - ERROR")
             Err.Clear()
-            If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
-            If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
-            If Not newGraphics Is Nothing Then newGraphics.Dispose()
-            If Not metaFile1 Is Nothing Then metaFile1.Dispose()
+            releaseFailedRecording(metaGraphics, newGraphics, hdc, metaFile1)
         End Try
         ' Returns Nothing when any step above throws.
         Return newMetaFile

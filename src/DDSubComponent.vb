@@ -1087,6 +1087,17 @@ errorOut:
     End Sub
     Public Const MaxScaleFactorForGDI2Behave As Integer = 20
     Protected mMetaFile As System.Drawing.Imaging.Metafile
+    ''' <summary>
+    ''' Called from a failed updateMetaFile: releases what the recording left open, the metafile
+    ''' graphics, the device context (unless hdc is zero), the control graphics and the new
+    ''' metafile, unless that metafile has already become mMetaFile.
+    ''' </summary>
+    Protected Sub releaseFailedRecording(ByVal metaGraphics As Graphics, ByVal newGraphics As Graphics, ByVal hdc As IntPtr, ByVal metaFile1 As System.Drawing.Imaging.Metafile)
+        If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
+        If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)
+        If Not newGraphics Is Nothing Then newGraphics.Dispose()
+        If Not metaFile1 Is Nothing AndAlso Not metaFile1 Is mMetaFile Then metaFile1.Dispose()
+    End Sub
     Public doNotDrawMe As Boolean
     Private cachedBMP As Bitmap
 

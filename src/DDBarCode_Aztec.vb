@@ -365,9 +365,7 @@ errorOut:
         Catch ex As Exception
             ' A drawing failure is shown as text at the barcode's position instead of reaching the
             ' caller.
-            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
-                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
         Finally
             g.PageUnit = cachedPageUnit
         End Try

@@ -583,9 +583,7 @@ errorOut:
             g.PageUnit = origUnit
         Catch ex As Exception
             ' On failure the exception text is drawn at the offset in place of the barcode.
-            Using errFont As New System.Drawing.Font("ARIAL", 12), errBrush As New SolidBrush(System.Drawing.Color.Black)
-                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
             g.PageUnit = origUnit
         End Try
     End Sub

@@ -317,9 +317,7 @@ errorHandler: errorOut("DDBarcode_QRCode:bluePrint", False, True, 0, Nothing)
 
         Catch ex As Exception
             ' On failure, the exception message is drawn where the symbol would be.
-            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
-                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
         End Try
     End Sub
 

@@ -96,9 +96,7 @@ ErrorHandler:
         Catch ex As Exception
             ' Any failure while drawing puts the exception text on the label at the offsets
             ' instead of the barcode.
-            Using errorFont As New Font("ARIAL", 12.0!), errorBrush As New SolidBrush(Color.Black)
-                g.DrawString(ex.Message, errorFont, errorBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
         Finally
             g.PageUnit = currentPageUnit
         End Try

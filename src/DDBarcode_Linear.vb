@@ -713,9 +713,7 @@ errorout:
             g.PageUnit = thisG_pageUnits
         Catch ex As Exception
             ' On failure, the exception text is drawn where the barcode would have been.
-            Using errFont As New System.Drawing.Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
-                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
         Finally
             g.PageUnit = thisG_pageUnits
         End Try

@@ -255,9 +255,7 @@ errorHandler:
         Catch ex As Exception
             ' The error text is drawn at the offsets, which may already have been converted to
             ' pixels.
-            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
-                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
             g.PageUnit = xUnit
         End Try
     End Sub

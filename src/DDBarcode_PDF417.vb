@@ -330,9 +330,7 @@ errorHandler:
             g.PageUnit = oldPageUnit
         Catch ex As Exception
             ' Any drawing error is drawn as text at the offset in place of the barcode.
-            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
-                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
         End Try
     End Sub
 

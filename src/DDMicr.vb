@@ -156,9 +156,7 @@ errorhandler:
 
         Catch ex As Exception
             ' On failure, the error text is drawn where the MICR line would be.
-            Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
-                g.DrawString(ex.Message, errFont, errBrush, xOffset, yOffset)
-            End Using
+            drawErrorText(g, ex.Message, xOffset, yOffset)
         End Try
     End Sub
 

@@ -1092,6 +1092,15 @@ errorOut:
     ''' graphics, the device context (unless hdc is zero), the control graphics and the new
     ''' metafile, unless that metafile has already become mMetaFile.
     ''' </summary>
+    ''' <summary>
+    ''' Draws a drawing failure's message in 12-point black Arial at the given offset, where the
+    ''' item would have been.
+    ''' </summary>
+    Protected Shared Sub drawErrorText(ByVal g As Graphics, ByVal message As String, ByVal xOffset As Single, ByVal yOffset As Single)
+        Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
+            g.DrawString(message, errFont, errBrush, xOffset, yOffset)
+        End Using
+    End Sub
     Protected Sub releaseFailedRecording(ByVal metaGraphics As Graphics, ByVal newGraphics As Graphics, ByVal hdc As IntPtr, ByVal metaFile1 As System.Drawing.Imaging.Metafile)
         If Not metaGraphics Is Nothing Then metaGraphics.Dispose()
         If hdc <> IntPtr.Zero Then newGraphics.ReleaseHdc(hdc)

@@ -1097,8 +1097,8 @@ errorOut:
     ''' item would have been.
     ''' </summary>
     Protected Shared Sub drawErrorText(ByVal g As Graphics, ByVal message As String, ByVal xOffset As Single, ByVal yOffset As Single)
-        Using errFont As New Font("ARIAL", 12), errBrush As New SolidBrush(Color.Black)
-            g.DrawString(message, errFont, errBrush, xOffset, yOffset)
+        Using errFont As New Font("ARIAL", 12)
+            g.DrawString(message, errFont, Brushes.Black, xOffset, yOffset)
         End Using
     End Sub
     Protected Sub releaseFailedRecording(ByVal metaGraphics As Graphics, ByVal newGraphics As Graphics, ByVal hdc As IntPtr, ByVal metaFile1 As System.Drawing.Imaging.Metafile)

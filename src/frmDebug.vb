@@ -154,10 +154,8 @@ errRoutine:
         End While
 
         Dim mFont As New Font("Arial", 11)
-        Dim mBrush As New SolidBrush(Color.Black)
-        g.DrawString(str, mFont, mBrush, 200, mlocation)
+        g.DrawString(str, mFont, Brushes.Black, 200, mlocation)
         mFont.Dispose()
-        mBrush.Dispose()
         g.Dispose()
 
         Exit Sub
@@ -180,10 +178,8 @@ errOut:
 
 
         Dim mFont As New Font("Arial", 11)
-        Dim mBrush As New SolidBrush(Color.Black)
-        g.DrawString(str, mFont, mBrush, 200, mlocation)
+        g.DrawString(str, mFont, Brushes.Black, 200, mlocation)
         mFont.Dispose()
-        mBrush.Dispose()
         g.Dispose()
 
         Exit Sub

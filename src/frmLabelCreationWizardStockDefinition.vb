@@ -570,11 +570,11 @@ errorHandler:
          totalHeightOfLabels = pbExample.Height
       End If
 
-      Dim fillBrush As New SolidBrush(Color.Gainsboro)
-      g.FillPath(fillBrush, rectPath)
-      fillBrush.Dispose()
+      g.FillPath(Brushes.Gainsboro, rectPath)
       rectPath.Dispose()
 
+      Dim cellFont As New Font("Arial", 6)
+      Dim cellFormat As New System.Drawing.StringFormat(System.Drawing.StringFormatFlags.FitBlackBox)
       For r = 1 To CInt(nudRowsPerPage.Text)
          currentX = marginLeft
          For c = 1 To CInt(nudColsPerPage.Text)
@@ -598,37 +598,25 @@ errorHandler:
             If mPrintOptions IsNot Nothing Then
                'draw the way the user has defined in the components package class
                g.DrawImage(mPrintOptions.LabelComponent1.DDCanvas1.getMetafile, currentX, currentY, currentLabelWidth, currentLabelHeight)
-               Dim grayPen As New System.Drawing.Pen(Color.Gray)
-               g.DrawRectangle(grayPen, currentX, currentY, currentLabelWidth, currentLabelHeight)
-               grayPen.Dispose()
+               g.DrawRectangle(Pens.Gray, currentX, currentY, currentLabelWidth, currentLabelHeight)
             Else
                'wizard is not using components options class, uses this form to customize the labelstockdefinition
-               Dim cellBrush As New SolidBrush(Color.LightGray)
-               Dim cellFont As New Font("Arial", 6)
-               Dim textBrush As New SolidBrush(Color.Black)
-               Dim cellFormat As New System.Drawing.StringFormat(System.Drawing.StringFormatFlags.FitBlackBox)
-               Dim blackPen As New System.Drawing.Pen(Color.Black)
-               g.FillRectangle(cellBrush, currentX, currentY, currentLabelWidth, currentLabelHeight)
-               g.DrawString("Label " & count, cellFont, textBrush, New RectangleF(currentX, currentY, currentLabelWidth, currentLabelHeight), cellFormat)
-               g.DrawRectangle(blackPen, currentX, currentY, currentLabelWidth, currentLabelHeight)
-               cellBrush.Dispose()
-               cellFont.Dispose()
-               textBrush.Dispose()
-               cellFormat.Dispose()
-               blackPen.Dispose()
+               g.FillRectangle(Brushes.LightGray, currentX, currentY, currentLabelWidth, currentLabelHeight)
+               g.DrawString("Label " & count, cellFont, Brushes.Black, New RectangleF(currentX, currentY, currentLabelWidth, currentLabelHeight), cellFormat)
+               g.DrawRectangle(Pens.Black, currentX, currentY, currentLabelWidth, currentLabelHeight)
             End If
 
             currentX = currentX + currentLabelWidth + horizontalSpacing
          Next
          currentY = currentY + currentLabelHeight + verticalSpacing
       Next
+      cellFont.Dispose()
+      cellFormat.Dispose()
 
       If showNegativeMarginCondition Then
          'draw big red x when signifigant problem encountered (i.e. if too many labels or margins cramp two labels together)
-         Dim redPen As New Pen(Color.Red)
-         g.DrawLine(redPen, 0, 0, pbExample.Width, pbExample.Height)
-         g.DrawLine(redPen, 0, pbExample.Height, pbExample.Width, 0)
-         redPen.Dispose()
+         g.DrawLine(Pens.Red, 0, 0, pbExample.Width, pbExample.Height)
+         g.DrawLine(Pens.Red, 0, pbExample.Height, pbExample.Width, 0)
       End If
 
       ' Only one gap direction is highlighted, and horizontal wins when both flags are set. Each

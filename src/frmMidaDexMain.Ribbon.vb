@@ -158,12 +158,7 @@ Partial Public Class frmMidaDexMain
             ' When the active document is not maximized, the label-number controls are taken off
             ' the ribbon and their fields are cleared.
             If Not Me.activeDocumentLabelNumber_Label Is Nothing And Me.Ribbon1.Controls.Contains(Me.activeDocumentLabelNumber_Label) Then
-                'hide the controls!
-                Me.Ribbon1.Controls.Remove(Me.activeDocumentLabelNumber_Label)
-                Me.Ribbon1.Controls.Remove(Me.activeDocumentLabelNumber_NumericUpDown)
-                Me.Ribbon1.Controls.Remove(Me.activeDocument_MinimizeView)
-                Me.Ribbon1.Controls.Remove(Me.activeDocument_NormalView)
-                Me.Ribbon1.Controls.Remove(Me.activeDocument_Close)
+                hideLabelNumberControls()
                 Me.activeDocumentLabelNumber_Label = Nothing
                 Me.activeDocumentLabelNumber_NumericUpDown = Nothing
             End If

@@ -51,7 +51,7 @@ Partial Public Class FormulaControl
             ch = Mid(expression, pos, 1)
 
             Select Case ch
-                Case "s$"    'String$()
+                Case "$"    'String$()
                     If inQuotes = False Then
                         If UCase(Mid(expression, pos, 2)) = "$(" Then
                             makeColor(colorOffset + pos - 1, 1, EntityColor_ReservedWord)
@@ -200,7 +200,7 @@ Partial Public Class FormulaControl
                         Else : index = pos : Exit For
                         End If
                     End If
-                Case "/", "*", "-", "+", "&", "=", ">", "<"
+                Case "/", "*", "-", "+", "&", "=", ">", "<", "!"
                     If inQuotes Then
                         temp = temp & ch
                     Else
@@ -594,7 +594,7 @@ Partial Public Class FormulaControl
                                     If UCase(Mid(expression, pos, 5)) = ".ROWS" Then
                                         makeColor(colorOffset + pos, 4, EntityColor_ReservedWord)
                                         'it is rows
-                                        pos = pos + 5
+                                        pos = pos + 4
                                         Dim rowNode As New formulaNode
                                         ' The table is fetched by indexing AllLinkedData with
                                         ' the resolved index text.
@@ -605,7 +605,7 @@ Partial Public Class FormulaControl
                                     ElseIf UCase(Mid(expression, pos, 8)) = ".COLUMNS" Then
                                         makeColor(colorOffset + pos, 7, EntityColor_ReservedWord)
                                         'it is columns
-                                        pos = pos + 8
+                                        pos = pos + 7
                                         Dim colNode As New formulaNode
                                         colNode.value = CType(mLinkedDataSet.AllLinkedData(tempval), LinkedData).linkedDataTable.Columns.Count.ToString
                                         ansNodeCol.Add(colNode)

@@ -140,6 +140,8 @@ Public Class LinkedDataFormulaTests
             New String() {"L#", "2"}, New String() {"T#", "3"}, New String() {"a=5;a*2", "10"},
             New String() {"FIELD(1)", "Pear"}, New String() {"FIELDNAME(""Code"")", "1002"}, New String() {"FIELD(2)&""-""&L#", "1002-2"},
             New String() {"TABLE(2).ROWS", "3"}, New String() {"TABLE(2).FIELD(3,1)", "Plum"},
+            New String() {"TABLE(2).ROWS+1", "4"}, New String() {"TABLE(2).COLUMNS+1", "4"},
+            New String() {"$(""abcd"")", "4"}, New String() {"3!=4", "TRUE"},
             New String() {"LABELFIELD(1)", "2"}, New String() {"LABELFIELD(""SerialNumber"")", "2"},
             New String() {"bad word", "ParseError"}, New String() {"(1+2", "Missing_Closing_Parenthesis"},
             New String() {"""abc", "UnTerminatedStringConstant"}, New String() {"LEFT(""x"",0)", "LEFT_Length_NotPositive"}}

@@ -74,6 +74,7 @@ Partial Public Class DDCanvas
 		' xOffset and yOffset are in points by now, matching the Point page unit set above, so the
 		' cached bitmap lands at the same place whatever unit the caller's graphics started in.
 		g.DrawImage(tmpMetaBitmap, CInt(xOffset), CInt(yOffset), Me.componentWidth, Me.componentHeight)
+		tmpg.Dispose() : tmpMetaBitmap.Dispose()
 		Exit Sub
 errorHandler:
 		' On any error the picture is not drawn; the error is only logged.
@@ -320,7 +321,7 @@ errorHandler:
 				'reset background refresh (as in finished print or multiple property changes)
 				Me.suspendingUpdateBackground = False
 				Me.updateBackground(True)
-			Else
+			ElseIf Value Then
 				'when flag is set, force the cursor to wait
 				Me.Cursor = Cursors.WaitCursor
 				Me.suspendingUpdateBackground = True

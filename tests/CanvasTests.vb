@@ -252,5 +252,8 @@ Public Class CanvasTests
             places.Add(dd.DdSubComponent1.GetType().Name.Substring(2) & " " & dd.DdSubComponent1.componentLeft & "," & dd.DdSubComponent1.componentTop & " " & dd.Selected)
         Next
         Assert.Equal("Text 20,30 False|Shape 100,60 False|Text 30,40 False|Shape 110,70 False|Text 40,50 True|Shape 120,80 True", String.Join("|", places))
+        ' Ending a suspension that has already ended, as paste's error path does, leaves updates on.
+        canvas.SuspendBackgroundUpdates = False
+        Assert.False(canvas.SuspendBackgroundUpdates)
     End Sub
 End Class

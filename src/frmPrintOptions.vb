@@ -390,12 +390,12 @@ missingEntry:
                     Next
                 End If
             End If
-            If PrintRngDefn.setPrintRange(thisStart, thisEnd) = False Then Exit Sub
+            If PrintRngDefn.setPrintRange(thisStart, thisEnd) = False Then DialogResult = System.Windows.Forms.DialogResult.Abort : Exit Sub
         ElseIf rbCurrent.Checked Then
             thisStart = PrintRngDefn.getCanvas.currentLabelNumber
             thisEnd = PrintRngDefn.getCanvas.currentLabelNumber
             PrintRngDefn.printRangeType = printRangeTypes.current
-            If PrintRngDefn.setPrintRange(thisStart, thisEnd) = False Then Exit Sub
+            If PrintRngDefn.setPrintRange(thisStart, thisEnd) = False Then DialogResult = System.Windows.Forms.DialogResult.Abort : Exit Sub
         ElseIf rbRange.Checked Then
             PrintRngDefn.printRangeType = printRangeTypes.range
             ' Values are read from Text; blank or non-numeric text becomes 1, and negatives are

@@ -76,6 +76,34 @@ Public Class PrintingTests
         Assert.InRange(bottom - top, 90, 120)
     End Sub
 
+    <Fact>
+    Public Sub CurrentLabelBeyondTheLinkedRowsIsNotPrinted()
+        ' Label 3 of a two-row table: the range is refused, so the dialog must not end with OK.
+        Dim po As PrintOptions = newDocument(LetterSheet)
+        Dim canvas As DDCanvas = po.LabelComponent1.DDCanvas1
+        Dim data As LinkedData = CType(canvas.ExternalDataSet.AllLinkedData(1), LinkedData)
+        data.makeInternalDataTable()
+        data.linkedDataTable.Rows.Add("a", "b", "c")
+        data.linkedDataTable.Rows.Add("d", "e", "f")
+        canvas.currentLabelNumber = 3
+        Dim clicked As Boolean
+        Using closer As New Timer With {.Interval = 50}
+            AddHandler closer.Tick, Sub()
+                                        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                            If TypeOf f Is frmPrintOptions AndAlso Not clicked Then
+                                                clicked = True
+                                                CType(f.Controls.Find("rbCurrent", True)(0), RadioButton).Checked = True
+                                                f.BeginInvoke(New MethodInvoker(AddressOf CType(f.Controls.Find("butPrint", True)(0), Button).PerformClick))
+                                            ElseIf Not TypeOf f Is frmPrintOptions AndAlso f.Modal Then
+                                                f.Close()
+                                            End If
+                                        Next
+                                    End Sub
+            closer.Start()
+            Assert.Equal(DialogResult.Abort, po.showPrintOptions(False, True))
+        End Using
+    End Sub
+
     ' Prints labels 1 to 4 from sheet position 2 and answers "row,column" of each sheet position
     ' that holds a label, row by row.
     Private Shared Function filledCells(ByVal ordering As printOrderingTypes) As String()

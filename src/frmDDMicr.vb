@@ -78,8 +78,8 @@ L0:
             rbShrinkToText.Checked = True
         End If
         ' The trackbar holds hundredths of a point. 12.5 pt becomes 1250, and its range of 1100 to
-        ' 1300 covers 11 to 13 pt.
-        TrackBarSize.Value = CType(CType(myDDSubComponent, DDMicr).mFont.Size * 100, Integer)
+        ' 1300 covers 11 to 13 pt. A size outside it is shown at the nearer end.
+        TrackBarSize.Value = Math.Min(Math.Max(CType(CType(myDDSubComponent, DDMicr).mFont.Size * 100, Integer), TrackBarSize.Minimum), TrackBarSize.Maximum)
         nbFontSize.Text = CType(myDDSubComponent, DDMicr).mFont.Size
 
         hidePreviewWindowIfTextIsTooBig()

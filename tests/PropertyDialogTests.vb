@@ -50,6 +50,18 @@ Public Class PropertyDialogTests
         Assert.InRange(text.componentWidth, 1.0!, 200.0!)
     End Sub
 
+    ''' <summary>
+    ''' A MICR line read from a label at a size beyond the slider's 11 to 13 pt still opens its page.
+    ''' </summary>
+    <Fact>
+    Public Sub MicrPageOpensOnAFontSizeBeyondItsSlider()
+        Dim micr As DDMicr = CType(addItem(newCanvas(), "Micr"), DDMicr)
+        micr.mFont = New Font("Arial", 20)
+        Using page As Form = openPage(micr)
+            Assert.Equal(1300, CType(ctl(page, "TrackBarSize"), TrackBar).Value)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub IncrementedValueCountsFromStartByStep()
         Dim canvas As DDCanvas = newCanvas()

@@ -578,7 +578,13 @@ L0:
                     Case "gif"
                         resizedImageTemp.Save(sav.FileName, System.Drawing.Imaging.ImageFormat.Gif)
                     Case "emf"
-                        resizedImageTemp.Save(sav.FileName, System.Drawing.Imaging.ImageFormat.Emf)
+                        ' GDI+ has no EMF encoder, so the picture is recorded into a metafile file.
+                        gr = Me.CreateGraphics
+                        Dim emfFile As New System.Drawing.Imaging.Metafile(sav.FileName, gr.GetHdc())
+                        gr.ReleaseHdc() : gr.Dispose()
+                        gr = Graphics.FromImage(emfFile)
+                        gr.DrawImage(resizedImageTemp, 0, 0)
+                        gr.Dispose() : emfFile.Dispose()
                     Case "xif"
                         resizedImageTemp.Save(sav.FileName, System.Drawing.Imaging.ImageFormat.Exif)
                     Case "ico", "con"
